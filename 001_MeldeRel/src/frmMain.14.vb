@@ -1,0 +1,666 @@
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region "Fields"
+
+#End Region
+
+    ''' <summary>
+    ''' Sends each query in the command array in order and fills a DeviceDetail from the replies. If
+    ''' any step throws, fields already read are discarded and Nothing is returned.
+    ''' </summary>
+    Public Function GetRCDeviceDetails() As DeviceDetail
+        Dim response As String
+
+        Dim result As New DeviceDetail()
+
+        Dim TempString As String = vbNullChar
+        Dim ResponseADMIN_PASSWORD As String = "#PASS? ADMIN" & vbCr
+        Dim ResponseDESCRIPTION As String = "#DESCRIPTION? 1" & vbCr   '<-DESCRIPTION
+        Dim ResponseUSER_PASSWORD As String = "#PASS? USER" & vbCr
+        Dim ResponseSECUR As String = "#SECUR?" & vbCr                 '<-SECURITY CODE?
+        Dim ResponseLOCK_KEY As String = "#LOCK-KEY?" & vbCr
+        Dim ResponseADDR As String = "#" & vbCr
+        Dim ResponseVERSION As String = "#VERSION?" & vbCr             '<-FIRMWARE
+        Dim ResponseMODEL As String = "#MODEL?" & vbCr                 '<-MODEL
+        Dim ResponseSN As String = "#SN?" & vbCr                       '<-Serial Num
+        Dim ResponseNAME As String = "#NAME?" & vbCr
+        Dim ResponseNETMash As String = "#NTMSK?" & vbCr
+        Dim ResponceDHCP As String = "#NTDH?" & vbCr
+        Dim ResponseMAC As String = "#NTMC?" & vbCr
+        Dim ResponseIP As String = "#NTIP?" & vbCr
+        Dim ResponseGATE As String = "#NTGT?" & vbCr
+        Dim ResponseBACKLIT As String = "#BACKLIT?" & vbCr
+        Dim ResponseETHP As String = "#ETHP?" & vbCr
+
+        ' Only these commands are sent. Each reply is parsed by the Select Case branch whose
+        ' string equals the command, so a command string and its branch must stay identical.
+        Dim command As String() = {ResponseNAME, _
+                                   ResponseBACKLIT, _
+                                   ResponseUSER_PASSWORD, ResponseADMIN_PASSWORD, _
+                                   ResponseSECUR, ResponseLOCK_KEY, _
+                                   ResponseADDR, _
+                                   ResponseMODEL, ResponseSN, ResponseVERSION}
+        Dim responseArray As String()
+        responseArray = New String(11) {}
+
+        Dim IsConnectionSucsess As Boolean = False
+        Dim bArrResponse As Byte() = New Byte(-1) {}
+        Dim len As Integer
+        Dim respStr As String
+        Dim respStrArry As String()
+        Dim temp As String = " "
+
+        Try
+
+            For i As Integer = 0 To command.Length - 1
+                Dim Output As Byte() = System.Text.Encoding.ASCII.GetBytes(command(i))
+                ' The port is opened before each exchange and closed after it, so it is never left
+                ' open between queries.
+                CommSocket.GetInstance.InitCOM(CommSocket.GetInstance().connection._ComPort)
+                len = CommSocket.GetInstance().CommunicateWithConnectedDevice(Output, bArrResponse)
+                ' ASCII decoding turns any byte above 127 into "?".
+                respStr = System.Text.Encoding.ASCII.GetString(bArrResponse)
+                CommSocket.GetInstance().CloseCOM()
+
+                Select Case command(i)
+                    Case ResponseGATE
+                        respStrArry = respStr.Split(" ")
+                        result.gateway = respStrArry(1)
+                        CheckIPvalidation(result.gateway)
+                        respStrArry = Nothing
+
+                    Case ResponseNETMash
+                        respStrArry = respStr.Split(" ")
+                        result.netMask = respStrArry(1)
+                        CheckIPvalidation(result.netMask)
+                        respStrArry = Nothing
+
+                    Case ResponseIP
+                        respStrArry = respStr.Split(" ")
+                        result.ip = respStrArry(1)
+                        CheckIPvalidation(result.ip)
+                        respStrArry = Nothing
+
+                    Case ResponseMAC
+                        respStrArry = respStr.Split(" ")
+                        result.mac = respStrArry(1)
+                        respStrArry = Nothing
+
+                    Case ResponseUSER_PASSWORD
+                        ' Passwords are read only when the device name contains RC-6, so other
+                        ' models leave userPass and adminPass unset. The value comes after the
+                        ' comma in the second space-separated word. For example, "~01@PASS
+                        ' USER,1234" gives "1234". A second word without a comma throws, and the
+                        ' whole call then returns Nothing.
+                        If currentConfig.deviceProps.Name.Contains("RC-6") Then '<- RC-6 IP SHOULD BE IN SECOND PLACE.....
+
+                            respStrArry = respStr.Split(" ")
+                            If respStrArry.Length > 1 Then
+                                Dim temp2 As String = respStrArry(1)
+                                respStrArry = temp2.Split(",")
+                                result.userPass = respStrArry(1)
+                                respStrArry = Nothing
+                            End If
+
+                        End If
+
+
+                    Case ResponseADMIN_PASSWORD
+                        If currentConfig.deviceProps.Name.Contains("RC-6") Then
+                            respStrArry = respStr.Split(" ")
+                            If respStrArry.Length > 1 Then
+                                Dim temp2 As String = respStrArry(1)
+                                respStrArry = temp2.Split(",")
+                                result.adminPass = respStrArry(1)
+                                respStrArry = Nothing
+
+                                ' The admin password is also stored in the shared AdminPass.
+                                AdminPass = result.adminPass
+                            End If
+                        End If
+
+                    Case ResponseSECUR 'Secure mode
+
+                        respStrArry = respStr.Split(" ")
+                        If respStrArry.Length > 1 Then
+
+                            result.secureMode = respStrArry(1)
+                            respStrArry = Nothing
+
+
+                        End If
+
+                    Case ResponseNAME
+                        respStrArry = respStr.Split(" ")
+                        If respStrArry.Length > 1 Then
+                            result.name = respStrArry(1)
+                            respStrArry = Nothing
+                        End If
+
+                    Case ResponseDESCRIPTION '"#DESCRIPTION? 1"
+
+                        If respStr.Contains("ERR") Then
+                            result.desc = ""
+                        Else
+                            If respStrArry.Length > 1 Then
+                                respStrArry = respStr.Split(" ")
+                                Dim temp2 As String = respStrArry(1)
+                                respStrArry = temp2.Split(",")
+                                result.desc = respStrArry(1)
+                                respStrArry = Nothing
+                            End If
+                        End If
+
+                    Case ResponseBACKLIT
+                        respStrArry = respStr.Split(" ")
+                        If respStrArry.Length > 1 Then
+                            result.dimlightPower = respStrArry(1)
+                            respStrArry = Nothing
+                        End If
+
+                    Case ResponseLOCK_KEY
+                        respStrArry = respStr.Split(" ")
+                        If respStrArry.Length > 1 Then
+                            result.unlockKeypadpinCode = respStrArry(1)
+                            respStrArry = Nothing
+                        End If
+
+                    ' knetID is the text between the first "~" and the following "@". For example,
+                    ' "~05@ OK" gives "05".
+                    Case ResponseADDR
+
+                        respStrArry = respStr.Split("~")
+                        If respStrArry.Length > 1 Then
+                            Dim LtempString As String() = respStrArry(1).Split("@")
+                            result.knetID = LtempString(0)
+                        End If
+                        respStrArry = Nothing
+
+                    Case ResponseETHP
+                        respStrArry = respStr.Split(" ")
+                        result.port = respStrArry(1)
+                        respStrArry = Nothing
+
+                    Case ResponceDHCP
+                        respStrArry = respStr.Split(" ")
+                        If respStrArry(1) = "0" Then
+                            result.dhcpEnabeld = False
+                        Else
+                            result.dhcpEnabeld = True
+                        End If
+                        respStrArry = Nothing
+
+                    ' The firmware is the second word of the second reply line. For example, "x" &
+                    ' vbLf & "VERSION 1.2" gives "1.2".
+                    Case ResponseVERSION
+                        respStrArry = respStr.Split(vbLf)
+                        If respStrArry.Length > 1 Then
+                            Dim firmwareLine As String = respStrArry(1)
+                            respStrArry = firmwareLine.Split(" ")
+                            result.firmwareVersion = respStrArry(1)
+                            respStrArry = Nothing
+                        End If
+
+                    ' Model and serial number are the second space-separated word, cut at the
+                    ' first "~".
+                    Case ResponseMODEL
+                        respStrArry = respStr.Split(" ")
+                        If respStrArry.Length > 1 Then
+                            respStrArry = respStrArry(1).Split("~")
+                            result.model = respStrArry(0)
+                            respStrArry = Nothing
+
+                        End If
+                    Case ResponseSN
+                        respStrArry = respStr.Split(" ")
+                        If respStrArry.Length > 1 Then
+                            respStrArry = respStrArry(1).Split("~")
+                            result.serialNum = respStrArry(0)
+                            respStrArry = Nothing
+
+                        End If
+
+                End Select
+            Next
+
+            Return result
+        Catch
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Queries the unit at address 2, using the "#2@" prefix, and currently sends only MODEL.
+    ''' Pauses one second before the loop and before each command.
+    ''' </summary>
+    Public Function GetSlaveDetails() As DeviceDetail
+
+        Dim result As New DeviceDetail()
+        Dim TempString As String = vbNullChar
+        Dim CommandGATE As String = "#2@NTGT?" & vbCr
+        Dim CommandNETMash As String = "#2@NTMSK?" & vbCr
+        Dim CommandNODENAME As String = "#2@NAME?" & vbCr
+        Dim CommandDHCP As String = "#2@NTDH?" & vbCr
+        Dim CommandIP As String = "#2@NTIP?" & vbCr
+        Dim CommandMAC As String = "#2@NTMC?" & vbCr
+        Dim CommandETHP As String = "#2@ETHP?" & vbCr
+        Dim CommandID As String = "#2@" & vbCr
+        Dim CommandVER As String = "#2@VERSION?" & vbCr
+        Dim commandMODEL As String = "#2@MODEL?" & vbCr
+        Dim commandSN As String = "#2@SN?" & vbCr
+        Dim temp As String = " "
+        Dim command As String() = {commandMODEL}
+        Dim responseArray As String()
+        responseArray = New String(1) {}
+
+        Dim IsConnectionSucsess As Boolean = False
+        Dim bArrResponse As Byte() = New Byte(-1) {}
+        Dim len As Integer
+        Dim respStr As String
+        Dim respStrArry As String()
+
+        Const voidCycleSec As Integer = 1
+
+        Try
+            Call SyncSleep(voidCycleSec) 'AntiStreasVoidCamander
+            For i As Integer = 0 To command.Length - 1
+
+                Dim Output As Byte() = System.Text.Encoding.ASCII.GetBytes(command(i))
+                Call SyncSleep(voidCycleSec) 'AntiStreasVoidCamander
+                CommSocket.GetInstance.InitCOM(CommSocket.GetInstance().connection._ComPort)
+                len = CommSocket.GetInstance().CommunicateWithConnectedDevice(Output, bArrResponse)
+
+                ' An empty reply means the unit did not answer, so the call returns Nothing
+                ' instead of a partly filled result.
+                If len < 1 Then
+                    Return Nothing
+                End If
+
+                respStr = System.Text.Encoding.ASCII.GetString(bArrResponse)
+
+                Select Case command(i)
+
+                    Case CommandGATE
+                        respStrArry = respStr.Split(" ")
+                        result.gateway = respStrArry(1)
+                        CheckIPvalidation(result.gateway)
+                        respStrArry = Nothing
+
+                    Case CommandNETMash
+                        respStrArry = respStr.Split(" ")
+                        result.netMask = respStrArry(1)
+                        CheckIPvalidation(result.netMask)
+                        respStrArry = Nothing
+
+                    Case CommandIP
+                        respStrArry = respStr.Split(" ")
+                        result.ip = respStrArry(1)
+                        CheckIPvalidation(result.ip)
+
+                        respStrArry = Nothing
+
+                    Case CommandMAC
+                        respStrArry = respStr.Split(" ")
+                        result.mac = respStrArry(1)
+                        respStrArry = Nothing
+
+                    Case CommandNODENAME
+                        respStrArry = respStr.Split(" ")
+                        result.name = respStrArry(1)
+                        respStrArry = Nothing
+
+                    Case CommandID
+                        respStrArry = respStr.Split("~")
+                        Dim LtempString As String() = respStrArry(1).Split("@")
+                        result.knetID = LtempString(0)
+                        respStrArry = Nothing
+
+                    Case CommandETHP
+                        respStrArry = respStr.Split(" ")
+                        result.port = respStrArry(1)
+                        respStrArry = Nothing
+
+
+                    Case CommandDHCP
+                        respStrArry = respStr.Split(" ")
+                        If respStrArry(1) = "0" Then
+                            result.dhcpEnabeld = False
+                        Else
+                            result.dhcpEnabeld = True
+                        End If
+                        respStrArry = Nothing
+
+                    ' Where the firmware line sits depends on the link: second line over UDP,
+                    ' first line over serial or USB. Any other link leaves firmwareVersion unset.
+                    Case CommandVER
+                        'Check which type of connection to device is on
+                        If CommSocket.GetInstance().connection._CommunicationMethod = CommunicationMethods.Ethernet_UDP Then
+                            respStrArry = respStr.Split(vbLf)
+                            Dim firmwareLine As String = respStrArry(1)
+                            respStrArry = firmwareLine.Split(" ")
+                            result.firmwareVersion = respStrArry(1)
+                            respStrArry = Nothing
+
+                        ElseIf CommSocket.GetInstance().connection._CommunicationMethod = CommunicationMethods.Serial_USB Or CommSocket.GetInstance().connection._CommunicationMethod = CommunicationMethods.Serial_COM Then
+
+                            respStrArry = respStr.Split(vbLf)
+                            Dim firmwareLine As String = respStrArry(0)
+                            respStrArry = firmwareLine.Split(" ")
+                            result.firmwareVersion = respStrArry(1)
+                            respStrArry = Nothing
+                        End If
+                    Case commandMODEL
+                        respStrArry = respStr.Split(" ")
+                        Dim LtempString As String() = respStrArry(1).Split("~")
+                        result.model = LtempString(0)
+                        respStrArry = Nothing
+                    Case commandSN
+                        respStrArry = respStr.Split(" ")
+                        Dim LtempString As String() = respStrArry(1).Split("~")
+                        result.serialNum = LtempString(0)
+                        respStrArry = Nothing
+
+                End Select
+            Next
+            Return result
+        Catch
+            Return Nothing
+        End Try
+    End Function
+
+
+    Private Sub SuncSleep(ByVal sec As Double)
+        TimeOut = Now.AddSeconds(sec)
+        Do While (Now < TimeOut)
+            Application.DoEvents()
+        Loop
+    End Sub
+    Public Function CheckIPvalidation(ByRef pIpAddress As String) As Boolean
+        Dim pstrValue As String = ""
+        Try
+            Dim ch As Byte() = System.Text.Encoding.ASCII.GetBytes(pIpAddress)
+            If ch(0) = 0 Then
+            Else
+                Dim ips As String() = pIpAddress.Split(".")
+                pIpAddress = Integer.Parse(ips(0)).ToString() + "." + Integer.Parse(ips(1)).ToString() + "." + Integer.Parse(ips(2)).ToString() + "." + Integer.Parse(ips(3)).ToString()
+            End If
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Waits for the unit to answer after its settings change, then connects again using the IP
+    ''' address it now reports. Each wait loop repeats with no retry limit, so this returns only
+    ''' after the unit replies.
+    ''' </summary>
+    Public Sub ReconnectDevice()
+
+        Dim detail As DeviceDetail = GetDeviceDetail()
+        Dim command As String = "#ntip?" & vbCr
+        Dim Output As Byte() = System.Text.Encoding.ASCII.GetBytes(command)
+        ReconnectFlag = True
+
+        While detail Is Nothing
+            detail = GetDeviceDetails()
+        End While
+
+        If detail.model.Contains("SV") Or detail.model.Contains("SL") Then
+            While detail.ip = "0.0.0.0" Or detail.ip Is Nothing Or detail.ip = "ERR"
+                ' The empty Catch keeps polling when a read throws while the unit is still
+                ' restarting.
+                Try
+                    Threading.Thread.Sleep(1500)
+                    CommSocket.GetInstance.InitCOM(CommSocket.GetInstance().connection._ComPort)
+                    detail = GetDeviceDetails()
+                    Application.DoEvents()
+                Catch
+                End Try
+            End While
+        Else
+            While detail.name Is Nothing Or detail.name = "ERR"
+                Try
+                    Threading.Thread.Sleep(1500)
+                    CommSocket.GetInstance.InitCOM(CommSocket.GetInstance().connection._ComPort)
+                    Application.DoEvents()
+                    detail = GetRCDeviceDetails()
+                Catch
+                End Try
+            End While
+
+        End If
+
+        ' Gives the unit time to settle before the new connection is opened.
+        Threading.Thread.Sleep(2000)
+
+        If Not detail Is Nothing Then
+            ConnectDevice(CommSocket.GetInstance().connection._CommunicationMethod, detail.ip, CommSocket.GetInstance().connection._EthPort, CommSocket.GetInstance().connection._ComPort)
+
+            ' Units described as Telvilor are connected a second time after a further 2 seconds.
+            If lblDeviceDescription.Text.Contains("Telvilor") Then
+                Threading.Thread.Sleep(2000)
+                ConnectDevice(CommSocket.GetInstance().connection._CommunicationMethod, detail.ip, CommSocket.GetInstance().connection._EthPort, CommSocket.GetInstance().connection._ComPort)
+            End If
+
+
+
+        End If
+        ReconnectFlag = False
+    End Sub
+
+    ''' <summary>
+    ''' Closes the port only if one is open, but always resets the connection state and the UI.
+    ''' Change-device-type stays enabled so another device can be chosen.
+    ''' </summary>
+    Private Sub DisconnectDevice()
+
+        If IsDeviceConnected() Then
+            CommSocket.GetInstance().CloseCOM()
+        End If
+
+        CommSocket.GetInstance().connection._CommunicationMethod = CommunicationMethods.No_Communication
+        SelectDeviceDlg.selectedDevice = Nothing
+        lblDeviceConnection.Text = ""
+        lblDeviceConnection.Enabled = False
+        lblDeviceConnection.BackColor = Color.FromName("Control")
+        lblDeviceDescription.Text = ""
+        lblDeviceDescription.Enabled = False
+        lblDeviceDescription.BackColor = Color.FromName("Control")
+        btnApplyConfiguration.Enabled = False
+        btnReadConfiguration.Enabled = False
+        btnAssign.Enabled = False
+        btnRead.Enabled = False
+        btnChangeDeviceType.Enabled = True
+        lblMasterDevice.BackColor = Color.White
+
+        lblConnection.Text = "(Not Connected)"
+        lblConnection.ForeColor = Color.Gray
+
+
+        SetDeviceDetailsToolStripMenuItem.Enabled = False
+        AssignConfigurationToolStripMenuItem.Enabled = False
+        ReadConfigurationToolStripMenuItem.Enabled = False
+        LockPanelToolStripMenuItem.Enabled = False
+        UnlockPanelToolStripMenuItem.Enabled = False
+
+        DeactivateDeviceButton()
+
+    End Sub
+
+    ''' <summary>
+    ''' The list is cleared before the read result is checked, so on failure it is left empty and
+    ''' False is returned. deviceEthernetPorts must already exist.
+    ''' </summary>
+    Public Function RefreshRemoteIPs() As Boolean
+
+        Dim ethPorts As EthernetPort() = RCDevice.GetInstance.ReadRemoteIPFromDevice()
+        Me.deviceEthernetPorts.Clear()
+        If ethPorts IsNot Nothing Then
+            For index As Integer = 0 To ethPorts.Length - 1
+                deviceEthernetPorts.Add(ethPorts(index))
+            Next
+            Return True
+        Else
+            Return False
+        End If
+
+    End Function
+    ''' <summary>
+    ''' The form is disabled while reconnecting because the wait loops call DoEvents, which would
+    ''' otherwise let clicks reach the form in the middle of the reconnect. The form is enabled
+    ''' again after OK whether or not anything changed.
+    ''' </summary>
+    Private Sub SetDeviceIPToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SetDeviceDetailsToolStripMenuItem.Click
+        If dlgDeviceIP.ShowDialog() = DialogResult.OK Then
+
+            If (dlgDeviceIP.isChanged) Then
+                'Reconnect all ready connected device with new values and fetch new data from the device
+                Me.Enabled = False
+                Me.ReconnectDevice()
+            End If
+
+            Me.Enabled = True
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' Waits by looping on DoEvents instead of Thread.Sleep so the window keeps repainting. Each
+    ''' call advances ProgressBar1 by 2.
+    ''' </summary>
+    Private Sub SyncSleep(ByVal sec As Double)
+        TimeOut = Now.AddSeconds(sec)
+        Do While (Now < TimeOut)
+            Application.DoEvents()
+        Loop
+        ProgressBar1.Increment(2)
+    End Sub
+
+    Private Sub SetRemoteSerialsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+        dlgSerial.ShowDialog()
+    End Sub
+
+
+    ''' <summary>
+    ''' Packs each button's color into an (enable, status) pair: ON 1/1, OFF 1/0, BLINK 0/1,
+    ''' anything else 0/0. This matches the pairs RefreshLeds reads. Both arrays need at least 32
+    ''' entries, and entries for buttons that are not found are left as they were.
+    ''' </summary>
+    Private Sub GetLedsData(ByRef LedsEnable As Byte(), ByRef LedsStatus As Byte())
+
+        For Each ctrl As Control In pnlButtonLighting.Controls
+
+            If TypeOf ctrl Is Button AndAlso ctrl.Tag IsNot Nothing AndAlso TypeOf ctrl.Tag Is DeviceButtonGUI Then
+                Dim index As Integer = DirectCast(ctrl.Tag, DeviceButtonGUI).Index - 1
+
+
+                ' Button Index is 1-based, so Index 1-32 maps to entries 0-31 and any other index
+                ' is skipped.
+                If index >= 0 And index <= 31 Then
+
+                    ' Led state enable
+                    If ctrl.BackColor = COLOR_LED_STATE_ON Then
+                        LedsEnable(index) = 1
+                        LedsStatus(index) = 1
+                    ElseIf ctrl.BackColor = COLOR_LED_STATE_OFF Then
+                        LedsEnable(index) = 1
+                        LedsStatus(index) = 0
+                    ElseIf ctrl.BackColor = COLOR_LED_STATE_BLINK Then
+                        LedsEnable(index) = 0
+                        LedsStatus(index) = 1
+                    Else
+                        LedsEnable(index) = 0
+                        LedsStatus(index) = 0
+                    End If
+                End If
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Returns a six-byte array with codes 1-6 for the border colors below and 0 for any other
+    ''' color, in panel control order. Every control in the panel is cast to Button, so the panel
+    ''' must hold only buttons and no more than six.
+    ''' </summary>
+    Private Function GetButtonColor2() As Byte()
+        Dim i As Integer = 0
+
+        Dim tempButtonBorderColor(5) As Byte
+        For Each ctrl As Control In pnlButtonLighting.Controls
+            Dim btn As Button = DirectCast(ctrl, Button)
+            ' Color equality also compares whether the color is named, so a border with the same
+            ' ARGB that was not set from these named colors matches no case and stays 0.
+            Select Case btn.FlatAppearance.BorderColor
+                Case Color.Red
+                    tempButtonBorderColor(i) = 1
+                Case Color.Green
+                    tempButtonBorderColor(i) = 2
+                Case Color.Blue
+                    tempButtonBorderColor(i) = 3
+                Case Color.Yellow
+                    tempButtonBorderColor(i) = 4
+                Case Color.Magenta
+                    tempButtonBorderColor(i) = 5
+                Case Color.Cyan
+                    tempButtonBorderColor(i) = 6
+            End Select
+
+            i += 1
+        Next
+        Return tempButtonBorderColor
+    End Function
+
+    ''' <summary>
+    ''' Turns the device's LED arrays back into button colors. With no command, every entry is 0, so
+    ''' every button shows COLOR_LED_STATE_DONT_CHANGE.
+    ''' </summary>
+    Private Sub RefreshLeds(ByVal lCommand As Command)
+        Dim Leds(0 To 31) As Byte
+        Dim LedsColor(0 To 31) As Byte
+        If lCommand Is Nothing Then
+            For tempIdx As Integer = 0 To 31
+                Leds(tempIdx) = 0
+                LedsColor(tempIdx) = 0
+            Next
+        Else
+            lCommand.GetLeds(Leds, LedsColor)
+        End If
+
+        For Each ctrl As Control In pnlButtonLighting.Controls
+            If TypeOf ctrl Is Button AndAlso ctrl.Tag IsNot Nothing AndAlso TypeOf ctrl.Tag Is DeviceButtonGUI Then
+
+                Dim lButtonGUI As DeviceButtonGUI = DirectCast(ctrl.Tag, DeviceButtonGUI)
+
+                If lButtonGUI.Index >= 1 And lButtonGUI.Index <= 32 Then
+
+                    Dim actualColor As Color = Color.Black
+                    If Leds(lButtonGUI.Index - 1) = 1 Then
+                        If LedsColor(lButtonGUI.Index - 1) = 1 Then
+                            actualColor = COLOR_LED_STATE_ON
+                            ctrl.Text = ""
+                        Else
+                            actualColor = COLOR_LED_STATE_OFF
+                            ctrl.Text = ""
+                        End If
+                    Else
+                        ' Enable 0 with status 1 is shown as blinking only when the device name
+                        ' contains RC-52 or RC-2C. Other models show it as no change.
+                        If LedsColor(lButtonGUI.Index - 1) = 1 And (currentConfig.deviceProps.Name.Contains("RC-52") Or currentConfig.deviceProps.Name.Contains("RC-2C")) Then ' RC-52 and RC-2C
+                            actualColor = COLOR_LED_STATE_BLINK
+                            ctrl.Text = "B" 'so the user can see which buttons blink
+                            ctrl.Font = New Font(ctrl.Font, FontStyle.Regular)
+                        Else
+                            actualColor = COLOR_LED_STATE_DONT_CHANGE
+                            ctrl.Text = ""
+                        End If
+                    End If
+
+                    ctrl.BackColor = actualColor
+                End If
+            End If
+        Next
+    End Sub
+
+End Class

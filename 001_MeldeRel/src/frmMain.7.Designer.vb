@@ -1,0 +1,57 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ShowDelayToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowButtonLightingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowResponseQueryingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnResetButtonLighting As System.Windows.Forms.Button
+    Friend WithEvents PrintToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rbnToggle4 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbnToggle2 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbnToggle3 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbnToggle1 As System.Windows.Forms.RadioButton
+    Friend WithEvents tblToggleButtons As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblToggleStates As System.Windows.Forms.Label
+    Friend WithEvents nudToggleStates As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmbDigitalInEvent As System.Windows.Forms.ComboBox
+    Friend WithEvents nudInactivityTimeoutSeconds As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tabsDevice As TabControl
+    Friend WithEvents tabDeviceFrontPanel As TabPage
+    Friend WithEvents tabDeviceSpecialMacros As TabPage
+    Friend WithEvents tblSpecialMacrosParameters As TableLayoutPanel
+    Friend WithEvents txtCustomMacroDescription As TextBox
+    Friend WithEvents lblSpecialMacroDescription As Label
+    Friend WithEvents treeSpecialMacros As TreeView
+    Friend WithEvents DebugToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReadFromButtonToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents nudDigitalInHLLevel As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel8 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel11 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents FactorySettingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AssignConfigurationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReadConfigurationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel13 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents pnlButtonProps As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents pnlInactivityTimeout As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel14 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents pnlDigitalIn As System.Windows.Forms.Panel
+    Friend WithEvents pnlCustomMacro As System.Windows.Forms.Panel
+    Friend WithEvents btnReadConfiguration As System.Windows.Forms.Button
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel6 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents nudInactivityTimeoutHours As System.Windows.Forms.NumericUpDown
+    Friend WithEvents nudInactivityTimeoutMinutes As System.Windows.Forms.NumericUpDown
+End Class
