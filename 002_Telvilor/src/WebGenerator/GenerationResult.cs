@@ -17,6 +17,19 @@ namespace Telvilor.WebGenerator
 		public const int COULD_NOT_CREATE_OUTPUT_DIRECTORY	= 8;
 		public const int TEMPLATE_PATH_NOT_FOUND			= 9;
 		public const int UNKNOWN_ERROR						= 10;
+
+		/// <summary>
+		/// The generator's failures by cause, each one of the codes above (never SUCCESS).
+		/// </summary>
+		public static class Error
+		{
+			public const int ReadTemplateFileFailed					= TEMPLATE_NOT_FOUND;
+			public const int CopyResourseFilesToOutputFolderFailed	= COULD_NOT_WRITE_FILE;
+			public const int ValidationFailed						= INPUT_INI_FILE_VALIDATION_FAILED;
+			public const int CorruptedIniFile						= CONFIGURATION_FILE_NOT_FOUND;
+			public const int CreateDestinationFolderFailed			= COULD_NOT_CREATE_OUTPUT_DIRECTORY;
+			public const int UnknownError							= UNKNOWN_ERROR;
+		}
 		
 		private int _errorCode;
 		private string _description;

@@ -1,0 +1,2 @@
+var ip = "%IP%";
+var port = "%PORT%";
