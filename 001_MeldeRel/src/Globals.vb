@@ -1592,9 +1592,9 @@ Public Module Globals
         Private _dimensions As Size
         Private _controlsArea As Rectangle
         Private _margin As Padding
-        Private _buttons As List(Of DeviceButtonGUI)
-        Private _labels As List(Of System.Windows.Forms.Label)
-        Private _visualObjects As List(Of GUIVisualObject)
+        Private _buttons As New List(Of DeviceButtonGUI)
+        Private _labels As New List(Of System.Windows.Forms.Label)
+        Private _visualObjects As New List(Of GUIVisualObject)
 
         Public Property Dimensions() As Size
             Get
@@ -3838,6 +3838,10 @@ Public Module Globals
         CUSTOM4
         CUSTOM5
         DIGITAL_IN
+        LCT_SWITCH
+        GET1
+        SET1
+        MONITOR_EVENT1
     End Enum
 
     Public Enum CommandTypes
@@ -3923,6 +3927,10 @@ Public Module Globals
         SL12
         SL12_E
         SL14RC
+        SV551_E_PLUS
+        RC6263_E_PLUS
+        SL1_E_PLUS
+        SL12_E_PLUS
 
     End Enum
 
@@ -3946,6 +3954,7 @@ Public Module Globals
         None = 0
         Blink_Led
         Stop_Macro
+        Exit_Macro = 3 ' flash led and exit macro (Blink_Led Or Stop_Macro)
     End Enum
     ''' <summary>
     ''' RC8 is 0 and is also the family given to unknown types.

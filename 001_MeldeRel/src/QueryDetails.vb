@@ -469,7 +469,7 @@ Public Class QueryDetails
                 res = res & """C"""
             Case StopFiled.BY_LENGTH
                 res = res & """L"""
-            Case StopFiled.BY_LINE
+            Case StopFiled.END_OF_RES
                 res = res & """E"""
         End Select
 
@@ -500,9 +500,9 @@ Public Class QueryDetails
         Else
 
             Select Case _queryFormat.EndianType
-                Case EndainType.BIG
+                Case EndainType.BIG_ENDIAN
                     res = res & """B"","
-                Case EndainType.LITTLE
+                Case EndainType.LITTLE_ENDIAN
                     res = res & """L"","
             End Select
         End If
@@ -511,9 +511,9 @@ Public Class QueryDetails
         Select Case _queryFormat.ResponseUnits
             Case ResponseUnits.HOUR
                 res = res & """H"""
-            Case ResponseUnits.MINUTE
+            Case ResponseUnits.MINUTES
                 res = res & """M"""
-            Case ResponseUnits.SECOND
+            Case ResponseUnits.SECONDS
                 res = res & """S"""
             Case ResponseUnits.NONE
                 res = res & """N"""

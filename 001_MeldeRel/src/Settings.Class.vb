@@ -38,6 +38,9 @@ Public Class Settings
     ''' </summary>
     Public expertMode As Integer = 0
     Public discoverTimeout As Integer = 2
+    ' Where Device > Discover sends its query: the broadcast address by default, 127.0.0.1 for a local unit.
+    Public discoverAddress As String = "255.255.255.255"
+    Public discoverPort As Integer = Globals.UDP_DEFAULT_PORT
     Public window As New WindowSettings()
     Public application As New ApplicationSettings()
     Public lastIP As String = "0.0.0.0"

@@ -330,6 +330,23 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
+    ''' First-generation write (RC-2 / RC-52): every button's header and macros go to the device
+    ''' as button records. The first failing button stops the write and is reported through
+    ''' WriteMacroScriptValidationFlag and WriteMacroScriptErrorMessage.
+    ''' </summary>
+    Private Sub SendCommands()
+        For i As Integer = 1 To currentConfig.deviceProps.ButtonsCount
+            StatusLabel.Text = "Writing button " & i & " ..."
+            StatusStripMain.Refresh()
+            If Not AssignMacrosToButton(i) Then
+                WriteMacroScriptValidationFlag = False
+                WriteMacroScriptErrorMessage = "Writing button " & i & " failed."
+                Return
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Builds one EXECUTE_WHENEVER block per key of SortedMonitorMacros. The MacroMutex flag keeps
     ''' a block from running again while it is already busy. Inside each block, each macro goes
     ''' under an IF that tests the key's _IN_n entry.

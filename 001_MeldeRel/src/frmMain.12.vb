@@ -304,6 +304,117 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
+    ''' Builds the trigger block of keypad button buttonIndex (1-based) under the MacroMutex guard,
+    ''' in the form the other script writers use. A press runs the current macro; a press/release
+    ''' button runs macro 0 on "Pressed" and macro 1 on "Released"; a toggle button runs the macro
+    ''' of its Toggle&lt;n&gt; state (declared in :PROGRAM, starting at 1) and then moves to the
+    ''' next state. Hold timing comes from the Set_Button_Hold line in :PROGRAM.
+    ''' </summary>
+    Public Function WriteMacroScript(ByVal buttonIndex As Integer) As StringBuilder
+        Dim script As New StringBuilder
+        Dim button As RCButton = RCDevice.GetInstance().GetButton(buttonIndex - 1)
+        Dim n As String = buttonIndex.ToString()
+        Dim owner As String = "button " & n
+        Dim events() As String = {"Pressed"}
+        If button.GetMode() = Globals.ButtonModes.MACRO_TOGGLE_PRESS_RELEASE Then events = New String() {"Pressed", "Released"}
+
+        For e As Integer = 0 To events.Length - 1
+            script.Append(vbCrLf & "EXECUTE_WHENEVER(Buttons(RC_Keypad," & n & ",""" & events(e) & """))")
+            script.Append(vbCrLf & TabConcat(1) & "IF(MacroMutex==0)")
+            script.Append(vbCrLf & TabConcat(2) & "MacroMutex=1")
+            If button.GetMode() = Globals.ButtonModes.MACRO_TOGGLE_STATES Then
+                ' The state moves on only after the state blocks, so one block runs per press.
+                For s As Integer = 1 To button.MacrosCount
+                    script.Append(vbCrLf & TabConcat(2) & "IF(Toggle" & n & "==" & s & ")")
+                    AppendMacroCommands(script, button.GetMacro(s - 1).GetCommands(), 3, True, owner)
+                    script.Append(vbCrLf & TabConcat(2) & "EndIF")
+                Next
+                script.Append(vbCrLf & TabConcat(2) & "Toggle" & n & "=Toggle" & n & "+1")
+                script.Append(vbCrLf & TabConcat(2) & "IF(Toggle" & n & "==" & (button.MacrosCount + 1) & ")")
+                script.Append(vbCrLf & TabConcat(3) & "Toggle" & n & "=1")
+                script.Append(vbCrLf & TabConcat(2) & "EndIF")
+            ElseIf events.Length = 2 Then
+                AppendMacroCommands(script, button.GetMacro(e).GetCommands(), 2, True, owner)
+            Else
+                AppendMacroCommands(script, button.GetCurrentMacro().GetCommands(), 2, True, owner)
+            End If
+            script.Append(vbCrLf & TabConcat(1) & "EndIF")
+            script.Append(vbCrLf & "ENDEXECUTE" & vbCrLf & vbCrLf)
+        Next
+        Return script
+    End Function
+
+    ''' <summary>
+    ''' The STARTUP macro's commands, placed in :PROGRAM so they run once when the script starts:
+    ''' no trigger and no mutex, delays as nested EXECUTE_IN blocks.
+    ''' </summary>
+    Public Function WriteStartupMacroScript(ByVal commands As List(Of Command)) As StringBuilder
+        Dim script As New StringBuilder
+        AppendMacroCommands(script, commands, 0, False, "the startup macro")
+        Return script
+    End Function
+
+    ''' <summary>
+    ''' Appends one macro's command lines at the given scope, with the line forms of the other
+    ''' script writers (Send_Command of the KDR alias for IR and serial ports, Relay_Open/Close,
+    ''' Change_Channel, Buttons_Ignore, LOCK-FP, Set_Button_Color, Volume, and a Turn_Button_Light
+    ''' line per LED the command sets). A delayed command opens an EXECUTE_IN block that holds the
+    ''' later commands; releaseMutex puts MacroMutex=0 in the innermost one, so the macro stays
+    ''' locked until its last command ran. The blocks are closed again before returning. A command
+    ''' that fails ValidateCommand drops it and the later ones and clears
+    ''' WriteMacroScriptValidationFlag.
+    ''' </summary>
+    Private Sub AppendMacroCommands(ByVal script As StringBuilder, ByVal cmds As List(Of Command), ByVal scope As Integer, ByVal releaseMutex As Boolean, ByVal owner As String)
+        Dim opened As Integer = 0
+        For i As Integer = 0 To cmds.Count - 1
+            Dim cmd As Command = cmds(i)
+            If Not ValidateCommand(i, cmd) Then
+                WriteMacroScriptValidationFlag = False
+                WriteMacroScriptErrorMessage = "Invalid command (" & (i + 1) & ") in " & owner & "."
+                Exit For
+            End If
+            Dim line As String = vbCrLf & TabConcat(scope + opened)
+            Dim port As String = cmd.Port.ToString()
+            Dim bytes As String = If(cmd.Bytes Is Nothing, "", String.Join(",", cmd.Bytes))
+            If port = "POWER_AMP" Then
+                script.Append(line & "Send_Command(" & port & ",""Volume " & cmd.PowerAmpCmd.GetValue(2) & """)")
+            ElseIf port = "BUTTON_COLOR" Then
+                Dim c As Param = cmd.ButtonColorCmd
+                script.Append(line & "Set_Button_Color(RC_Keypad," & c.GetValue(0) & "," & c.GetValue(2) & "," & c.GetValue(3) & "," & c.GetValue(4) & ",0,""" & c.GetValue(1) & """)")
+            ElseIf port.Contains("IR") Or port.Contains("RS") Then
+                script.Append(line & "Send_Command(" & port & ",""" & cmd.CommandAlias & """)")
+            ElseIf port.Contains("RELAY") Then
+                script.Append(line & If(bytes = "1", "Relay_Open(", "Relay_Close(") & port & ")")
+            ElseIf port.Contains("SWITCHER") Then
+                script.Append(line & "Change_Channel(" & port & "," & bytes & ")")
+            ElseIf port.Contains("KEYPAD_LCD") Then
+                script.Append(line & "Send_Command(" & port & ",""" & cmd.DriverCommand & """)")
+            ElseIf port.Contains("IGNORE_BUTTON") Then
+                script.Append(line & "Buttons_Ignore(RC_Keypad," & cmd.ButtonIgnore.GetValue(0) & If(cmd.ButtonIgnore.GetValue(1) = "Ignore", ",""On"")", ",""Off"")"))
+            ElseIf port.Contains("LOCK_PANEL") Then
+                ' Stand-alone configurations lock front panel 1, all others front panel 2.
+                Dim panel As String = If(currentConfig.deviceConfigurationSetup._isStandAloneConfiguration, "1", "2")
+                script.Append(line & "protocol_cmd(1,""LOCK-FP " & panel & If(cmd.PanelLock.GetValue(0) = "Lock", ",ON"");", ",OFF"");"))
+            End If
+            ' Bit k of the enable flags writes LED k+1, the same bit of the status flags gives On or Off.
+            For led As Integer = 0 To 7
+                If (cmd.LedsEnableFlag >> led) Mod 2 = 1 Then
+                    script.Append(line & "Turn_Button_Light(RC_Keypad," & (led + 1) & If((cmd.LedsStatusFlag >> led) Mod 2 = 1, ",""On"")", ",""Off"")"))
+                End If
+            Next
+            If cmd.Delay > 0 Then
+                script.Append(line & "EXECUTE_IN(" & cmd.Delay.ToString() & ")")
+                opened += 1
+            End If
+        Next
+        If releaseMutex Then script.Append(vbCrLf & TabConcat(scope + opened) & "MacroMutex=0")
+        While opened > 0
+            opened -= 1
+            script.Append(vbCrLf & TabConcat(scope + opened) & "ENDEXECUTE")
+        End While
+    End Sub
+
+    ''' <summary>
     ''' Builds one MACRO_START block per schedule macro that has commands. Each block is guarded by
     ''' MacroMutex and holds the same command forms as the IR macros.
     ''' </summary>

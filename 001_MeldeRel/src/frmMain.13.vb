@@ -263,6 +263,22 @@ Partial Public Class frmMain
             Return success
     End Function
 
+    ''' <summary>
+    ''' First-generation write (RC-52): the special macros 0 and 1 (2 more on RC84) go to the device
+    ''' as ConfigurationTransferDlg writes them. The first failure stops and is reported through
+    ''' WriteMacroScriptValidationFlag and WriteMacroScriptErrorMessage.
+    ''' </summary>
+    Private Sub SendSpecialMacros()
+        Dim lastMacro As Integer = If(currentConfig.deviceProps.Family = DeviceFamilies.RC84, 2, 1)
+        For i As Integer = 0 To lastMacro
+            If Not AssignSpecialMacro(i) Then
+                WriteMacroScriptValidationFlag = False
+                WriteMacroScriptErrorMessage = "Writing special macro " & (i + 1) & " failed."
+                Return
+            End If
+        Next
+    End Sub
+
     Public Sub VisualIndexToLogicalIndex(ByVal visualButtonIndex As Integer, ByVal visualMacroIndex As Integer, ByVal visualCommandIndex As Integer, ByRef logicalButtonIndex As Integer, ByRef logicalCommandIndex As Integer)
         ' visual index is what user sees in the grid
         ' logicl index is coomunications protocol index
@@ -402,7 +418,7 @@ Partial Public Class frmMain
         'extract to temp
         Try
             Application.DoEvents()
-            If (DownloadFile("http:\\" & currentDeviceDetail.ip & "/projectFile.kpr") = False) Then
+            If (DownloadFile("http://" & currentDeviceDetail.ip & "/projectFile.kpr") = False) Then
                 MsgBox("Failed on reading configuration file from device.")
                 Exit Sub
             End If
@@ -643,6 +659,70 @@ Partial Public Class frmMain
         RefreshButtonLabel()
 
 
+    End Sub
+
+    ''' <summary>
+    ''' The reverse of ActivateDeviceButton: no button is selected (index 0), the panes are
+    ''' disabled and hidden as Load leaves them, and the command list and label are emptied.
+    ''' </summary>
+    Private Sub DeactivateDeviceButton()
+        RCDevice.GetInstance().SetCurrentButton(0)
+        RefreshButtons()
+        pnlMacroPane.Enabled = False
+        pnlButtonProps.Enabled = False
+        pnlButtonProps.Visible = False
+        lstCommands.Items.Clear()
+        RefreshButtonLabel()
+    End Sub
+
+    ''' <summary>
+    ''' A special or monitor macro was selected in its tree: the device buttons are released and
+    ''' the macro pane edits that macro (GetActiveMacro) from its first command.
+    ''' </summary>
+    Private Sub ActivateDeviceSpecialMacro()
+        RCDevice.GetInstance().SetCurrentButton(0)
+        RefreshButtons()
+        pnlButtonProps.Visible = False
+        pnlMacroPane.Enabled = True
+        RefreshCommandsList()
+        If lstCommands.Items.Count > 0 Then lstCommands.SelectedIndex = 0
+    End Sub
+
+    ''' <summary>
+    ''' Shows the current button's label for editing. Setting the text raises
+    ''' txtButtonLabel_TextChanged, which stores the same label again.
+    ''' </summary>
+    Private Sub RefreshButtonLabel()
+        Dim button As RCButton = RCDevice.GetInstance().GetCurrentButton()
+        If button Is Nothing Then
+            txtButtonLabel.Text = ""
+            lblButtonName.Text = ""
+        Else
+            txtButtonLabel.Text = button.GetLabel()
+            lblButtonName.Text = "Button " & RCDevice.GetInstance().GetCurrentButtonIndex()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' buttonIndex is the 1-based visual index; 0 (no button selected) changes nothing.
+    ''' </summary>
+    Private Sub SetButtonLabel(ByVal buttonIndex As Integer, ByVal label As String)
+        Dim button As RCButton = RCDevice.GetInstance().GetButton(buttonIndex - 1)
+        If button IsNot Nothing Then button.SetLabel(label)
+    End Sub
+
+    Private Sub SetButtonMode(ByVal buttonIndex As Integer, ByVal mode As Globals.ButtonModes)
+        Dim button As RCButton = RCDevice.GetInstance().GetButton(buttonIndex - 1)
+        If button IsNot Nothing Then button.SetMode(mode)
+    End Sub
+
+    ''' <summary>
+    ''' Sets the current button's mode. UNDEFINED comes from the mode list while RefreshButtonMode
+    ''' clears it, and must not overwrite the mode stored in the button.
+    ''' </summary>
+    Private Sub SetButtonMode(ByVal mode As Globals.ButtonModes)
+        If mode = Globals.ButtonModes.UNDEFINED Then Return
+        SetButtonMode(RCDevice.GetInstance().GetCurrentButtonIndex(), mode)
     End Sub
 
 End Class

@@ -392,6 +392,221 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
+    ''' Asks the network for units: the "#" query and the NAME? and MODEL? queries go to
+    ''' Settings.discoverAddress (the broadcast address by default). Every reply that arrives within
+    ''' Settings.discoverTimeout seconds is filed under the address and port it came from.
+    ''' </summary>
+    Public Function DiscoverDevices() As List(Of DeviceDetail)
+        Dim found As New Dictionary(Of String, DeviceDetail)
+        Dim s As Settings = Settings.GetInstance()
+        Using udp As New Net.Sockets.UdpClient()
+            udp.EnableBroadcast = True
+            Dim target As New Net.IPEndPoint(Net.IPAddress.Parse(s.discoverAddress), s.discoverPort)
+            For Each query As String In New String() {"#", "#NAME?", "#MODEL?"}
+                Dim data As Byte() = System.Text.Encoding.ASCII.GetBytes(query & vbCr)
+                udp.Send(data, data.Length, target)
+            Next
+            Dim deadline As Date = Now.AddSeconds(s.discoverTimeout)
+            While Now < deadline
+                udp.Client.ReceiveTimeout = Math.Max(1, CInt((deadline - Now).TotalMilliseconds))
+                Dim unit As Net.IPEndPoint = Nothing
+                Dim reply As String
+                Try
+                    reply = System.Text.Encoding.ASCII.GetString(udp.Receive(unit)).Trim()
+                Catch ex As Net.Sockets.SocketException
+                    Exit While
+                End Try
+                ' The replies read "~01@ OK", "~01@NAME <name>" and "~01@MODEL <model>".
+                Dim at As Integer = reply.IndexOf("@"c)
+                If Not reply.StartsWith("~") Or at < 0 Then Continue While
+                Dim words As String() = reply.Substring(at + 1).Split(New Char() {" "c}, 2)
+                If words.Length < 2 Then Continue While
+                If Not found.ContainsKey(unit.ToString()) Then
+                    Dim d As New DeviceDetail
+                    d.ip = unit.Address.ToString()
+                    d.port = unit.Port.ToString()
+                    found.Add(unit.ToString(), d)
+                End If
+                Select Case words(0).ToUpper()
+                    Case ""
+                        found(unit.ToString()).knetID = Integer.Parse(reply.Substring(1, at - 1))
+                    Case "NAME"
+                        found(unit.ToString()).name = words(1)
+                    Case "MODEL"
+                        found(unit.ToString()).model = words(1)
+                End Select
+            End While
+        End Using
+        Return found.Values.ToList()
+    End Function
+
+    ''' <summary>
+    ''' Device > Discover: lists the units that answered and connects to the one chosen over UDP,
+    ''' leaving the menus as Device > Connect does.
+    ''' </summary>
+    Private Sub DiscoverToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DiscoverToolStripMenuItem.Click
+        StatusLabel.Text = "Discovering devices ..."
+        SelectDeviceDlg.devices.Clear()
+        SelectDeviceDlg.devices.AddRange(DiscoverDevices())
+        StatusLabel.Text = "Ready"
+        If SelectDeviceDlg.ShowDialog() <> Windows.Forms.DialogResult.OK OrElse SelectDeviceDlg.selectedDevice Is Nothing Then Exit Sub
+
+        Dim d As DeviceDetail = SelectDeviceDlg.selectedDevice
+        If Not ConnectDevice(CommunicationMethods.Ethernet_UDP, d.ip, CInt(d.port), 0) Then
+            If NotSupportedOption Then MsgBox("Failed to connect to device.")
+            currentConn.ProtocolType = CommunicationMethods.No_Communication
+            Exit Sub
+        End If
+
+        Dim model As String = currentDeviceDetail.model
+        DeviceFormatToolStripMenuItem.Enabled = model.Contains("SV") Or model.Contains("SL") Or currentConfig.deviceProps.Type = DeviceTypes.RC6263 Or currentConfig.deviceProps.Type = DeviceTypes.RC6263E
+        If IsStandAloneConfiguration Then
+            ConnectToolStripMenuItem1.Enabled = False
+            DisconnectToolStripMenuItem1.Enabled = True
+            AssignConfigurationToolStripMenuItem.Enabled = True
+            btnWriteConfig.Enabled = True
+            MasterDeviceToolStripMenuItem.Enabled = model.Contains("RC-6")
+        Else
+            currentConn.ProtocolType = CommunicationMethods.No_Communication
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Reads the connected unit's own details the way GetSlaveDetails reads the slave's, without the
+    ''' "#2@" prefix and with the network values. Each value is the second word of its reply, cut at
+    ''' "~" and without the line end. "#" goes first, so a unit that does not answer, or answers
+    ''' without "~nn@", costs one exchange and gives Nothing.
+    ''' </summary>
+    Public Function GetDeviceDetails() As DeviceDetail
+        Dim result As New DeviceDetail()
+        Try
+            result.knetID = QueryDevice("#").Split("~")(1).Split("@")(0)
+            result.gateway = QueryDeviceValue("#NTGT?")
+            CheckIPvalidation(result.gateway)
+            result.netMask = QueryDeviceValue("#NTMSK?")
+            CheckIPvalidation(result.netMask)
+            result.name = QueryDeviceValue("#NAME?")
+            result.dhcpEnabeld = (QueryDeviceValue("#NTDH?") <> "0")
+            result.ip = QueryDeviceValue("#NTIP?")
+            CheckIPvalidation(result.ip)
+            result.mac = QueryDeviceValue("#NTMC?")
+            result.port = QueryDeviceValue("#ETHP?")
+            ' As in GetSlaveDetails: the firmware line is the second one over UDP, the first over
+            ' serial or USB.
+            Dim lines As String() = QueryDevice("#VERSION?").Split(vbLf)
+            Dim line As Integer = If(CommSocket.GetInstance().connection._CommunicationMethod = CommunicationMethods.Ethernet_UDP, 1, 0)
+            result.firmwareVersion = lines(line).Split(" ")(1).Trim()
+            result.model = QueryDeviceValue("#MODEL?")
+            result.serialNum = QueryDeviceValue("#SN?")
+        Catch
+            Return Nothing
+        End Try
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' One exchange with the port opened and closed around it, as GetRCDeviceDetails does. No
+    ''' answer gives "".
+    ''' </summary>
+    Private Function QueryDevice(ByVal command As String) As String
+        Dim reply As Byte() = Nothing
+        CommSocket.GetInstance.InitCOM(CommSocket.GetInstance().connection._ComPort)
+        CommSocket.GetInstance().CommunicateWithConnectedDevice(System.Text.Encoding.ASCII.GetBytes(command & vbCr), reply)
+        CommSocket.GetInstance().CloseCOM()
+        Return System.Text.Encoding.ASCII.GetString(reply)
+    End Function
+
+    Private Function QueryDeviceValue(ByVal command As String) As String
+        Return QueryDevice(command).Split(" ")(1).Split("~")(0).Trim()
+    End Function
+
+    ''' <summary>
+    ''' Connects to the unit of a stored connection (the last one, at start-up).
+    ''' </summary>
+    Public Function ConnectDevice(ByVal connection As ConnectionDetails) As Boolean
+        Return ConnectDevice(connection._CommunicationMethod, connection._IPAddress, connection._EthPort, connection._ComPort)
+    End Function
+
+    ''' <summary>
+    ''' Opens the link and reads the unit's details. When it answers as a supported model it becomes
+    ''' the connected device: the configuration takes its type if it was set up for another model,
+    ''' the firmware version decides stand-alone configuration and web pages, the connection is
+    ''' remembered for the next start, and the labels and Device menu show it connected (the reverse
+    ''' of DisconnectDevice). A method other than UDP, COM or USB sets NotSupportedOption and leaves
+    ''' the message to the caller; any other failure shows one, except while Load reconnects.
+    ''' </summary>
+    Public Function ConnectDevice(ByVal method As CommunicationMethods, ByVal ip As String, ByVal ethPort As Integer, ByVal comPort As Integer) As Boolean
+        NotSupportedOption = (method <> CommunicationMethods.Ethernet_UDP And method <> CommunicationMethods.Serial_COM And method <> CommunicationMethods.Serial_USB)
+        If NotSupportedOption Then Return False
+
+        CommSocket.GetInstance().CloseCOM()
+        CommSocket.GetInstance().connection = New ConnectionDetails(method, ip, ethPort, comPort)
+
+        Dim detail As DeviceDetail = GetDeviceDetails()
+        Dim props As DeviceProperties = Nothing
+        If detail IsNot Nothing Then props = GetDeviceType(detail)
+        If props Is Nothing Then
+            CommSocket.GetInstance().connection = New ConnectionDetails()
+            If Not IsDeviceConnectInLoadfunction Then
+                MsgBox(If(detail Is Nothing, "Device is not responding.", "Device model " & detail.model & " is not supported."), MsgBoxStyle.Critical)
+            End If
+            Return False
+        End If
+
+        If props.Type <> currentConfig.deviceProps.Type And Not currentConfig.deviceProps.Name.Contains(detail.model) Then
+            SetDeviceType(props)
+        End If
+
+        ' The passwords are read the RC way, which looks at the configured type set above.
+        Dim rcDetail As DeviceDetail = GetRCDeviceDetails()
+        If rcDetail IsNot Nothing AndAlso rcDetail.adminPass IsNot Nothing Then
+            detail.userPass = If(rcDetail.userPass, "").Trim()
+            detail.adminPass = rcDetail.adminPass.Trim()
+            AdminPass = detail.adminPass
+        End If
+        If detail.model.Contains("SV") Or detail.model.Contains("SL") Then
+            Dim slave As DeviceDetail = GetSlaveDetails()
+            If slave IsNot Nothing AndAlso Not slave.model.Contains("ERR") Then detail.slaveDesc = slave.model.Trim()
+        End If
+
+        Dim firmware As Version = Nothing
+        Version.TryParse(detail.firmwareVersion, firmware)
+        IsStandAloneConfiguration = firmware IsNot Nothing AndAlso firmware >= MinFwVerForStandAloneConfiguration
+        WebPagesFeatureAndAnalogAudioFeatureSupported = firmware IsNot Nothing AndAlso firmware >= MinFwVerForWebPagesFeatureAndAnalogAudioFeature
+
+        currentConn.ProtocolType = method
+        currentConn.IP = ip
+        currentConn.Port = ethPort
+        currentConn.SerialPort = comPort
+        SetDeviceDetail(detail)
+        Settings.GetInstance().SetLastConnection(New ConnectionDetails(method, ip, ethPort, comPort))
+
+        lblDeviceConnection.Text = If(method = CommunicationMethods.Ethernet_UDP, ip & ":" & ethPort, "COM" & comPort)
+        lblDeviceConnection.Enabled = True
+        lblDeviceConnection.BackColor = Color.LightGreen
+        lblDeviceDescription.Text = detail.name
+        lblDeviceDescription.Enabled = True
+        lblDeviceDescription.BackColor = Color.LightGreen
+        btnApplyConfiguration.Enabled = True
+        btnReadConfiguration.Enabled = True
+        btnAssign.Enabled = True
+        btnRead.Enabled = True
+        btnChangeDeviceType.Enabled = False
+        lblMasterDevice.BackColor = Color.LightGreen
+
+        lblConnection.Text = "(Connected)"
+        lblConnection.ForeColor = Color.Green
+
+        SetDeviceDetailsToolStripMenuItem.Enabled = True
+        AssignConfigurationToolStripMenuItem.Enabled = True
+        ReadConfigurationToolStripMenuItem.Enabled = True
+        LockPanelToolStripMenuItem.Enabled = True
+        UnlockPanelToolStripMenuItem.Enabled = True
+
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Waits for the unit to answer after its settings change, then connects again using the IP
     ''' address it now reports. Each wait loop repeats with no retry limit, so this returns only
     ''' after the unit replies.

@@ -173,6 +173,20 @@ Partial Public Class frmMain
 
     End Sub
 
+    ''' <summary>
+    ''' Each colour item carries its colour as BackColor. It becomes the border of the lighting
+    ''' button stored in the menu's Tag, and GetButtonColor2 stores it in the edited command.
+    ''' </summary>
+    Private Sub ToolStripMenuBtnColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
+        Handles ToolStripMenuBtnColorRed.Click, ToolStripMenuBtnColorYellow.Click, ToolStripMenuBtnColorGreen.Click, _
+                ToolStripMenuBtnColorCyan.Click, ToolStripMenuBtnColorBlue.Click, ToolStripMenuBtnColorMagenta.Click
+
+        Dim button As Windows.Forms.Button = CType(ContextMenuButtonColor.Tag, Windows.Forms.Button)
+        button.FlatAppearance.BorderColor = CType(sender, ToolStripMenuItem).BackColor
+        UpdateCommandWithParametersQuiet(editCommand)
+
+    End Sub
+
 
     Private Sub HandleButtonLightingClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
@@ -678,6 +692,21 @@ Partial Public Class frmMain
 
         RefreshCommandDisplay()
         lstCommands.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' The buttons that act on the selected command are enabled only with a selection; up and down
+    ''' also need a command above or below it.
+    ''' </summary>
+    Private Sub RefreshCommandButtons()
+        Dim index As Integer = lstCommands.SelectedIndex
+        Dim selected As Boolean = index <> -1
+        btnModify.Enabled = selected
+        btnDuplicate.Enabled = selected
+        btnDelete.Enabled = selected
+        Button12.Enabled = selected
+        btnCommandUp.Enabled = selected AndAlso index > 0
+        btnCommandDown.Enabled = selected AndAlso index < lstCommands.Items.Count - 1
     End Sub
 
 #End Region

@@ -509,9 +509,9 @@ Partial Public Class frmMain
         If Not config.specialMacros Is Nothing Then
             For Each macro As RCMacro In config.specialMacros
                 Select Case macro.Type
-                    Case MacroTypes.BUTTON_OFF
+                    Case MacroTypes.ALL_OFF
                         addButtonOff = True
-                    Case MacroTypes.BUTTON_ON
+                    Case MacroTypes.ALL_ON
                         addButtonOn = True
                     Case MacroTypes.STARTUP
                         addStartup = True
@@ -568,8 +568,8 @@ Partial Public Class frmMain
                     config.specialMacros.Add(New RCMacro(MacroTypes.INACTIVITY))
                 End If
                 If Not addButtonOn Then
-                    ' ALL_ON is skipped when a BUTTON_ON macro exists, and ALL_OFF when a
-                    ' BUTTON_OFF macro exists.
+                    ' ALL_ON is skipped when the list already has an ALL_ON macro, and
+                    ' ALL_OFF when it has an ALL_OFF macro.
                     config.specialMacros.Add(New RCMacro(MacroTypes.ALL_ON))
                 End If
                 If Not addButtonOff Then

@@ -133,7 +133,7 @@ Partial Public Class frmMain
         ' The loop stops at Length - 2, so the last entry of buttons is not reset here.
         For i = 0 To (config.buttons.Length - 2)
 
-            config.buttons(i).mode = ButtonMode.Normal
+            config.buttons(i).mode = ButtonModes.MACRO_ON_RELEASE
             config.buttons(i).name = ""
             ' A new list is assigned rather than the old one cleared, so any other holder of the
             ' old list still sees its commands.

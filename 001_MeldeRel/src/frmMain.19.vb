@@ -299,6 +299,10 @@ Partial Public Class frmMain
         btn.AutoSizeMode = Windows.Forms.AutoSizeMode.GrowAndShrink
 
     End Sub
+    'a click on a keypad button selects it for editing
+    Private Sub HandleButtonClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActivateDeviceButton(GetButtonIndexByControl(CType(sender, Control)))
+    End Sub
     'These guys gives the 3D effect on Button.paint event
     Public Sub HandleButtonPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
 
@@ -436,6 +440,20 @@ Partial Public Class frmMain
 
         Return panel1
     End Function
+
+    'the label's Tag holds the index of the button it stands for
+    Private Sub HandleLabelClick(ByVal sender As Object, ByVal e As EventArgs)
+        ActivateDeviceButton(CInt(CType(sender, Label).Tag))
+    End Sub
+
+    'hover colour, lighter than the 144,144,144 the label is made with
+    Private Sub HandleLabelEnter(ByVal sender As Object, ByVal e As EventArgs)
+        CType(sender, Label).BackColor = Color.FromArgb(176, 176, 176)
+    End Sub
+
+    Private Sub HandleLabelLeave(ByVal sender As Object, ByVal e As EventArgs)
+        CType(sender, Label).BackColor = Color.FromArgb(144, 144, 144)
+    End Sub
 
     Private Function GenerateFixedSmallLabel(ByVal text As String) As Label
         Dim ret As New Label

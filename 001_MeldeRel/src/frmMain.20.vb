@@ -528,6 +528,30 @@ Partial Public Class frmMain
         End If
     End Sub
     ''' <summary>
+    ''' Clicking either model label changes the model as New Project does: the configuration setup
+    ''' choice, then NewChangeDeviceType applies it.
+    ''' </summary>
+    Private Sub lblMasterDevice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblMasterDevice.Click, lblDeviceType.Click
+        My.Forms.ConfigurationSetup.ShowDialog()
+        NewChangeDeviceType()
+    End Sub
+
+    ''' <summary>
+    ''' "Set As Slave": the connected stand-alone keypad is put in as the slave of a master/slave
+    ''' setup, whose master is chosen in the same dialog.
+    ''' </summary>
+    Private Sub MasterDeviceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MasterDeviceToolStripMenuItem.Click
+        Dim setup As ConfigurationSetupStructure = RCDevice.GetInstance.CurrentConfigurationSetup
+        setup._slaveDevice = currentDeviceDetail.model.Trim()
+        setup._isMasterSlaveConfiguration = True
+        setup._isStandAloneConfiguration = False
+        ' ConfigurationSetup falls back to its defaults, slave included, when no master is set.
+        If String.IsNullOrEmpty(setup._masteDevice) Then setup._masteDevice = "SV-551"
+        RCDevice.GetInstance.CurrentConfigurationSetup = setup
+        lblMasterDevice_Click(sender, e)
+    End Sub
+
+    ''' <summary>
     ''' This follows the same flow as btnChangeDeviceType_Click, but without showing the dialog. The
     ''' type comes from GetDeviceType and is stored in currentConfig before the check.
     ''' </summary>

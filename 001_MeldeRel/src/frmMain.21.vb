@@ -314,6 +314,32 @@ Partial Public Class frmMain
 
    End Sub
 
+   Private Sub ToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
+     Handles ToolStripMenuItem2.Click
+
+      ' The dialog edits the settings in place; GenerateTelvilorConfFileForGlobalLogic writes them
+      ' into TelvilorConf.ini on the next write.
+      If RCDevice.GetInstance().DeviceWebSettings Is Nothing Then
+         WebSeetingsInit()
+      End If
+      WebSettingsDlg.ShowDialog()
+
+   End Sub
+
+   Private Sub VolumeControlPropertiesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
+     Handles VolumeControlPropertiesToolStripMenuItem.Click
+
+      ' Stored as volumeControlType in the configuration file. The SV-551 volume control is a
+      ' D-type or a volt-controlled one (see CreateConfigScript); Cancel returns "" and keeps it.
+      Dim current As String = RCDevice.GetInstance().VolumeControlType
+      If String.IsNullOrEmpty(current) Then current = "D-type"
+      Dim answer As String = InputBox("Volume control type (D-type or Volt-controlled):", "Volume Control Properties", current)
+      If answer <> "" Then
+         RCDevice.GetInstance().VolumeControlType = answer
+      End If
+
+   End Sub
+
    Private Sub hsbDevice_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles hsbDevice.Scroll
 
       ' Scrolling moves the panel left by the scroll value; a value of 120 puts it at x = -120.
@@ -338,6 +364,12 @@ Partial Public Class frmMain
    Private Sub ShowResponseQueryingToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
      Handles ShowResponseQueryingToolStripMenuItem.Click
       ToggleShowResponseQuerying(ShowResponseQueryingToolStripMenuItem.Checked)
+   End Sub
+
+   Private Sub chbxChangeTime_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+     Handles chbxChangeTime.CheckedChanged
+      ' SetTime sends the clock only while this is set; ExitApplication saves it.
+      Globals.SetDateAndTime = chbxChangeTime.Checked
    End Sub
 
    Private Sub btnResetButtonLighting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -608,6 +640,19 @@ Partial Public Class frmMain
 
    End Sub
 
+   ' The Hours, Minutes and Seconds captions focus the field each one labels.
+   Private Sub Label14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label14.Click
+      nudInactivityTimeoutHours.Focus()
+   End Sub
+
+   Private Sub Label15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label15.Click
+      nudInactivityTimeoutMinutes.Focus()
+   End Sub
+
+   Private Sub Label20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label20.Click
+      nudInactivityTimeoutSeconds.Focus()
+   End Sub
+
    Private Sub cmbDigitalInEvent_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
      Handles cmbDigitalInEvent.SelectedIndexChanged
 
@@ -768,6 +813,15 @@ Partial Public Class frmMain
       If node Is Nothing Then
          treeSpecialMacros_AfterSelect(Nothing, Nothing)
       End If
+   End Sub
+
+   Private Sub SchedulingToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
+     Handles SchedulingToolStripMenuItem.Click, btnScheduling.Click
+
+      ' Closing the dialog stores its tasks in RCDevice.ScheduleTaskList, which the next write
+      ' turns into scheduler.ini.
+      Scheduling.ShowDialog()
+
    End Sub
 
    Private Sub ReadFromButtonToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) _

@@ -400,8 +400,9 @@ Partial Public Class frmMain
                 ' The scheduler file is saved locally before sending, so the copy on disk exists
                 ' even when the upload fails.
                 File.WriteAllText(mainDirectory + "\GL\" + "scheduler.ini", sb2.ToString)
-                ' A failed upload returns before the main script is built further or sent.
-                If Not SendingFileToDevice(tmpFileArr, sb2, "Writing scheduler file ...") Then
+                ' A failed upload returns before the main script is built further or sent. While
+                ' script files are only being saved, the local copy is all that is wanted.
+                If Not IsScriptSavingFlag AndAlso Not SendingFileToDevice(tmpFileArr, sb2, "Writing scheduler file ...") Then
                     ProgressBar1.Increment(15)
                     WriteMacroScriptErrorMessage = "Connection error - 001 (Process : sending scheduler file )" + vbCr + "Device is not answering, please check your device connection."
                     WriteMacroScriptValidationFlag = False

@@ -572,6 +572,53 @@ Partial Public Class frmMain
         Return True
     End Function
 
+    ''' <summary>
+    ''' The in-memory sibling of SendingFilesToDevice: the ASCII text of content is uploaded under
+    ''' each of fileNames with "#LOAD name,length", over UDP or the serial port. A reply with
+    ''' "ERR 011" (no memory) or without READY stops with False; on serial a "004" reply logs in as
+    ''' admin and the command is sent once more.
+    ''' </summary>
+    Public Function SendingFileToDevice(ByVal fileNames() As String, ByVal content As StringBuilder, ByVal description As String) As Boolean
+        For Each fileName As String In fileNames
+            Dim ms As New MemoryStream(System.Text.Encoding.ASCII.GetBytes(content.ToString()))
+            StatusLabel.Text = description & "  " & fileName
+            Dim commandBuffer() As Byte = System.Text.Encoding.ASCII.GetBytes("#LOAD " & fileName & "," & ms.Length.ToString & vbCr)
+            Dim reply() As Byte = {}
+            Application.DoEvents()
+
+            Dim udp As Boolean = CommSocket.GetInstance.connection._CommunicationMethod = CommunicationMethods.Ethernet_UDP
+            If udp Then
+                CommSocket.GetInstance.CommunicateWithDeviceUDP(currentConn.IP, currentConn.Port, commandBuffer, reply)
+            ElseIf CommSocket.GetInstance.connection._CommunicationMethod = CommunicationMethods.Serial_COM _
+            Or currentConn.ProtocolType = CommunicationMethods.Serial_USB Then
+                CommSocket.CommunicateWithDeviceCOM(currentConn.SerialPort, commandBuffer, reply)
+                If System.Text.Encoding.ASCII.GetString(reply).Contains("004") Then
+                    Secure.Login(Globals.AdminPass)
+                    CommSocket.CommunicateWithDeviceCOM(currentConn.SerialPort, commandBuffer, reply)
+                End If
+            Else
+                ' As in SendingFilesToDevice, without a UDP or serial link nothing is sent.
+                Continue For
+            End If
+
+            Dim replyText As String = System.Text.Encoding.ASCII.GetString(reply)
+            If replyText.Contains("ERR 011") Then
+                MsgBox("There is not enougth memory space for your configuration,please clean device configuration and try again.")
+                StringResult = replyText
+                Return False
+            End If
+            If Not replyText.Contains("READY") Then Return False
+
+            If udp Then
+                CommSocket.GetInstance().CommunicateWithDeviceUDPForSendingFiles(currentConn.IP, currentConn.Port, ms, reply)
+            Else
+                Thread.Sleep(500)
+                If Not SendingFileThrowSerialPort(ms, StringResult, fileName) Then Return False
+            End If
+        Next
+        Return True
+    End Function
+
     Private Function ReplaceProblematicChars(ByVal desc As String) As String
         If desc = Nothing Then
             desc = ""

@@ -287,6 +287,43 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
+    ''' First step of a write, before the script is built: CreateKdrFile runs for every IR and
+    ''' serial port the device has and the configuration maps, which gives the commands the aliases
+    ''' the script's Send_Command lines use, adds the port's alerts to RegisterAlerts and its
+    ''' section to TelvilorConfForGL. Each port with commands is sent as "&lt;port&gt;.kdr" (#LDRV),
+    ''' then the port definitions file naming them (#LDPD). False when the device refuses a file.
+    ''' </summary>
+    Private Function CreatePortDefInIFile() As Boolean
+        Dim portDefinitions As New System.Text.StringBuilder
+        For Each portName As String In GetPortNamesSorted()
+            Dim index As Integer = currentConfig.GetPortMapIndex(portName)
+            If index = -1 Then Continue For
+            Dim portMap As PortMap = currentConfig.portMappings(index)
+            If Not (IsDevicePortValid(currentConfig.deviceProps, portMap) And (portMap.IsIRPort() Or portMap.IsRS232Port() Or portMap.IsRS485Port())) Then Continue For
+
+            ' The section is named "type:device:number" like the port's line in the script's
+            ' :DRIVERS part, e.g. IR_2=IR:1:2 and RS232_1=Serial:1:1 (RS485 is Serial:1:4).
+            Dim parts() As String = portName.Split("_"c)
+            Dim header As String = "[" & If(portMap.IsIRPort(), "IR", "Serial") & ":1:" & If(parts.Length > 1, parts(1), "4") & "]"
+            Dim fileName As String = portName & ".kdr"
+            Dim kdr As System.Text.StringBuilder = CreateKdrFile(fileName, portName, portMap, portName, header)
+            If kdr.ToString() = "No Commands" Then Continue For
+
+            If Not SendConfigFile(kdr, FileTypes.KDR, fileName) Then
+                WriteMacroScriptErrorMessage = "Connection error - 001 (Process : sending driver file " & fileName & ")" & vbCr & "Device is not answering, please check your device connection."
+                Return False
+            End If
+            portDefinitions.Append(portName & "=" & fileName & vbCrLf)
+        Next
+
+        If portDefinitions.Length > 0 AndAlso Not SendConfigFile(portDefinitions, FileTypes.PORT_DEF, "PortDef.ini") Then
+            WriteMacroScriptErrorMessage = "Connection error - 001 (Process : sending port definitions file )" & vbCr & "Device is not answering, please check your device connection."
+            Return False
+        End If
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Returns Nothing when the port has no default driver or the driver has no revision. In that
     ''' case nothing is appended to TelvilorConfForGL or RegisterAlerts.
     ''' </summary>

@@ -323,7 +323,7 @@ Partial Public Class frmMain
 
                     Me.ProgressBar1.Increment(5)
 
-                Case CommunicationMethods.Serial_USB, CommunicationMethods.Serial_RS232
+                Case CommunicationMethods.Serial_USB, CommunicationMethods.Serial_COM
                     ' Stop polling first so Timer1_Tick does not read from the port while it is
                     ' reopened and closed. Timer1 is left stopped; SendConfigFile enables it again
                     ' before waiting.

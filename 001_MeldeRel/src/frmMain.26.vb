@@ -402,7 +402,7 @@ Partial Public Class frmMain
         Try
             System.Windows.Forms.Application.DoEvents()
             System.IO.File.Delete(GLTelvilorFilesFolder & "projectFile.kpr")
-            If DownloadFile("http:\\" & currentDeviceDetail.ip & "/projectFile.kpr") Then
+            If DownloadFile("http://" & currentDeviceDetail.ip & "/projectFile.kpr") Then
                 currentProjectFile = GLTelvilorFilesFolder & "projectFile.kpr"
                 System.IO.Directory.CreateDirectory(tempFileDir)
                 SimpleUnzip.UnzipDirectory(tempProjectFileName, tempFileDir)
@@ -481,6 +481,8 @@ Partial Public Class frmMain
 
             os.Close()
             System.IO.Directory.CreateDirectory(GLTelvilorFilesFolder & "\TempDownloading")
+            ' Only the bytes read are the file; the rest of the buffer is unused.
+            ReDim Preserve databuffer(currentRead - 1)
             System.IO.File.WriteAllBytes(GLTelvilorFilesFolder & "TempDownloading\projectFile.kpr", databuffer)
         Catch ex As Exception
             Return False

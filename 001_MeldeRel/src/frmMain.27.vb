@@ -89,4 +89,82 @@ Partial Public Class frmMain
         WriteConfigurationOnly = False
 
     End Sub
+
+    ''' <summary>
+    ''' Builds the script as a write would, but with IsScriptSavingFlag set CreateConfigScript stores
+    ''' script.ini in &lt;working dir&gt;\&lt;assembly name&gt; (and scheduler.ini in GL) instead of
+    ''' sending them.
+    ''' </summary>
+    Private Sub SaveScriptFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveScriptFilesToolStripMenuItem.Click
+        RegisterAlerts = New System.Text.StringBuilder
+        TelvilorRcConfig_2_Directory = mainDirectory + "\\" + IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
+        IO.Directory.CreateDirectory(TelvilorRcConfig_2_Directory)
+        IsScriptSavingFlag = True
+        WriteMacroScriptValidationFlag = True
+        If CreateConfigScript(currentConfig.deviceProps) And WriteMacroScriptValidationFlag Then
+            StatusLabel.Text = "Script files saved in " + TelvilorRcConfig_2_Directory
+        Else
+            StatusLabel.Text = "Saving script files failed: " + WriteMacroScriptErrorMessage
+        End If
+        IsScriptSavingFlag = False
+    End Sub
+
+    ''' <summary>
+    ''' Lowers both minimum firmware versions so that ConnectDevice accepts any firmware.
+    ''' </summary>
+    Private Sub ResetSWVersionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetSWVersionToolStripMenuItem.Click
+        MinFwVerForStandAloneConfiguration = New Version("0.0.0.0")
+        MinFwVerForWebPagesFeatureAndAnalogAudioFeature = New Version("0.0.0.0")
+    End Sub
+
+    ''' <summary>
+    ''' Restores the minimum firmware versions that Load sets.
+    ''' </summary>
+    Private Sub SetVersionLimitationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetVersionLimitationToolStripMenuItem.Click
+        MinFwVerForStandAloneConfiguration = New Version("1.0.1.0")
+        MinFwVerForWebPagesFeatureAndAnalogAudioFeature = New Version("2.90.0.0")
+    End Sub
+
+    Private Sub DisabelFormatCommandToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisabelFormatCommandToolStripMenuItem.Click
+        FormatEnabelFlag = False
+        DisabelFormatCommandToolStripMenuItem.Enabled = False
+        EnabelFormatCommandToolStripMenuItem.Enabled = True
+    End Sub
+
+    Private Sub EnabelFormatCommandToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnabelFormatCommandToolStripMenuItem.Click
+        FormatEnabelFlag = True
+        DisabelFormatCommandToolStripMenuItem.Enabled = True
+        EnabelFormatCommandToolStripMenuItem.Enabled = False
+    End Sub
+
+    Private Sub SendingWebFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendingWebFilesToolStripMenuItem.Click
+        If Not SendingWebFilesToDevice() Then MsgBox("Sending web files failed.")
+    End Sub
+
+    Private Sub SendingGLWebPageToDeviceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendingGLWebPageToDeviceToolStripMenuItem.Click
+        If Not SendWebAccessFolderToDevice() Then MsgBox("Sending web pages failed.")
+    End Sub
+
+    Private Sub SendingSpecialMacoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendingSpecialMacoToolStripMenuItem.Click
+        ' SendSpecialMacros reports through the same flag and message as the write path.
+        WriteMacroScriptValidationFlag = True
+        SendSpecialMacros()
+        If Not WriteMacroScriptValidationFlag Then MsgBox("Sending special macros failed." + vbCr + WriteMacroScriptErrorMessage)
+    End Sub
+
+    ''' <summary>
+    ''' Switches the advanced features at run time: the check mark follows the flag, the Scheduling
+    ''' menu and the clock box are shown as for a newly chosen device, and the special macro lists are
+    ''' rebuilt for the new setting.
+    ''' </summary>
+    Private Sub EnabeldToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnabeldToolStripMenuItem.Click
+        Globals.ENABLED_ADVANCED_FEATURES = Not Globals.ENABLED_ADVANCED_FEATURES
+        EnabeldToolStripMenuItem.Checked = Globals.ENABLED_ADVANCED_FEATURES
+        If Not currentConfig.deviceProps.Name.Contains("RC-2") And Not currentConfig.deviceProps.Name.Contains("RC-52") Then
+            SchedulingToolStripMenuItem.Visible = Globals.ENABLED_ADVANCED_FEATURES
+            chbxChangeTime.Visible = Globals.ENABLED_ADVANCED_FEATURES
+        End If
+        BuildSpecialMacroListNewVersion(currentConfig)
+        BuildSpecialMacrosList()
+    End Sub
 End Class

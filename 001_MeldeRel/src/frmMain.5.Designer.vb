@@ -133,7 +133,8 @@ Partial Class frmMain
         SerialPort1.BaudRate = 115200
         SerialPort1.Handshake = System.IO.Ports.Handshake.XOnXOff
         SerialPort1.PortName = "COM7"
-        SerialPort1.ReceivedBytesThreshold = 4
+        ' Mono does not implement the ReceivedBytesThreshold setter; SerialPort1 is unused, so it keeps its default.
+        'SerialPort1.ReceivedBytesThreshold = 4
         TableLayoutPanel15.AutoSize = True
         TableLayoutPanel15.ColumnCount = 2
         TableLayoutPanel15.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)

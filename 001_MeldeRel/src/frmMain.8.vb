@@ -265,6 +265,66 @@ Partial Public Class frmMain
         RefreshActiveMacroSource()
     End Sub
 
+    ''' <summary>
+    ''' The macro the command editor works on, by the selected tab: the current macro of the
+    ''' selected device button, the selected special macro, or the macro last picked on the RC-4
+    ''' or monitor events tab. Nothing when none is selected.
+    ''' </summary>
+    Private Function GetActiveMacro() As RCMacro
+        Dim tab As TabPage = tabsDevice.SelectedTab
+        If tab Is tabDeviceSpecialMacros Then
+            If treeSpecialMacros.SelectedNode Is Nothing Then Return Nothing
+            Return CType(treeSpecialMacros.SelectedNode.Tag, RCMacro)
+        ElseIf tab Is tabDeviceRC4_1 Then
+            Return SelectedRC4ActiveMacro
+        ElseIf tab Is tabDeviceRC4_2 Then
+            Return SelectedRC4In2ActiveMacro
+        ElseIf tab Is tabDeviceMonitorEvents Then
+            Return SelectedMonitorActiveMacro
+        End If
+        Dim button As RCButton = RCDevice.GetInstance().GetCurrentButton()
+        If button Is Nothing Then Return Nothing
+        Return button.GetCurrentMacro()
+    End Function
+
+    ''' <summary>
+    ''' Fills the list with the active macro's own Command objects, so list index = macro index
+    ''' (empty without a macro); callers select an item themselves. keepSelection is for an edit of
+    ''' the selected command: the texts are redrawn and the same index is selected again without
+    ''' raising SelectedIndexChanged, which would reload the editor fields.
+    ''' </summary>
+    Private Sub RefreshCommandsList(Optional ByVal keepSelection As Boolean = False)
+        Dim macro As RCMacro = GetActiveMacro()
+        Dim selected As Integer = lstCommands.SelectedIndex
+        If keepSelection Then RemoveHandler lstCommands.SelectedIndexChanged, AddressOf lstCommands_SelectedIndexChanged
+        lstCommands.BeginUpdate()
+        lstCommands.Items.Clear()
+        If macro IsNot Nothing Then
+            For Each cmd As Command In macro.GetCommands()
+                lstCommands.Items.Add(cmd)
+            Next
+        End If
+        lstCommands.EndUpdate()
+        If keepSelection Then
+            lstCommands.SelectedIndex = Math.Min(selected, lstCommands.Items.Count - 1)
+            AddHandler lstCommands.SelectedIndexChanged, AddressOf lstCommands_SelectedIndexChanged
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Redraws the view that shows the active macro, so a macro that gained or lost its commands
+    ''' is marked as such: the device buttons, the special macro tree or the monitor events tree.
+    ''' </summary>
+    Private Sub RefreshActiveMacroSource()
+        If tabsDevice.SelectedTab Is tabDeviceSpecialMacros Then
+            RefreshSpecialMacros()
+        ElseIf tabsDevice.SelectedTab Is tabDeviceMonitorEvents Then
+            RefreshMonitorMacros()
+        ElseIf tabsDevice.SelectedTab Is tabDeviceFrontPanel Then
+            RefreshButtons()
+        End If
+    End Sub
+
     Private Function GetCurrentCommand() As Command
         Return CType(Me.lstCommands.SelectedItem, Command)
     End Function

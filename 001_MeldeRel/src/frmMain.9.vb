@@ -105,6 +105,55 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
+    ''' Adds a fixed command of a port that has no driver, like the RC84 bank commands above. The
+    ''' script writers read the bytes, so each command carries at least one.
+    ''' </summary>
+    Private Sub AddFixedCommand(ByVal description As String, ByVal value As Byte)
+        Dim fixedCommand As New Command(description, New Byte() {value})
+        fixedCommand.isDriverCommand = True
+        cmbxCommands.Items.Add(fixedCommand)
+    End Sub
+
+    ''' <summary>
+    ''' Relay commands: the script opens the relay for the byte 1 (Relay_Open) and closes it for
+    ''' any other (Relay_Close).
+    ''' </summary>
+    Private Sub AddOpenCloseCommands()
+        AddFixedCommand("Open", 1)
+        AddFixedCommand("Close", 0)
+    End Sub
+
+    ''' <summary>
+    ''' Switcher commands: the byte is the input, written as Change_Channel(port,input).
+    ''' </summary>
+    Private Sub AddSwitcherCommands()
+        For i As Integer = 1 To 4
+            AddFixedCommand("Input " & i, CByte(i))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Power amplifier commands, with the names cmbxCmds_SelectedIndexChanged and
+    ''' Command.SetPowerAmp recognise; the byte is the command's position.
+    ''' </summary>
+    Private Sub AddPwrAmpCommands()
+        Dim names() As String = {"Volume set", "Volume change", "Advanced audio level", "Bass", "Middel", "Treble", "Loudness", "Mix", "Stereo", "Mute", "Channel"}
+        For i As Integer = 0 To names.Length - 1
+            AddFixedCommand(names(i), CByte(i + 1))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Button colour and ignore-button commands name the target button: the list holds the IDs 1
+    ''' to ButtonsCount, stored from cmbxCommands.Text by SetButtonColor / SetButtonIgnore.
+    ''' </summary>
+    Private Sub AddButtonColorCommands()
+        For i As Integer = 1 To currentConfig.deviceProps.ButtonsCount
+            AddFixedCommand(i.ToString(), CByte(i))
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Keeps the fetched bytes.
     ''' </summary>
     Private Sub RefreshCommandBytes()
@@ -265,6 +314,16 @@ Partial Public Class frmMain
 
     Private Sub cmbxRevisions_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbxRevisions.SelectedIndexChanged
         RefreshCommands()
+        UpdateCommandWithParametersQuiet(editCommand)
+    End Sub
+
+    ''' <summary>
+    ''' Vendors are filtered by the port's kind. A port with no driver vendors (relay, power amp,
+    ''' button colour...) still cascades down to RefreshCommands, which lists its fixed commands.
+    ''' </summary>
+    Private Sub cmbxPorts_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbxPorts.SelectedIndexChanged
+        RefreshVendors()
+        If cmbxVendors.Items.Count = 0 Then RefreshDevices()
         UpdateCommandWithParametersQuiet(editCommand)
     End Sub
 

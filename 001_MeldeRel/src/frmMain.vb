@@ -225,6 +225,10 @@ Partial Public Class frmMain
     ''' this build. Changing it takes a rebuild, not a setting.
     ''' </summary>
     Const IS_BETA As Boolean = False
+    ''' <summary>
+    ''' Adds " - BETA" to the title when True (frmMain_Load).
+    ''' </summary>
+    Const DEBUG_ENABLED As Boolean = False
 
 #End Region
 
