@@ -53,7 +53,7 @@ Public Class Settings
     Public Class WindowSettings
         Public _state As FormWindowState
         Public _location As Point
-        Public _size As Size
+        Public _size As Size = New Size(1025, 977)  ' the designer's client size plus the frame, until a size is saved
 
         ''' <summary>
         ''' Clamps negative values to zero. For example, a location of (-8, 120) becomes (0, 120).
