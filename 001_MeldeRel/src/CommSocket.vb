@@ -124,10 +124,11 @@ Public Class CommSocket
     End Function
 
     ''' <summary>
-    ''' Sends a file's data after the device answered READY to its #LOAD command.
+    ''' Sends a file's data after the device answered READY to its #LOAD command, in the packets
+    ''' the program builds for uploads.
     ''' </summary>
     Public Function CommunicateWithDeviceUDPForSendingFiles(ByVal ip As String, ByVal port As Integer, ByVal data As MemoryStream, ByRef response() As Byte) As Integer
-        Return CommunicateWithDeviceUDPForSendingConfScript(ip, port, MakePackets(data.ToArray()), response)
+        Return CommunicateWithDeviceUDPForSendingConfScript(ip, port, frmMain.CreatePacketForUpgradeWithMemoryStream(data), response)
     End Function
 
     ''' <summary>
@@ -154,28 +155,6 @@ Public Class CommSocket
             If System.Text.Encoding.ASCII.GetString(response).Contains("ERR") Then Return False
         Next
         Return True
-    End Function
-
-    ''' <summary>
-    ''' 60-byte packets as the device takes them: number (1-based) and payload length + 2, both
-    ''' high byte first, up to 54 data bytes, then "AA". The last packet holds the remainder.
-    ''' </summary>
-    Private Shared Function MakePackets(ByVal data() As Byte) As Byte()()
-        Dim count As Integer = data.Length \ 54
-        Dim packets(count)() As Byte
-        For index As Integer = 0 To count
-            Dim size As Integer = If(index = count, data.Length Mod 54, 54)
-            Dim packet(size + 5) As Byte
-            packet(0) = CByte((index + 1) \ 256)
-            packet(1) = CByte((index + 1) Mod 256)
-            packet(2) = CByte((size + 2) \ 256)
-            packet(3) = CByte((size + 2) Mod 256)
-            Array.Copy(data, index * 54, packet, 4, size)
-            packet(size + 4) = AscW("A"c)
-            packet(size + 5) = AscW("A"c)
-            packets(index) = packet
-        Next
-        Return packets
     End Function
 
     ''' <summary>

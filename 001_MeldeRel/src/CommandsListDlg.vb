@@ -48,7 +48,7 @@ Public Class CommandsListDlg
         lstMacroCommandsData.Items.Add(temp2)
         lstMacroCommandsData.Items.Add("".PadLeft(1824, "="c))
 
-        Dim command_number As Byte
+        Dim command_number As Integer
         For command_number = 1 To MAX_COMMANDS_IN_MACRO
             Try
                 command_index = command_number - 1

@@ -760,7 +760,7 @@ Public Module Globals
         End Function
 
         Public Overrides Function Equals(ByVal obj As Object) As Boolean
-            If obj.ToString <> "PortMap" Then
+            If obj.GetType.Name <> "PortMap" Then
                 Return False
             End If
 

@@ -6,7 +6,8 @@ Imports System.IO
 ''' </summary>
 Public Class WorkingDirectoryDlg
 
-    Private Const REGISTRY_KEY As String = "Software\Telvilor\Telvilor RC-SV Configuration"
+    ' Spelled as frmMain.GetWorkingDirectory spells it, so both reach the same cached key under Mono.
+    Private Const REGISTRY_KEY As String = "Software\\Telvilor\\Telvilor RC-SV Configuration"
     Private Const REGISTRY_VALUE As String = "WorkingDirectory"
 
     Private Sub WorkingDirectoryDlg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -452,8 +452,8 @@ Partial Public Class frmMain
         If SelectDeviceDlg.ShowDialog() <> Windows.Forms.DialogResult.OK OrElse SelectDeviceDlg.selectedDevice Is Nothing Then Exit Sub
 
         Dim d As DeviceDetail = SelectDeviceDlg.selectedDevice
+        ' ConnectDevice reports its own failures.
         If Not ConnectDevice(CommunicationMethods.Ethernet_UDP, d.ip, CInt(d.port), 0) Then
-            If NotSupportedOption Then MsgBox("Failed to connect to device.")
             currentConn.ProtocolType = CommunicationMethods.No_Communication
             Exit Sub
         End If

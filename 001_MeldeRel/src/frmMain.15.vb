@@ -695,12 +695,13 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' The buttons that act on the selected command are enabled only with a selection; up and down
-    ''' also need a command above or below it.
+    ''' New needs an active macro with room for one more command. The buttons that act on the
+    ''' selected command need a selection; up and down also a command above or below it.
     ''' </summary>
     Private Sub RefreshCommandButtons()
         Dim index As Integer = lstCommands.SelectedIndex
         Dim selected As Boolean = index <> -1
+        btnNew.Enabled = GetActiveMacro() IsNot Nothing AndAlso lstCommands.Items.Count < MAX_COMMANDS_IN_MACRO
         btnModify.Enabled = selected
         btnDuplicate.Enabled = selected
         btnDelete.Enabled = selected

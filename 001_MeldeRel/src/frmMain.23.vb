@@ -216,7 +216,7 @@ Partial Public Class frmMain
         Dim webSettings = New DeviceWebSettings
         'Copy logo
         If Not File.Exists(webSettings.LogoFileName) Then
-            My.Resources.header_1.Save(GLTelvilorFilesFolder & "\TelvilorLogo.png")
+            SaveLogo(GLTelvilorFilesFolder & "\TelvilorLogo.png")
             webSettings.LogoFileName = GLTelvilorFilesFolder & "\TelvilorLogo.png"
         End If
 
@@ -469,8 +469,15 @@ Partial Public Class frmMain
         File.WriteAllText(GLTelvilorFilesFolder & "\SL_1.xml", My.Resources.SL_1)
         File.WriteAllText(GLTelvilorFilesFolder & "\SL_14RC.xml", My.Resources.SL_14RC)
         File.WriteAllText(GLTelvilorFilesFolder & "\WP_500.xml", My.Resources.SL_14RC)
-        My.Resources.header_1.Save(GLTelvilorFilesFolder & "\TelvilorLogo.png")
+        SaveLogo(GLTelvilorFilesFolder & "\TelvilorLogo.png")
     End Function
+
+    ' Image.Save(path) goes straight to GDI+, which MONO_IOMAP does not reach; a FileStream does.
+    Private Sub SaveLogo(ByVal fileName As String)
+        Using logo As FileStream = File.Create(fileName)
+            My.Resources.header_1.Save(logo, System.Drawing.Imaging.ImageFormat.Png)
+        End Using
+    End Sub
 
     Private Function FileStream2MemoryStream(ByVal FStream As FileStream) As MemoryStream
 

@@ -291,7 +291,8 @@ Partial Public Class frmMain
     ''' Fills the list with the active macro's own Command objects, so list index = macro index
     ''' (empty without a macro); callers select an item themselves. keepSelection is for an edit of
     ''' the selected command: the texts are redrawn and the same index is selected again without
-    ''' raising SelectedIndexChanged, which would reload the editor fields.
+    ''' raising SelectedIndexChanged, which would reload the editor fields. The command buttons follow
+    ''' the new list.
     ''' </summary>
     Private Sub RefreshCommandsList(Optional ByVal keepSelection As Boolean = False)
         Dim macro As RCMacro = GetActiveMacro()
@@ -309,6 +310,7 @@ Partial Public Class frmMain
             lstCommands.SelectedIndex = Math.Min(selected, lstCommands.Items.Count - 1)
             AddHandler lstCommands.SelectedIndexChanged, AddressOf lstCommands_SelectedIndexChanged
         End If
+        RefreshCommandButtons()
     End Sub
 
     ''' <summary>

@@ -1,0 +1,248 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Text
+Imports System.Threading.Tasks
+Imports DeviceStandIn
+Imports Ionic.Zip
+Imports MeldeRel
+
+' frmMain, RCDevice, CommSocket and Settings are single instances shared by every test, and the
+' program works in the process's current directory: tests must not run side by side.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Talking to the device: the program connects to the device stand-in on 127.0.0.1, writes its
+''' configuration, reads it back and writes button records.
+''' </summary>
+Public Class DeviceTests
+
+    Private Const ADMIN_PASSWORD As String = "4321"
+
+    Private Shared Function NewDir() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "device-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Return dir
+    End Function
+
+    Private Shared Function StartDevice(ByVal folder As String, Optional ByVal httpPort As Integer = 0, Optional ByVal version As String = "2.90.0.0") As StandInDevice
+        Dim device As New StandInDevice() With {.UdpPort = 0, .HttpPort = httpPort, .Folder = folder, .Version = version,
+                                                .AdminPassword = ADMIN_PASSWORD, .Log = TextWriter.Null}
+        device.Start()
+        Return device
+    End Function
+
+    ''' <summary>
+    ''' A frmMain set up for an SV-551 master, with what Load prepares before it reconnects: the
+    ''' supported models and the firmware minimums.
+    ''' </summary>
+    Private Shared Function NewMain(ByVal wd As String) As frmMain
+        Directory.CreateDirectory(Path.Combine(wd, "GL", "TelvilorFiles"))
+        Directory.CreateDirectory(Path.Combine(wd, "GL", "WebAccess"))
+        Dim f As New frmMain()
+        f.SetMainDirectory(wd)
+        f.currentConfig.AddDefaultPorts()
+        Dim setup As New Globals.ConfigurationSetupStructure
+        setup._masteDevice = "SV-551"
+        setup._slaveDevice = "RC-63DL"
+        setup._isMasterSlaveConfiguration = True
+        RCDevice.GetInstance().CurrentConfigurationSetup = setup
+        RCDevice.GetInstance().ScheduleTaskList = Nothing
+        ' Commands left on the first buttons would make the type change ask whether to save them.
+        RCDevice.GetInstance().GetButton(0).ResetDefault()
+        RCDevice.GetInstance().GetButton(1).ResetDefault()
+        f.NewChangeDeviceType()
+        f.RefreshPorts()
+        f.devicePropertiesList = New List(Of Globals.DeviceProperties) From {New Globals.DeviceProperties(Globals.DeviceTypes.SV551)}
+        f.SetVersionLimitationToolStripMenuItem.PerformClick()
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Stops the device and takes the test's button configuration off the shared RCDevice.
+    ''' </summary>
+    Private Shared Sub Finish(ByVal device As StandInDevice)
+        device.Stop()
+        RCDevice.GetInstance().GetButton(0).ResetDefault()
+    End Sub
+
+    Private Shared Sub Connect(ByVal f As frmMain, ByVal device As StandInDevice)
+        Assert.True(f.ConnectDevice(Globals.CommunicationMethods.Ethernet_UDP, "127.0.0.1", device.UdpPort, 1))
+    End Sub
+
+    Private Shared Function GetField(ByVal f As frmMain, ByVal name As String) As Object
+        Return GetType(frmMain).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
+    Private Shared Function Run(ByVal f As frmMain, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return GetType(frmMain).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, args)
+    End Function
+
+    ''' <summary>
+    ''' Button 1 labelled "Projector" with one command on the first port.
+    ''' </summary>
+    Private Shared Function ConfigureButton(ByVal f As frmMain) As Command
+        Dim cmd As New Command("Power on", New Byte() {&H50, &H57, 13})
+        cmd.SetPort(CType(f.cmbxPorts.Items(0), Globals.PortMap).portName)
+        RCDevice.GetInstance().GetButton(0).SetLabel("Projector")
+        RCDevice.GetInstance().GetButton(0).GetMacros()(0).SetCommands(New List(Of Command) From {cmd})
+        Return cmd
+    End Function
+
+    ''' <summary>
+    ''' The steps of Write Configuration (btnWriteConfig) after the user confirmed: save the project,
+    ''' log in, then port definitions, script and web files. The restart and the closing message box
+    ''' are left out.
+    ''' </summary>
+    Private Shared Sub WriteConfiguration(ByVal f As frmMain, ByVal wd As String)
+        Run(f, "SaveToolStripMenuItem1_Click", Nothing, Nothing)
+        f.TelvilorConfForGL = New StringBuilder
+        f.RegisterAlerts = New StringBuilder
+        f.WriteMacroScriptValidationFlag = True
+        Assert.True(Secure.Login(Globals.AdminPass))
+        Assert.True(CBool(Run(f, "CreatePortDefInIFile")))
+        Assert.True(f.CreateConfigScript(f.currentConfig.deviceProps))
+        Assert.True(CBool(Run(f, "GeneratingAndSendingWebFiles", wd)))
+    End Sub
+
+    ''' <summary>
+    ''' The program finds its working directory in the registry (Save, Read Configuration), where
+    ''' the working-directory dialog stores it.
+    ''' </summary>
+    Private Shared Sub WithWorkingDirectory(ByVal f As frmMain, ByVal wd As String, ByVal job As Action)
+        Dim old As String = f.GetWorkingDirectory()
+        Using dlg As New WorkingDirectoryDlg()
+            dlg.SetWorkingDirectory(wd)
+            Try
+                job()
+            Finally
+                dlg.SetWorkingDirectory(old)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConnectReadsModelVersionAndPasswordOfTheDevice()
+        Dim device As StandInDevice = StartDevice(NewDir())
+        Try
+            Dim f As frmMain = NewMain(NewDir())
+            Connect(f, device)
+
+            Assert.Equal("SV-551", f.GetDeviceDetail().model)
+            Assert.Equal("2.90.0.0", f.GetDeviceDetail().firmwareVersion)
+            Assert.Equal(ADMIN_PASSWORD, Globals.AdminPass)
+            Assert.True(f.IsDeviceConnected())
+            Assert.True(CBool(GetField(f, "IsStandAloneConfiguration")))
+            Assert.True(CBool(GetField(f, "WebPagesFeatureAndAnalogAudioFeatureSupported")))
+            Assert.Equal(device.UdpPort, Settings.GetInstance().GetLastConnection()._EthPort)
+        Finally
+            Finish(device)
+        End Try
+    End Sub
+
+    <Theory>
+    <InlineData("2.80.0.0", True)>
+    <InlineData("1.0.0.0", False)>
+    Public Sub OlderFirmwareHasNoWebPages_AndBelow101NoStandAloneConfiguration(ByVal version As String, ByVal standAlone As Boolean)
+        Dim device As StandInDevice = StartDevice(NewDir(), version:=version)
+        Try
+            Dim f As frmMain = NewMain(NewDir())
+            Connect(f, device)
+
+            Assert.Equal(standAlone, CBool(GetField(f, "IsStandAloneConfiguration")))
+            Assert.False(CBool(GetField(f, "WebPagesFeatureAndAnalogAudioFeatureSupported")))
+        Finally
+            Finish(device)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReplyWithoutAtSignFailsTheConnect()
+        Using responder As New UdpClient(New IPEndPoint(System.Net.IPAddress.Loopback, 0))
+            Dim answer As Task = Task.Run(Sub()
+                                              Dim remote As IPEndPoint = Nothing
+                                              responder.Receive(remote)
+                                              Dim reply() As Byte = Encoding.ASCII.GetBytes("~01 OK" & vbCrLf)
+                                              responder.Send(reply, reply.Length, remote)
+                                          End Sub)
+            Dim f As frmMain = NewMain(NewDir())
+
+            Assert.False(f.ConnectDevice(Globals.CommunicationMethods.Ethernet_UDP, "127.0.0.1", CType(responder.Client.LocalEndPoint, IPEndPoint).Port, 1))
+            Assert.False(f.IsDeviceConnected())
+            Assert.True(answer.Wait(1000))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WriteConfigurationLeavesScriptConfAndProjectInTheDevice()
+        Dim folder As String = NewDir()
+        Dim wd As String = NewDir()
+        Dim device As StandInDevice = StartDevice(folder)
+        Try
+            Dim f As frmMain = NewMain(wd)
+            WithWorkingDirectory(f, wd, Sub()
+                                            Connect(f, device)
+                                            ConfigureButton(f)
+                                            WriteConfiguration(f, wd)
+                                        End Sub)
+
+            Assert.Contains("Buttons(RC_Keypad,1", File.ReadAllText(Path.Combine(folder, "Script.ini")))
+            Dim conf As String = File.ReadAllText(Path.Combine(folder, "TelvilorConf.ini"))
+            Assert.Contains("Model Name=SV-551", conf)
+            Assert.Contains("IP Address=127.0.0.1", conf)
+            Using zip As ZipFile = ZipFile.Read(Path.Combine(folder, "projectFile.kpr"))
+                zip.Password = "TelvilorZipCode123"
+                Dim cfg As New MemoryStream()
+                zip.First(Function(e) e.FileName.EndsWith(".cfg")).Extract(cfg)
+                Assert.Contains("Projector", Encoding.UTF8.GetString(cfg.ToArray()))
+            End Using
+        Finally
+            Finish(device)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReadConfigurationOpensTheProjectTheDeviceHolds()
+        Dim wd As String = NewDir()
+        ' The program asks http://<device ip>/projectFile.kpr, i.e. port 80.
+        Dim device As StandInDevice = StartDevice(NewDir(), httpPort:=80)
+        Try
+            Dim f As frmMain = NewMain(wd)
+            WithWorkingDirectory(f, wd, Sub()
+                                            Connect(f, device)
+                                            ConfigureButton(f)
+                                            WriteConfiguration(f, wd)
+                                            RCDevice.GetInstance().GetButton(0).SetLabel("Changed")
+                                            ' A failed read would stop at a message box, so the download is checked first.
+                                            Assert.NotEmpty(New WebClient().DownloadData("http://127.0.0.1/projectFile.kpr"))
+
+                                            Run(f, "ReadConfiguration")
+                                        End Sub)
+
+            Assert.Equal("Projector", RCDevice.GetInstance().GetButton(0).GetLabel())
+        Finally
+            Finish(device)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ButtonRecordWrittenReadsBackAsTheSameCommand()
+        Dim device As StandInDevice = StartDevice(NewDir())
+        Try
+            Dim f As frmMain = NewMain(NewDir())
+            Connect(f, device)
+            Dim cmd As Command = ConfigureButton(f)
+
+            Assert.True(f.AssignMacrosToButton(1))
+
+            Dim back As Command = RCDevice.GetInstance().ReadMacroFromButton(1, 0).Single()
+            Assert.Equal(cmd.Description, back.Description)
+            Assert.Equal(cmd.Port, back.Port)
+            Assert.Equal(cmd.Bytes, back.Bytes)
+            Assert.Equal("Projector", RCDevice.GetInstance().ReadLabelFromButton(1))
+        Finally
+            Finish(device)
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,115 @@
+Imports System.Reflection
+Imports MeldeRel
+
+''' <summary>
+''' frmMain's start on a fresh working folder, and the editing of a keypad button through the form's
+''' own controls.
+''' </summary>
+Public Class FrmMainTests
+
+    ''' <summary>
+    ''' Runs job on a started frmMain, the default instance as the program's main form is, as at a
+    ''' first start: the registry's working directory points at a new empty folder, and the device
+    ''' model and the settings are new (the USB driver notice switched off, as after "Don't show
+    ''' again"). Without show, Load runs as Show starts it (OnLoad) but nothing is shown; with show,
+    ''' the form is shown and the no-drivers notice that Shown opens is closed with its OK button.
+    ''' </summary>
+    Private Shared Sub WithStartedMain(ByVal show As Boolean, ByVal job As Action(Of frmMain, String))
+        Dim wd As String = Path.Combine(Path.GetTempPath(), "start-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(wd)
+        ' The key spelled as GetWorkingDirectory spells it: Mono keeps each spelling's values apart.
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\\Telvilor\\Telvilor RC-SV Configuration")
+        Dim oldDir As Object = key.GetValue("WorkingDirectory")
+        key.SetValue("WorkingDirectory", wd)
+        Dim oldSettings As Object = SetInstance(GetType(Settings), Nothing)
+        Settings.GetInstance().application._showUsbDriverMsg = False
+        Global.MeldeRel.My.MySettings.Default("LastProjectFile") = ""
+        SetInstance(GetType(RCDevice), Nothing)
+        Dim f As New frmMain()
+        Global.MeldeRel.My.MyProject.Forms.m_frmMain = f
+        Try
+            If show Then
+                Dim notice As NoDriversNoticeDlg = Global.MeldeRel.My.MyProject.Forms.NoDriversNoticeDlg
+                Dim answer As EventHandler = Nothing
+                answer = Sub(s, e)
+                             RemoveHandler notice.Shown, answer
+                             notice.OK_Button.PerformClick()
+                         End Sub
+                AddHandler notice.Shown, answer
+                f.Show()
+            Else
+                GetType(Form).GetMethod("OnLoad", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {EventArgs.Empty})
+            End If
+            job(f, wd)
+        Finally
+            Global.MeldeRel.My.MyProject.Forms.m_frmMain = Nothing
+            f.Dispose()
+            SetInstance(GetType(RCDevice), Nothing)
+            SetInstance(GetType(Settings), oldSettings)
+            If oldDir Is Nothing Then key.DeleteValue("WorkingDirectory", False) Else key.SetValue("WorkingDirectory", oldDir)
+            Directory.Delete(wd, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Replaces the one instance a singleton class keeps (Nothing: the next GetInstance makes a new
+    ''' one) and returns the previous one.
+    ''' </summary>
+    Private Shared Function SetInstance(ByVal singletonClass As Type, ByVal instance As Object) As Object
+        Dim field As FieldInfo = singletonClass.GetField("_singleton", BindingFlags.NonPublic Or BindingFlags.Static)
+        SetInstance = field.GetValue(Nothing)
+        field.SetValue(Nothing, instance)
+    End Function
+
+    ''' <summary>
+    ''' The keypad buttons frmMain drew, in the order of their visual index.
+    ''' </summary>
+    Private Shared Function KeypadButtons(ByVal f As frmMain) As List(Of Button)
+        Dim drawn As Collection = CType(GetType(frmMain).GetField("deviceButtons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Collection)
+        Return drawn.Cast(Of Button)().OrderBy(Function(b) CType(b.Tag, Globals.DeviceButtonGUI).Index).ToList()
+    End Function
+
+    <Fact>
+    Public Sub FirstStartDrawsTheDefaultKeypadWithNoButtonSelected()
+        WithStartedMain(False, Sub(f, wd)
+                                   Assert.Equal(wd, f.mainDirectory)
+                                   Assert.Equal(Globals.DeviceTypes.SV551, f.currentConfig.deviceProps.Type)
+                                   Dim keys As List(Of Button) = KeypadButtons(f)
+                                   Assert.Equal(f.currentConfig.deviceProps.ButtonsCount, keys.Count)
+                                   For i As Integer = 0 To keys.Count - 1
+                                       Assert.True(f.tblDevice.Contains(keys(i)))
+                                       Assert.Equal((i + 1).ToString(), keys(i).Controls(0).Text)
+                                   Next
+                                   Assert.Equal(0, RCDevice.GetInstance().GetCurrentButtonIndex())
+                                   Assert.False(f.pnlMacroPane.Enabled)
+                                   Assert.True(File.Exists(Path.Combine(wd, "GL", "TelvilorFiles", "SV_551.xml")))
+                               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClickedButtonGetsTheLabelAndCommandThatItsScriptRuns()
+        WithStartedMain(True, Sub(f, wd)
+                                  Dim key As Button = KeypadButtons(f)(1)
+                                  key.PerformClick()
+                                  Assert.Equal(2, RCDevice.GetInstance().GetCurrentButtonIndex())
+                                  Assert.True(f.pnlMacroPane.Enabled)
+
+                                  f.txtButtonLabel.Text = "Screen"
+                                  f.btnNew.PerformClick()
+                                  f.txtCommandDescription.Text = "Screen down"
+                                  f.cmbxPorts.SelectedIndex = f.cmbxPorts.Items.Cast(Of Globals.PortMap)().ToList().FindIndex(Function(p) p.portName = "RELAY_1")
+                                  f.cmbxCommands.SelectedIndex = f.cmbxCommands.FindStringExact("Open")
+
+                                  Dim button As RCButton = RCDevice.GetInstance().GetButton(1)
+                                  Assert.Equal("Screen", button.GetLabel())
+                                  Assert.Equal("2" & vbCrLf & "Screen", key.Controls(0).Text)
+                                  Dim cmd As Command = button.GetCurrentMacro().GetCommands().Single()
+                                  Assert.Equal("Screen down", cmd.Description)
+                                  Assert.Equal(Globals.Ports.RELAY_1, cmd.Port)
+                                  Assert.Same(cmd, f.lstCommands.SelectedItem)
+                                  Dim script As String = f.WriteMacroScript(2).ToString()
+                                  Assert.StartsWith(vbCrLf & "EXECUTE_WHENEVER(Buttons(RC_Keypad,2,""Pressed""))", script)
+                                  Assert.Contains(vbTab & vbTab & "Relay_Open(RELAY_1)" & vbCrLf & vbTab & vbTab & "MacroMutex=0", script)
+                              End Sub)
+    End Sub
+End Class

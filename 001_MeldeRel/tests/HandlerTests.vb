@@ -1,0 +1,190 @@
+Imports System.Reflection
+Imports MeldeRel
+
+''' <summary>
+''' frmMain's menu and editor handlers, driven through the form's own controls. Modal dialogs are
+''' answered from their Shown event, so nothing waits for a user.
+''' </summary>
+Public Class HandlerTests
+
+    ' A frmMain laid out for the model given by the configuration setup, with its ports listed.
+    Private Shared Function NewMain(wd As String, setup As Globals.ConfigurationSetupStructure) As frmMain
+        Directory.CreateDirectory(Path.Combine(wd, "GL", "TelvilorFiles"))
+        Directory.CreateDirectory(Path.Combine(wd, "GL", "WebAccess"))
+        Dim f As New frmMain()
+        f.SetMainDirectory(wd)
+        f.currentConfig.AddDefaultPorts()
+        RCDevice.GetInstance().CurrentConfigurationSetup = setup
+        RCDevice.GetInstance().ScheduleTaskList = Nothing
+        Globals.MacroSchedulerTxtFile = ""
+        ' Buttons left with commands by another test would make the model change ask first.
+        For i As Integer = 0 To 47
+            Dim b As RCButton = RCDevice.GetInstance().GetButton(i)
+            If b IsNot Nothing Then b.GetMacros().ForEach(Sub(m) m.Clear())
+        Next
+        f.NewChangeDeviceType()
+        f.RefreshPorts()
+        Return f
+    End Function
+
+    Private Shared Function MasterSlave() As Globals.ConfigurationSetupStructure
+        Dim s As New Globals.ConfigurationSetupStructure
+        s._masteDevice = "SV-551"
+        s._slaveDevice = "RC-63DL"
+        s._isMasterSlaveConfiguration = True
+        Return s
+    End Function
+
+    Private Shared Function NewDir() As String
+        Return Path.Combine(Path.GetTempPath(), "handlers-" & Guid.NewGuid().ToString("N"))
+    End Function
+
+    Private Shared Function PortCommand(f As frmMain) As Command
+        Dim cmd As New Command()
+        cmd.SetPort(CType(f.cmbxPorts.Items(0), Globals.PortMap).portName)
+        cmd.Bytes = New Byte() {1}
+        Return cmd
+    End Function
+
+    ' Runs answer once, when the dialog is next shown.
+    Private Shared Sub OnNextShow(dlg As Form, answer As Action)
+        Dim h As EventHandler = Nothing
+        h = Sub(s, e)
+                RemoveHandler dlg.Shown, h
+                answer()
+            End Sub
+        AddHandler dlg.Shown, h
+    End Sub
+
+    <Fact>
+    Public Sub SchedulingFromTheMenuAddsATaskThatTheSavedSchedulerHolds()
+        Dim wd As String = NewDir()
+        Dim f As frmMain = NewMain(wd, MasterSlave())
+        RCDevice.GetInstance().SpecialMacros.First(Function(m) m.Type = Globals.MacroTypes.CUSTOM1).AddCommand(PortCommand(f))
+        Dim dlg As Scheduling = Global.MeldeRel.My.MyProject.Forms.Scheduling
+        OnNextShow(dlg, Sub()
+                            dlg.chbxMon.Checked = True
+                            dlg.dpTime.Value = New Date(2024, 1, 1, 7, 30, 0)
+                            dlg.btnAdd.PerformClick()
+                            dlg.btnClose.PerformClick()
+                        End Sub)
+
+        f.SchedulingToolStripMenuItem.PerformClick()
+        f.SaveScriptFilesToolStripMenuItem.PerformClick()
+
+        Dim task As Globals.ScheduleTask = RCDevice.GetInstance().ScheduleTaskList.Single()
+        Assert.Equal(Globals.MacroTypes.CUSTOM1, task.ActiveMacro.Type)
+        Dim scheduler As String = File.ReadAllText(Path.Combine(wd, "GL", "scheduler.ini"))
+        Assert.Contains("[CUSTOM1]" & vbCrLf & task.ScheduleScriptString(), scheduler)
+    End Sub
+
+    <Fact>
+    Public Sub SaveScriptFilesWritesTheScriptIntoTheWorkingFolder()
+        Dim wd As String = NewDir()
+        Dim f As frmMain = NewMain(wd, MasterSlave())
+
+        f.SaveScriptFilesToolStripMenuItem.PerformClick()
+
+        Assert.StartsWith(wd, f.TelvilorRcConfig_2_Directory)
+        Assert.Contains(":DRIVERS", File.ReadAllText(f.TelvilorRcConfig_2_Directory & "\script.ini"))
+        Assert.False(f.IsScriptSavingFlag)
+    End Sub
+
+    <Fact>
+    Public Sub DiscoverListsTheStandInAndConnectsToTheChosenOne()
+        Dim unit As New DeviceStandIn.StandInDevice()
+        unit.UdpPort = 0
+        unit.HttpPort = 0
+        unit.Folder = NewDir()
+        unit.Name = "Lobby"
+        unit.Log = TextWriter.Null
+        unit.Start()
+        Dim s As Settings = Settings.GetInstance()
+        Dim oldAddress As String = s.discoverAddress, oldPort As Integer = s.discoverPort, oldTimeout As Integer = s.discoverTimeout
+        s.discoverAddress = "127.0.0.1"
+        s.discoverPort = unit.UdpPort
+        s.discoverTimeout = 1
+        Dim f As frmMain = NewMain(NewDir(), MasterSlave())
+        ' What Load sets up for ConnectDevice: the supported models and the firmware minimums.
+        f.devicePropertiesList = New List(Of Globals.DeviceProperties) From {New Globals.DeviceProperties(Globals.DeviceTypes.SV551)}
+        f.SetVersionLimitationToolStripMenuItem.PerformClick()
+        Dim dlg As SelectDeviceDlg = Global.MeldeRel.My.MyProject.Forms.SelectDeviceDlg
+        Dim listed As List(Of Globals.DeviceDetail) = Nothing
+        OnNextShow(dlg, Sub()
+                            listed = dlg.devices.ToList()
+                            dlg.OK_Button.PerformClick()
+                        End Sub)
+        Try
+            f.DiscoverToolStripMenuItem.PerformClick()
+
+            Dim found As Globals.DeviceDetail = Assert.Single(listed)
+            Assert.Equal("Lobby", found.name)
+            Assert.Equal("SV-551", found.model)
+            Assert.Equal(unit.UdpPort.ToString(), found.port)
+            Assert.Equal("Lobby", f.GetDeviceDetail().name.Trim())
+            Assert.Equal(unit.UdpPort, CommSocket.GetInstance().connection._EthPort)
+            Assert.True(f.DisconnectToolStripMenuItem1.Enabled)
+        Finally
+            f.DisconnectToolStripMenuItem1.PerformClick()
+            unit.Stop()
+            s.discoverAddress = oldAddress
+            s.discoverPort = oldPort
+            s.discoverTimeout = oldTimeout
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ColourItemSetsTheStoredButtonColour()
+        Dim setup As New Globals.ConfigurationSetupStructure
+        setup._masteDevice = "SV-551"
+        setup._standAloneDevice = "RC-2C"
+        setup._isStandAloneConfiguration = True
+        Dim f As frmMain = NewMain(NewDir(), setup)
+        Dim cmd As Command = PortCommand(f)
+        f.lstCommands.Items.Add(cmd)
+        f.lstCommands.SelectedIndex = 0
+        f.ContextMenuButtonColor.Tag = f.pnlButtonLighting.Controls(1)
+
+        f.ToolStripMenuBtnColorCyan.PerformClick()
+
+        ' Border codes: Red 1, Green 2, Blue 3, Yellow 4, Magenta 5, Cyan 6.
+        Assert.Equal(New Byte() {0, 6, 0, 0, 0, 0}, cmd.ButtonColor2)
+    End Sub
+
+    <Fact>
+    Public Sub WebSettingsReachTelvilorConf()
+        Dim wd As String = NewDir()
+        Dim f As frmMain = NewMain(wd, MasterSlave())
+        Dim dlg As WebSettingsDlg = Global.MeldeRel.My.MyProject.Forms.WebSettingsDlg
+        OnNextShow(dlg, Sub()
+                            dlg.txtRoomName.Text = "Board room"
+                            dlg.txtLogoURL.Text = "http://127.0.0.1/logo"
+                            dlg.cmbxWeekStart.SelectedItem = "Sunday"
+                            dlg.cmbxLanguage.SelectedItem = Globals.Language.German
+                            dlg.OK_Button.PerformClick()
+                        End Sub)
+
+        f.ToolStripMenuItem2.PerformClick()
+
+        ' The write path fills these before generating the file (ConnectDevice and
+        ' GeneratingAndSendingWebFiles).
+        Dim detail As New Globals.DeviceDetail()
+        detail.model = "SV-551"
+        detail.ip = "127.0.0.1"
+        SetField(f, "currentDeviceDetail", detail)
+        f.GLTelvilorFilesFolder = wd & "\GL\TelvilorFiles\"
+        SetField(f, "WebAccessFolderPath", wd & "\GL\WebAccess")
+        GetType(frmMain).GetMethod("GenerateTelvilorConfFileForGlobalLogic", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+
+        Dim ini As String = f.TelvilorConfForGL.ToString()
+        Assert.Contains("Language=de-DE", ini)
+        Assert.Contains("LogoURL=http://127.0.0.1/logo", ini)
+        Assert.Contains("RoomName=Board room", ini)
+        Assert.Contains("FirstDayOfWeek=Sunday", ini)
+    End Sub
+
+    Private Shared Sub SetField(f As frmMain, name As String, value As Object)
+        GetType(frmMain).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, value)
+    End Sub
+
+End Class
