@@ -24,7 +24,7 @@ Partial Class EthernetSettingsQueryDlg
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.iptxtAddress = New MeldeRel.IpAddressTextBox()
+        Me.iptxtAddress = New ipTextbox.ipTextBox()
         Me.nudPort = New System.Windows.Forms.NumericUpDown()
         Me.TableLayoutPanel1.SuspendLayout()
         CType(Me.nudPort, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -127,7 +127,7 @@ Partial Class EthernetSettingsQueryDlg
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents iptxtAddress As MeldeRel.IpAddressTextBox
+    Friend WithEvents iptxtAddress As ipTextbox.ipTextBox
     Friend WithEvents nudPort As System.Windows.Forms.NumericUpDown
 
 End Class

@@ -1,15 +1,10 @@
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
 Imports System.Text
 Imports System.Threading.Tasks
 Imports DeviceStandIn
 Imports Ionic.Zip
 Imports MeldeRel
-
-' frmMain, RCDevice, CommSocket and Settings are single instances shared by every test, and the
-' program works in the process's current directory: tests must not run side by side.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Talking to the device: the program connects to the device stand-in on 127.0.0.1, writes its
@@ -19,12 +14,6 @@ Public Class DeviceTests
 
     Private Const ADMIN_PASSWORD As String = "4321"
 
-    Private Shared Function NewDir() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "device-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Return dir
-    End Function
-
     Private Shared Function StartDevice(ByVal folder As String, Optional ByVal httpPort As Integer = 0, Optional ByVal version As String = "2.90.0.0") As StandInDevice
         Dim device As New StandInDevice() With {.UdpPort = 0, .HttpPort = httpPort, .Folder = folder, .Version = version,
                                                 .AdminPassword = ADMIN_PASSWORD, .Log = TextWriter.Null}
@@ -33,50 +22,16 @@ Public Class DeviceTests
     End Function
 
     ''' <summary>
-    ''' A frmMain set up for an SV-551 master, with what Load prepares before it reconnects: the
-    ''' supported models and the firmware minimums.
-    ''' </summary>
-    Private Shared Function NewMain(ByVal wd As String) As frmMain
-        Directory.CreateDirectory(Path.Combine(wd, "GL", "TelvilorFiles"))
-        Directory.CreateDirectory(Path.Combine(wd, "GL", "WebAccess"))
-        Dim f As New frmMain()
-        f.SetMainDirectory(wd)
-        f.currentConfig.AddDefaultPorts()
-        Dim setup As New Globals.ConfigurationSetupStructure
-        setup._masteDevice = "SV-551"
-        setup._slaveDevice = "RC-63DL"
-        setup._isMasterSlaveConfiguration = True
-        RCDevice.GetInstance().CurrentConfigurationSetup = setup
-        RCDevice.GetInstance().ScheduleTaskList = Nothing
-        ' Commands left on the first buttons would make the type change ask whether to save them.
-        RCDevice.GetInstance().GetButton(0).ResetDefault()
-        RCDevice.GetInstance().GetButton(1).ResetDefault()
-        f.NewChangeDeviceType()
-        f.RefreshPorts()
-        f.devicePropertiesList = New List(Of Globals.DeviceProperties) From {New Globals.DeviceProperties(Globals.DeviceTypes.SV551)}
-        f.SetVersionLimitationToolStripMenuItem.PerformClick()
-        Return f
-    End Function
-
-    ''' <summary>
     ''' Stops the device and takes the test's button configuration off the shared RCDevice.
     ''' </summary>
     Private Shared Sub Finish(ByVal device As StandInDevice)
         device.Stop()
-        RCDevice.GetInstance().GetButton(0).ResetDefault()
+        ClearButtons()
     End Sub
 
     Private Shared Sub Connect(ByVal f As frmMain, ByVal device As StandInDevice)
         Assert.True(f.ConnectDevice(Globals.CommunicationMethods.Ethernet_UDP, "127.0.0.1", device.UdpPort, 1))
     End Sub
-
-    Private Shared Function GetField(ByVal f As frmMain, ByVal name As String) As Object
-        Return GetType(frmMain).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-    End Function
-
-    Private Shared Function Run(ByVal f As frmMain, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return GetType(frmMain).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, args)
-    End Function
 
     ''' <summary>
     ''' Button 1 labelled "Projector" with one command on the first port.
@@ -103,22 +58,6 @@ Public Class DeviceTests
         Assert.True(CBool(Run(f, "CreatePortDefInIFile")))
         Assert.True(f.CreateConfigScript(f.currentConfig.deviceProps))
         Assert.True(CBool(Run(f, "GeneratingAndSendingWebFiles", wd)))
-    End Sub
-
-    ''' <summary>
-    ''' The program finds its working directory in the registry (Save, Read Configuration), where
-    ''' the working-directory dialog stores it.
-    ''' </summary>
-    Private Shared Sub WithWorkingDirectory(ByVal f As frmMain, ByVal wd As String, ByVal job As Action)
-        Dim old As String = f.GetWorkingDirectory()
-        Using dlg As New WorkingDirectoryDlg()
-            dlg.SetWorkingDirectory(wd)
-            Try
-                job()
-            Finally
-                dlg.SetWorkingDirectory(old)
-            End Try
-        End Using
     End Sub
 
     <Fact>
@@ -180,11 +119,11 @@ Public Class DeviceTests
         Dim device As StandInDevice = StartDevice(folder)
         Try
             Dim f As frmMain = NewMain(wd)
-            WithWorkingDirectory(f, wd, Sub()
-                                            Connect(f, device)
-                                            ConfigureButton(f)
-                                            WriteConfiguration(f, wd)
-                                        End Sub)
+            WithWorkingDirectory(wd, Sub()
+                                         Connect(f, device)
+                                         ConfigureButton(f)
+                                         WriteConfiguration(f, wd)
+                                     End Sub)
 
             Assert.Contains("Buttons(RC_Keypad,1", File.ReadAllText(Path.Combine(folder, "Script.ini")))
             Dim conf As String = File.ReadAllText(Path.Combine(folder, "TelvilorConf.ini"))
@@ -208,16 +147,16 @@ Public Class DeviceTests
         Dim device As StandInDevice = StartDevice(NewDir(), httpPort:=80)
         Try
             Dim f As frmMain = NewMain(wd)
-            WithWorkingDirectory(f, wd, Sub()
-                                            Connect(f, device)
-                                            ConfigureButton(f)
-                                            WriteConfiguration(f, wd)
-                                            RCDevice.GetInstance().GetButton(0).SetLabel("Changed")
-                                            ' A failed read would stop at a message box, so the download is checked first.
-                                            Assert.NotEmpty(New WebClient().DownloadData("http://127.0.0.1/projectFile.kpr"))
+            WithWorkingDirectory(wd, Sub()
+                                         Connect(f, device)
+                                         ConfigureButton(f)
+                                         WriteConfiguration(f, wd)
+                                         RCDevice.GetInstance().GetButton(0).SetLabel("Changed")
+                                         ' A failed read would stop at a message box, so the download is checked first.
+                                         Assert.NotEmpty(New WebClient().DownloadData("http://127.0.0.1/projectFile.kpr"))
 
-                                            Run(f, "ReadConfiguration")
-                                        End Sub)
+                                         Run(f, "ReadConfiguration")
+                                     End Sub)
 
             Assert.Equal("Projector", RCDevice.GetInstance().GetButton(0).GetLabel())
         Finally

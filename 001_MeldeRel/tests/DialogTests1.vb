@@ -7,19 +7,13 @@ Public Class DialogTests1
         ' GetWorkingDirectory reads only the registry; the instance skips frmMain's designer, which
         ' Mono cannot run (SerialPort.ReceivedBytesThreshold is not implemented there).
         Dim main As frmMain = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmMain)), frmMain)
-        Dim old As String = main.GetWorkingDirectory()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "wd-" & Guid.NewGuid().ToString("N"))
-        Dim dlg As New WorkingDirectoryDlg()
-        Try
-            dlg.SetWorkingDirectory(dir)
-            Assert.Equal(dir, main.GetWorkingDirectory())
-        Finally
-            If old = "" Then
-                Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Telvilor\Telvilor RC-SV Configuration", True).DeleteValue("WorkingDirectory", False)
-            Else
-                dlg.SetWorkingDirectory(old)
-            End If
-        End Try
+        Dim dir As String = NewDir()
+        ' Chosen while another folder is the working directory.
+        WithWorkingDirectory(NewDir(), Sub()
+                                           Dim dlg As New WorkingDirectoryDlg()
+                                           dlg.SetWorkingDirectory(dir)
+                                           Assert.Equal(dir, main.GetWorkingDirectory())
+                                       End Sub)
     End Sub
 
     <Fact>

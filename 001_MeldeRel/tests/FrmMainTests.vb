@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports MeldeRel
 
 ''' <summary>
@@ -15,57 +14,37 @@ Public Class FrmMainTests
     ''' the form is shown and the no-drivers notice that Shown opens is closed with its OK button.
     ''' </summary>
     Private Shared Sub WithStartedMain(ByVal show As Boolean, ByVal job As Action(Of frmMain, String))
-        Dim wd As String = Path.Combine(Path.GetTempPath(), "start-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(wd)
-        ' The key spelled as GetWorkingDirectory spells it: Mono keeps each spelling's values apart.
-        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\\Telvilor\\Telvilor RC-SV Configuration")
-        Dim oldDir As Object = key.GetValue("WorkingDirectory")
-        key.SetValue("WorkingDirectory", wd)
-        Dim oldSettings As Object = SetInstance(GetType(Settings), Nothing)
-        Settings.GetInstance().application._showUsbDriverMsg = False
-        Global.MeldeRel.My.MySettings.Default("LastProjectFile") = ""
-        SetInstance(GetType(RCDevice), Nothing)
-        Dim f As New frmMain()
-        Global.MeldeRel.My.MyProject.Forms.m_frmMain = f
-        Try
-            If show Then
-                Dim notice As NoDriversNoticeDlg = Global.MeldeRel.My.MyProject.Forms.NoDriversNoticeDlg
-                Dim answer As EventHandler = Nothing
-                answer = Sub(s, e)
-                             RemoveHandler notice.Shown, answer
-                             notice.OK_Button.PerformClick()
-                         End Sub
-                AddHandler notice.Shown, answer
-                f.Show()
-            Else
-                GetType(Form).GetMethod("OnLoad", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {EventArgs.Empty})
-            End If
-            job(f, wd)
-        Finally
-            Global.MeldeRel.My.MyProject.Forms.m_frmMain = Nothing
-            f.Dispose()
-            SetInstance(GetType(RCDevice), Nothing)
-            SetInstance(GetType(Settings), oldSettings)
-            If oldDir Is Nothing Then key.DeleteValue("WorkingDirectory", False) Else key.SetValue("WorkingDirectory", oldDir)
-            Directory.Delete(wd, True)
-        End Try
+        Dim wd As String = NewDir()
+        WithWorkingDirectory(wd, Sub()
+                                     Dim oldSettings As Object = SetInstance(GetType(Settings), Nothing)
+                                     Settings.GetInstance().application._showUsbDriverMsg = False
+                                     Global.MeldeRel.My.MySettings.Default("LastProjectFile") = ""
+                                     SetInstance(GetType(RCDevice), Nothing)
+                                     Dim f As New frmMain()
+                                     Global.MeldeRel.My.MyProject.Forms.m_frmMain = f
+                                     Try
+                                         If show Then
+                                             Dim notice As NoDriversNoticeDlg = Global.MeldeRel.My.MyProject.Forms.NoDriversNoticeDlg
+                                             OnNextShow(notice, Sub() notice.OK_Button.PerformClick())
+                                             f.Show()
+                                         Else
+                                             Run(f, "OnLoad", EventArgs.Empty)
+                                         End If
+                                         job(f, wd)
+                                     Finally
+                                         Global.MeldeRel.My.MyProject.Forms.m_frmMain = Nothing
+                                         f.Dispose()
+                                         SetInstance(GetType(RCDevice), Nothing)
+                                         SetInstance(GetType(Settings), oldSettings)
+                                     End Try
+                                 End Sub)
     End Sub
-
-    ''' <summary>
-    ''' Replaces the one instance a singleton class keeps (Nothing: the next GetInstance makes a new
-    ''' one) and returns the previous one.
-    ''' </summary>
-    Private Shared Function SetInstance(ByVal singletonClass As Type, ByVal instance As Object) As Object
-        Dim field As FieldInfo = singletonClass.GetField("_singleton", BindingFlags.NonPublic Or BindingFlags.Static)
-        SetInstance = field.GetValue(Nothing)
-        field.SetValue(Nothing, instance)
-    End Function
 
     ''' <summary>
     ''' The keypad buttons frmMain drew, in the order of their visual index.
     ''' </summary>
     Private Shared Function KeypadButtons(ByVal f As frmMain) As List(Of Button)
-        Dim drawn As Collection = CType(GetType(frmMain).GetField("deviceButtons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Collection)
+        Dim drawn As Collection = CType(GetField(f, "deviceButtons"), Collection)
         Return drawn.Cast(Of Button)().OrderBy(Function(b) CType(b.Tag, Globals.DeviceButtonGUI).Index).ToList()
     End Function
 

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports MeldeRel
 
 ''' <summary>
@@ -7,38 +6,6 @@ Imports MeldeRel
 ''' </summary>
 Public Class HandlerTests
 
-    ' A frmMain laid out for the model given by the configuration setup, with its ports listed.
-    Private Shared Function NewMain(wd As String, setup As Globals.ConfigurationSetupStructure) As frmMain
-        Directory.CreateDirectory(Path.Combine(wd, "GL", "TelvilorFiles"))
-        Directory.CreateDirectory(Path.Combine(wd, "GL", "WebAccess"))
-        Dim f As New frmMain()
-        f.SetMainDirectory(wd)
-        f.currentConfig.AddDefaultPorts()
-        RCDevice.GetInstance().CurrentConfigurationSetup = setup
-        RCDevice.GetInstance().ScheduleTaskList = Nothing
-        Globals.MacroSchedulerTxtFile = ""
-        ' Buttons left with commands by another test would make the model change ask first.
-        For i As Integer = 0 To 47
-            Dim b As RCButton = RCDevice.GetInstance().GetButton(i)
-            If b IsNot Nothing Then b.GetMacros().ForEach(Sub(m) m.Clear())
-        Next
-        f.NewChangeDeviceType()
-        f.RefreshPorts()
-        Return f
-    End Function
-
-    Private Shared Function MasterSlave() As Globals.ConfigurationSetupStructure
-        Dim s As New Globals.ConfigurationSetupStructure
-        s._masteDevice = "SV-551"
-        s._slaveDevice = "RC-63DL"
-        s._isMasterSlaveConfiguration = True
-        Return s
-    End Function
-
-    Private Shared Function NewDir() As String
-        Return Path.Combine(Path.GetTempPath(), "handlers-" & Guid.NewGuid().ToString("N"))
-    End Function
-
     Private Shared Function PortCommand(f As frmMain) As Command
         Dim cmd As New Command()
         cmd.SetPort(CType(f.cmbxPorts.Items(0), Globals.PortMap).portName)
@@ -46,20 +13,10 @@ Public Class HandlerTests
         Return cmd
     End Function
 
-    ' Runs answer once, when the dialog is next shown.
-    Private Shared Sub OnNextShow(dlg As Form, answer As Action)
-        Dim h As EventHandler = Nothing
-        h = Sub(s, e)
-                RemoveHandler dlg.Shown, h
-                answer()
-            End Sub
-        AddHandler dlg.Shown, h
-    End Sub
-
     <Fact>
     Public Sub SchedulingFromTheMenuAddsATaskThatTheSavedSchedulerHolds()
         Dim wd As String = NewDir()
-        Dim f As frmMain = NewMain(wd, MasterSlave())
+        Dim f As frmMain = NewMain(wd)
         RCDevice.GetInstance().SpecialMacros.First(Function(m) m.Type = Globals.MacroTypes.CUSTOM1).AddCommand(PortCommand(f))
         Dim dlg As Scheduling = Global.MeldeRel.My.MyProject.Forms.Scheduling
         OnNextShow(dlg, Sub()
@@ -81,7 +38,7 @@ Public Class HandlerTests
     <Fact>
     Public Sub SaveScriptFilesWritesTheScriptIntoTheWorkingFolder()
         Dim wd As String = NewDir()
-        Dim f As frmMain = NewMain(wd, MasterSlave())
+        Dim f As frmMain = NewMain(wd)
 
         f.SaveScriptFilesToolStripMenuItem.PerformClick()
 
@@ -104,10 +61,7 @@ Public Class HandlerTests
         s.discoverAddress = "127.0.0.1"
         s.discoverPort = unit.UdpPort
         s.discoverTimeout = 1
-        Dim f As frmMain = NewMain(NewDir(), MasterSlave())
-        ' What Load sets up for ConnectDevice: the supported models and the firmware minimums.
-        f.devicePropertiesList = New List(Of Globals.DeviceProperties) From {New Globals.DeviceProperties(Globals.DeviceTypes.SV551)}
-        f.SetVersionLimitationToolStripMenuItem.PerformClick()
+        Dim f As frmMain = NewMain(NewDir())
         Dim dlg As SelectDeviceDlg = Global.MeldeRel.My.MyProject.Forms.SelectDeviceDlg
         Dim listed As List(Of Globals.DeviceDetail) = Nothing
         OnNextShow(dlg, Sub()
@@ -154,7 +108,7 @@ Public Class HandlerTests
     <Fact>
     Public Sub WebSettingsReachTelvilorConf()
         Dim wd As String = NewDir()
-        Dim f As frmMain = NewMain(wd, MasterSlave())
+        Dim f As frmMain = NewMain(wd)
         Dim dlg As WebSettingsDlg = Global.MeldeRel.My.MyProject.Forms.WebSettingsDlg
         OnNextShow(dlg, Sub()
                             dlg.txtRoomName.Text = "Board room"
@@ -174,17 +128,13 @@ Public Class HandlerTests
         SetField(f, "currentDeviceDetail", detail)
         f.GLTelvilorFilesFolder = wd & "\GL\TelvilorFiles\"
         SetField(f, "WebAccessFolderPath", wd & "\GL\WebAccess")
-        GetType(frmMain).GetMethod("GenerateTelvilorConfFileForGlobalLogic", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+        Run(f, "GenerateTelvilorConfFileForGlobalLogic")
 
         Dim ini As String = f.TelvilorConfForGL.ToString()
         Assert.Contains("Language=de-DE", ini)
         Assert.Contains("LogoURL=http://127.0.0.1/logo", ini)
         Assert.Contains("RoomName=Board room", ini)
         Assert.Contains("FirstDayOfWeek=Sunday", ini)
-    End Sub
-
-    Private Shared Sub SetField(f As frmMain, name As String, value As Object)
-        GetType(frmMain).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, value)
     End Sub
 
 End Class

@@ -6,12 +6,6 @@ Imports MeldeRel
 ''' </summary>
 Public Class ModelTests
 
-    Private Shared Function TempDir() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "model-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(dir)
-        Return dir
-    End Function
-
     ''' <summary>
     ''' A configuration with a labelled button holding a driver command, as frmMain.SaveConfiguration
     ''' builds it.
@@ -39,7 +33,7 @@ Public Class ModelTests
     <Fact>
     Public Sub ConfigurationSavedAndLoadedBack_EncryptedAndPlain()
         Encryption.Init()
-        Dim dir As String = TempDir()
+        Dim dir As String = NewDir()
         Dim encrypted As String = Path.Combine(dir, "enc.cfg")
         Dim plain As String = Path.Combine(dir, "plain.cfg")
 
@@ -59,7 +53,7 @@ Public Class ModelTests
 
     <Fact>
     Public Sub ProjectSavedAsKprAndOpenedAgain_GivesConfigurationAndDrivers()
-        Dim dir As String = TempDir()
+        Dim dir As String = NewDir()
         ' Save Project: the .cfg (plain) and the drivers in use go in a folder zipped as .kpr.
         Dim projectDir As String = Path.Combine(dir, "Room")
         Directory.CreateDirectory(projectDir)

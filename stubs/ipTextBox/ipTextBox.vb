@@ -1,8 +1,9 @@
+' Stand-in for the third-party IP address control (ipTextbox.ipTextBox) that the dialogs were designed
+' with; that assembly is not available.
 ''' <summary>
-''' A text box for a dotted IPv4 address, read and written through IPaddress (stands in for the
-''' third-party IP control the dialogs were designed with).
+''' A text box for a dotted IPv4 address, read and written through IPaddress.
 ''' </summary>
-Public Class IpAddressTextBox
+Public Class ipTextBox
     Inherits TextBox
 
     Public Property IPaddress() As String
