@@ -458,17 +458,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        Dim model As String = currentDeviceDetail.model
-        DeviceFormatToolStripMenuItem.Enabled = model.Contains("SV") Or model.Contains("SL") Or currentConfig.deviceProps.Type = DeviceTypes.RC6263 Or currentConfig.deviceProps.Type = DeviceTypes.RC6263E
-        If IsStandAloneConfiguration Then
-            ConnectToolStripMenuItem1.Enabled = False
-            DisconnectToolStripMenuItem1.Enabled = True
-            AssignConfigurationToolStripMenuItem.Enabled = True
-            btnWriteConfig.Enabled = True
-            MasterDeviceToolStripMenuItem.Enabled = model.Contains("RC-6")
-        Else
-            currentConn.ProtocolType = CommunicationMethods.No_Communication
-        End If
+        SetMenusForConnectedDevice()
     End Sub
 
     ''' <summary>

@@ -163,34 +163,41 @@ Partial Public Class frmMain
                     Exit Sub
                 End If
 
-                ' Formatting is offered only for SV or SL models, or the RC6263 and RC6263E types.
-                If currentDeviceDetail.model.Contains("SV") Or currentDeviceDetail.model.Contains("SL") Or currentConfig.deviceProps.Type = Globals.DeviceTypes.RC6263 Or currentConfig.deviceProps.Type = Globals.DeviceTypes.RC6263E Then
-                    Me.DeviceFormatToolStripMenuItem.Enabled = True
-                Else
-                    Me.DeviceFormatToolStripMenuItem.Enabled = False
-                End If
-                If IsStandAloneConfiguration Then
-                    Me.btnWriteConfig.Enabled = True
-                    Me.DisconnectToolStripMenuItem1.Enabled = True
-                    Me.ConnectToolStripMenuItem1.Enabled = False
-                    Me.AssignConfigurationToolStripMenuItem.Enabled = True
-                    Me.btnWriteConfig.Enabled = True
-                    ' The master-device option is enabled only for models containing "RC-6".
-                    ' Nothing in this branch disables it.
-                    If currentDeviceDetail.model.Contains("RC-6") Then
-                        Me.MasterDeviceToolStripMenuItem.Enabled = True
-                    End If
-                Else
-                    ' Without a standalone configuration, the connection is treated as unusable
-                    ' and the menus return to the disconnected state.
-                    currentConn.ProtocolType = Globals.CommunicationMethods.No_Communication
-                    Me.ConnectToolStripMenuItem1.Enabled = True
-                    Me.DisconnectToolStripMenuItem1.Enabled = False
-                    Me.AssignConfigurationToolStripMenuItem.Enabled = False
-                    Me.btnWriteConfig.Enabled = False
-                    Me.MasterDeviceToolStripMenuItem.Enabled = False
-                End If
+                SetMenusForConnectedDevice()
             End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The Device menu and the write button after a successful connect (Connect and Discover).
+    ''' </summary>
+    Private Sub SetMenusForConnectedDevice()
+        ' Formatting is offered only for SV or SL models, or the RC6263 and RC6263E types.
+        If currentDeviceDetail.model.Contains("SV") Or currentDeviceDetail.model.Contains("SL") Or currentConfig.deviceProps.Type = Globals.DeviceTypes.RC6263 Or currentConfig.deviceProps.Type = Globals.DeviceTypes.RC6263E Then
+            Me.DeviceFormatToolStripMenuItem.Enabled = True
+        Else
+            Me.DeviceFormatToolStripMenuItem.Enabled = False
+        End If
+        If IsStandAloneConfiguration Then
+            Me.btnWriteConfig.Enabled = True
+            Me.DisconnectToolStripMenuItem1.Enabled = True
+            Me.ConnectToolStripMenuItem1.Enabled = False
+            Me.AssignConfigurationToolStripMenuItem.Enabled = True
+            Me.btnWriteConfig.Enabled = True
+            ' The master-device option is enabled only for models containing "RC-6".
+            ' Nothing in this branch disables it.
+            If currentDeviceDetail.model.Contains("RC-6") Then
+                Me.MasterDeviceToolStripMenuItem.Enabled = True
+            End If
+        Else
+            ' Without a standalone configuration, the connection is treated as unusable
+            ' and the menus return to the disconnected state.
+            currentConn.ProtocolType = Globals.CommunicationMethods.No_Communication
+            Me.ConnectToolStripMenuItem1.Enabled = True
+            Me.DisconnectToolStripMenuItem1.Enabled = False
+            Me.AssignConfigurationToolStripMenuItem.Enabled = False
+            Me.btnWriteConfig.Enabled = False
+            Me.MasterDeviceToolStripMenuItem.Enabled = False
         End If
     End Sub
 
