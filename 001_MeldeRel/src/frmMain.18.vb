@@ -457,6 +457,8 @@ Partial Public Class frmMain
         Me.hsbDevice.LargeChange = 0
         Me.hsbDevice.Value = 0
 
+        ' Mono does not auto-size a hidden panel until it is shown; the centring below needs its size now.
+        pnlDevice.Size = pnlDevice.GetPreferredSize(Size.Empty)
         ' This centres the panel in a 300 px view but never places it closer than 3 px to the
         ' edge.
         pnlDevice.Top = CInt(Math.Max(3, 150 - pnlDevice.Height / 2))
