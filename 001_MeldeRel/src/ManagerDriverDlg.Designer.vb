@@ -28,6 +28,7 @@ Partial Class ManagerDriverDlg
         Me.btnAdd = New System.Windows.Forms.Button()
         Me.btnEdit = New System.Windows.Forms.Button()
         Me.btnDelete = New System.Windows.Forms.Button()
+        Me.btnAddQuery = New System.Windows.Forms.Button()
         Me.btnSave = New System.Windows.Forms.Button()
         Me.btnClose = New System.Windows.Forms.Button()
         Me.SuspendLayout()
@@ -109,6 +110,15 @@ Partial Class ManagerDriverDlg
         Me.btnDelete.Text = "Delete"
         Me.btnDelete.UseVisualStyleBackColor = True
         '
+        'btnAddQuery
+        '
+        Me.btnAddQuery.Location = New System.Drawing.Point(324, 159)
+        Me.btnAddQuery.Name = "btnAddQuery"
+        Me.btnAddQuery.Size = New System.Drawing.Size(132, 23)
+        Me.btnAddQuery.TabIndex = 11
+        Me.btnAddQuery.Text = "Add Query"
+        Me.btnAddQuery.UseVisualStyleBackColor = True
+        '
         'btnSave
         '
         Me.btnSave.Location = New System.Drawing.Point(392, 369)
@@ -136,6 +146,7 @@ Partial Class ManagerDriverDlg
         Me.ClientSize = New System.Drawing.Size(536, 404)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.btnSave)
+        Me.Controls.Add(Me.btnAddQuery)
         Me.Controls.Add(Me.btnDelete)
         Me.Controls.Add(Me.btnEdit)
         Me.Controls.Add(Me.btnAdd)
@@ -165,6 +176,7 @@ Partial Class ManagerDriverDlg
     Friend WithEvents btnAdd As System.Windows.Forms.Button
     Friend WithEvents btnEdit As System.Windows.Forms.Button
     Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnAddQuery As System.Windows.Forms.Button
     Friend WithEvents btnSave As System.Windows.Forms.Button
     Friend WithEvents btnClose As System.Windows.Forms.Button
 

@@ -1,9 +1,10 @@
 ''' <summary>
 ''' Manages the driver database: a tree of the Drivers root, vendors, devices, revisions and the
 ''' revisions' commands and queries. Add puts a new item named from the fields under the selected
-''' node (beside it for a command or query), Edit applies the fields to the selected item or opens
-''' QueryDetails for a query, Delete removes the selected item. The edits change the Drivers
-''' objects directly and last for this session; Save writes them to the drivers file.
+''' node (beside it for a command or query), Add Query a query under the selected revision, Edit
+''' applies the fields to the selected item or opens QueryDetails for a query, Delete removes the
+''' selected item. The edits change the Drivers objects directly and last for this session; Save
+''' writes them to the drivers file.
 ''' </summary>
 Public Class ManagerDriverDlg
     Private Const LEVEL_ROOT As Integer = 0
@@ -110,6 +111,24 @@ Public Class ManagerDriverDlg
                 item = cmd
         End Select
         tvDrivers.SelectedNode = AddNode(parent, item)
+    End Sub
+
+    Private Sub btnAddQuery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddQuery.Click
+        Dim name As String = txtName.Text.Trim()
+        Dim parent As TreeNode = tvDrivers.SelectedNode
+        If name = "" Or parent Is Nothing Then Exit Sub
+        If parent.Level > LEVEL_REVISION Then parent = parent.Parent
+        If parent.Level <> LEVEL_REVISION Then Exit Sub
+
+        ' The write reads a revision's first query as its power status and the second as its lamp
+        ' hours, so the new query takes the type of its place.
+        Dim rev As Globals.Revision = CType(parent.Tag, Globals.Revision)
+        Dim qryType As Globals.QueryType = Globals.QueryType.OTHER
+        If rev.Queries.Count = 0 Then qryType = Globals.QueryType.POWER
+        If rev.Queries.Count = 1 Then qryType = Globals.QueryType.LAMP_HOUR
+        Dim qry As New Globals.Query(name, qryType)
+        rev.Queries.Add(qry)
+        tvDrivers.SelectedNode = AddNode(parent, qry)
     End Sub
 
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click

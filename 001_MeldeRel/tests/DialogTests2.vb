@@ -35,6 +35,36 @@ Public Class DialogTests2
     End Sub
 
     <Fact>
+    Public Sub DriverManagerAddsAPowerStatusQueryThatSaves()
+        Dim driversFile As String = Path.Combine(Path.GetTempPath(), "drivers-" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim main As frmMain = Global.MeldeRel.My.MyProject.Forms.frmMain
+        Dim oldFile As String = main.defaultDriversFileName
+        main.defaultDriversFileName = driversFile
+        Dim dlg As New ManagerDriverDlg()
+        Try
+            dlg.Show()
+            dlg.RefreshTree()
+            For Each name As String In New String() {"VendorQ2", "DeviceQ2", "RevQ2"}
+                dlg.txtName.Text = name
+                dlg.btnAdd.PerformClick()
+            Next
+            ' The revision's first query is the one the write sends as its power status.
+            dlg.txtName.Text = "Power Status"
+            dlg.btnAddQuery.PerformClick()
+            dlg.btnSave.PerformClick()
+
+            Dim saved As String = File.ReadAllText(driversFile)
+            Assert.Contains("<QueryName>Power Status</QueryName>", saved)
+            Assert.Contains("<QueryType>POWER</QueryType>", saved)
+        Finally
+            dlg.Dispose()
+            Drivers.GetInstance().GetVendors().RemoveAll(Function(v) v.Name = "VendorQ2")
+            File.Delete(driversFile)
+            main.defaultDriversFileName = oldFile
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub NoToAllKeepsEveryExistingCommandOfAMerge()
         Dim rev As New Globals.Revision()
         rev.SetName("R1")
