@@ -162,6 +162,7 @@ Partial Public Class frmMain
         Else
             SchedulingToolStripMenuItem.Visible = True
         End If
+        EnabeldToolStripMenuItem.Checked = ENABLED_ADVANCED_FEATURES
 
         btnWriteConfig.Enabled = False
 
