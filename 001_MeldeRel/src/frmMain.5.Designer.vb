@@ -551,8 +551,6 @@ Partial Class frmMain
         Me.Controls.Add(Me.lblChannelList)
         Me.Controls.Add(Me.cmbxChannelList)
         Me.Controls.Add(Me.grpResponse)
-        Me.Controls.Add(Me.lblCommandBytes)
-        Me.Controls.Add(Me.rchCommandBytes)
         Me.Controls.Add(Me.lblDimensions)
         Me.Controls.Add(Me.pnlMacroPane)
         Me.Controls.Add(Me.GroupBox2)

@@ -640,8 +640,8 @@ Partial Public Class frmMain
         ElseIf cmbxPorts.Text.StartsWith("LOCK_PANEL") Then
         End If
 
-        RefreshCommandBytes()
         UpdateCommandWithParametersQuiet(editCommand)
+        RefreshCommandBytes()
     End Sub
 
     Private Sub lblButtonColor_Click(sender As Object, e As EventArgs) Handles lblButtonColor.Click

@@ -620,6 +620,8 @@ Partial Class frmMain
         '
         'grpRCCommand
         '
+        Me.grpRCCommand.Controls.Add(Me.lblCommandBytes)
+        Me.grpRCCommand.Controls.Add(Me.rchCommandBytes)
         Me.grpRCCommand.Controls.Add(Me.lblDirection)
         Me.grpRCCommand.Controls.Add(Me.cmbxDirection)
         Me.grpRCCommand.Controls.Add(Me.lblDbValue)
@@ -852,7 +854,7 @@ Partial Class frmMain
         'rchCommandBytes
         '
         Me.rchCommandBytes.BackColor = System.Drawing.SystemColors.MenuBar
-        Me.rchCommandBytes.Location = New System.Drawing.Point(168, 742)
+        Me.rchCommandBytes.Location = New System.Drawing.Point(8, 150)
         Me.rchCommandBytes.MaxLength = 8
         Me.rchCommandBytes.Multiline = False
         Me.rchCommandBytes.Name = "rchCommandBytes"
@@ -865,7 +867,7 @@ Partial Class frmMain
         'lblCommandBytes
         '
         Me.lblCommandBytes.AutoSize = True
-        Me.lblCommandBytes.Location = New System.Drawing.Point(173, 745)
+        Me.lblCommandBytes.Location = New System.Drawing.Point(6, 136)
         Me.lblCommandBytes.Name = "lblCommandBytes"
         Me.lblCommandBytes.Size = New System.Drawing.Size(112, 13)
         Me.lblCommandBytes.TabIndex = 3
