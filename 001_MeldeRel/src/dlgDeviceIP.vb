@@ -58,6 +58,8 @@ Public Class dlgDeviceIP
             If values(i) <> _read(i) Then
                 If SendToDevice("#" & COMMANDS(i) & " " & values(i)) Then
                     isChanged = True
+                    ' The unit now answers at its new address, so the link follows it there.
+                    If COMMANDS(i) = "NTIP" Then CommSocket.GetInstance().connection._IPAddress = values(i)
                 Else
                     failed &= " " & COMMANDS(i)
                 End If

@@ -404,7 +404,12 @@ Partial Public Class frmMain
             Dim target As New Net.IPEndPoint(Net.IPAddress.Parse(s.discoverAddress), s.discoverPort)
             For Each query As String In New String() {"#", "#NAME?", "#MODEL?"}
                 Dim data As Byte() = System.Text.Encoding.ASCII.GetBytes(query & vbCr)
-                udp.Send(data, data.Length, target)
+                ' A query that cannot be sent (no route) reaches no unit: none answered.
+                Try
+                    udp.Send(data, data.Length, target)
+                Catch ex As Net.Sockets.SocketException
+                    Return New List(Of DeviceDetail)
+                End Try
             Next
             Dim deadline As Date = Now.AddSeconds(s.discoverTimeout)
             While Now < deadline
@@ -463,9 +468,9 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Reads the connected unit's own details the way GetSlaveDetails reads the slave's, without the
-    ''' "#2@" prefix and with the network values. Each value is the second word of its reply, cut at
-    ''' "~" and without the line end. "#" goes first, so a unit that does not answer, or answers
-    ''' without "~nn@", costs one exchange and gives Nothing.
+    ''' "#2@" prefix and with the network values. Each value is what follows the command word of its
+    ''' reply, cut at "~" and without the line end. "#" goes first, so a unit that does not answer, or
+    ''' answers without "~nn@", costs one exchange and gives Nothing.
     ''' </summary>
     Public Function GetDeviceDetails() As DeviceDetail
         Dim result As New DeviceDetail()
@@ -507,7 +512,7 @@ Partial Public Class frmMain
     End Function
 
     Private Function QueryDeviceValue(ByVal command As String) As String
-        Return QueryDevice(command).Split(" ")(1).Split("~")(0).Trim()
+        Return QueryDevice(command).Split(New Char() {" "c}, 2)(1).Split("~")(0).Trim()
     End Function
 
     ''' <summary>
@@ -523,7 +528,8 @@ Partial Public Class frmMain
     ''' the firmware version decides stand-alone configuration and web pages, the connection is
     ''' remembered for the next start, and the labels and Device menu show it connected (the reverse
     ''' of DisconnectDevice). A method other than UDP, COM or USB sets NotSupportedOption and leaves
-    ''' the message to the caller; any other failure shows one, except while Load reconnects.
+    ''' the message to the caller; any other failure shows one, except while Load reconnects, and
+    ''' leaves the window showing no device.
     ''' </summary>
     Public Function ConnectDevice(ByVal method As CommunicationMethods, ByVal ip As String, ByVal ethPort As Integer, ByVal comPort As Integer) As Boolean
         NotSupportedOption = (method <> CommunicationMethods.Ethernet_UDP And method <> CommunicationMethods.Serial_COM And method <> CommunicationMethods.Serial_USB)
@@ -537,6 +543,7 @@ Partial Public Class frmMain
         If detail IsNot Nothing Then props = GetDeviceType(detail)
         If props Is Nothing Then
             CommSocket.GetInstance().connection = New ConnectionDetails()
+            DisconnectDevice()
             If Not IsDeviceConnectInLoadfunction Then
                 MsgBox(If(detail Is Nothing, "Device is not responding.", "Device model " & detail.model & " is not supported."), MsgBoxStyle.Critical)
             End If
@@ -603,7 +610,8 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub ReconnectDevice()
 
-        Dim detail As DeviceDetail = GetDeviceDetail()
+        ' The unit is asked anew (over UDP where the settings dialog moved the link to).
+        Dim detail As DeviceDetail = Nothing
         Dim command As String = "#ntip?" & vbCr
         Dim Output As Byte() = System.Text.Encoding.ASCII.GetBytes(command)
         ReconnectFlag = True

@@ -492,7 +492,7 @@ Partial Public Class frmMain
     End Function
 
     Private Sub ReadConfigurationToolStripMenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadConfigurationToolStripMenuItem1.Click
-
+        btnReadConfiguration_Click(sender, e)
     End Sub
 
     Private Sub ConfigurationSetupToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfigurationSetupToolStripMenuItem2.Click

@@ -279,6 +279,8 @@ Partial Public Class frmMain
         If ConnectDevice(Settings.GetInstance().GetLastConnection()) = False Then
             LoadFWToolStripMenuItem.Enabled = True
             currentConn.ProtocolType = Globals.CommunicationMethods.No_Communication
+        Else
+            SetMenusForConnectedDevice()
         End If
 
         If Drivers.GetInstance().GetVendors Is Nothing OrElse Drivers.GetInstance().GetVendors().Count = 0 Then

@@ -96,6 +96,30 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub PropertiesMovingTheDeviceToAnotherAddressReconnectsThere()
+        Dim device As StandInDevice = StartDevice(NewDir())
+        Dim log As New StringWriter()
+        device.Log = log
+        Try
+            Dim f As frmMain = NewMain(NewDir())
+            Connect(f, device)
+            Dim dlg As dlgDeviceIP = Global.MeldeRel.My.MyProject.Forms.dlgDeviceIP
+            OnNextShow(dlg, Sub()
+                                dlg.txtIP.Text = "127.0.0.5"
+                                dlg.OK_Button.PerformClick()
+                            End Sub)
+
+            f.SetDeviceDetailsToolStripMenuItem.PerformClick()
+
+            Assert.Equal("127.0.0.5:" & device.UdpPort, f.lblDeviceConnection.Text)
+            Assert.Equal("127.0.0.5", Settings.GetInstance().GetLastConnection()._IPAddress)
+            Assert.Contains("127.0.0.5 UDP < #NAME?", log.ToString())
+        Finally
+            Finish(device)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ReplyWithoutAtSignFailsTheConnect()
         Using responder As New UdpClient(New IPEndPoint(System.Net.IPAddress.Loopback, 0))
             Dim answer As Task = Task.Run(Sub()

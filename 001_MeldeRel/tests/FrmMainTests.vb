@@ -12,12 +12,14 @@ Public Class FrmMainTests
     ''' model and the settings are new (the USB driver notice switched off, as after "Don't show
     ''' again"). Without show, Load runs as Show starts it (OnLoad) but nothing is shown; with show,
     ''' the form is shown and the no-drivers notice that Shown opens is closed with its OK button.
+    ''' lastConnection is the connection stored by the previous run, if any.
     ''' </summary>
-    Private Shared Sub WithStartedMain(ByVal show As Boolean, ByVal job As Action(Of frmMain, String))
+    Private Shared Sub WithStartedMain(ByVal show As Boolean, ByVal job As Action(Of frmMain, String), Optional ByVal lastConnection As ConnectionDetails = Nothing)
         Dim wd As String = NewDir()
         WithWorkingDirectory(wd, Sub()
                                      Dim oldSettings As Object = SetInstance(GetType(Settings), Nothing)
                                      Settings.GetInstance().application._showUsbDriverMsg = False
+                                     If lastConnection IsNot Nothing Then Settings.GetInstance().SetLastConnection(lastConnection)
                                      Global.MeldeRel.My.MySettings.Default("LastProjectFile") = ""
                                      SetInstance(GetType(RCDevice), Nothing)
                                      Dim f As New frmMain()
@@ -63,6 +65,24 @@ Public Class FrmMainTests
                                    Assert.False(f.pnlMacroPane.Enabled)
                                    Assert.True(File.Exists(Path.Combine(wd, "GL", "TelvilorFiles", "SV_551.xml")))
                                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RestartReconnectsWithTheMenusAsAfterConnect()
+        Dim unit As New DeviceStandIn.StandInDevice() With {.UdpPort = 0, .HttpPort = 0, .Folder = NewDir(), .Log = TextWriter.Null}
+        unit.Start()
+        Try
+            WithStartedMain(False, Sub(f, wd)
+                                       Assert.Equal("127.0.0.1:" & unit.UdpPort, f.lblDeviceConnection.Text)
+                                       Assert.False(f.ConnectToolStripMenuItem1.Enabled)
+                                       Assert.True(f.DeviceFormatToolStripMenuItem.Enabled)
+                                       f.DisconnectToolStripMenuItem1.PerformClick()
+                                       Assert.False(f.IsDeviceConnected())
+                                       Assert.True(f.ConnectToolStripMenuItem1.Enabled)
+                                   End Sub, New ConnectionDetails(Globals.CommunicationMethods.Ethernet_UDP, "127.0.0.1", unit.UdpPort, 1))
+        Finally
+            unit.Stop()
+        End Try
     End Sub
 
     <Fact>

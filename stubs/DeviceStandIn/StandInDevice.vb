@@ -1,11 +1,13 @@
-' The device stand-in: plays a keypad/controller on 127.0.0.1 so the program runs without hardware.
+' The device stand-in: plays a keypad/controller on 127.0.0.1 (and on the 127.x address "#NTIP"
+' sets) so the program runs without hardware.
 ' Every answer is computed from what it was sent and from its own state (the options below, the
 ' values set through "#KEY value", the uploaded files and the stored button records).
 
 ''' <summary>
 ''' A device on 127.0.0.1: ASCII commands, file uploads and 457-byte button records over UDP, and
 ''' HTTP GET of the uploaded files. Set the options, then Start; UdpPort and HttpPort hold the
-''' ports actually bound afterwards (0 asks for a free one).
+''' ports actually bound afterwards (0 asks for a free one). "#NTIP 127.x.x.x" makes it answer at
+''' that address as well, on the same ports, as a unit moved there would.
 ''' </summary>
 Public Class StandInDevice
     Public UdpPort As Integer = 50000
@@ -29,8 +31,8 @@ Public Class StandInDevice
     Private Const PACKET_DATA As Integer = 54
     Private Const RECORD_LENGTH As Integer = 457
 
-    Private _udp As UdpClient
-    Private _http As TcpListener
+    Private ReadOnly _udp As New List(Of UdpClient)
+    Private ReadOnly _http As New List(Of TcpListener)
     Private _running As Boolean
     Private ReadOnly _state As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Private ReadOnly _records As New Dictionary(Of Integer, Byte())
@@ -42,11 +44,6 @@ Public Class StandInDevice
 
     Public Sub Start()
         Directory.CreateDirectory(Folder)
-        _udp = New UdpClient(New IPEndPoint(IPAddress.Loopback, UdpPort))
-        UdpPort = CType(_udp.Client.LocalEndPoint, IPEndPoint).Port
-        _http = New TcpListener(IPAddress.Loopback, HttpPort)
-        _http.Start()
-        HttpPort = CType(_http.LocalEndpoint, IPEndPoint).Port
 
         _state("MODEL") = Model
         _state("NAME") = Name
@@ -57,44 +54,62 @@ Public Class StandInDevice
         _state("NTGT") = Gateway
         _state("NTMC") = Mac
         _state("NTDH") = Dhcp
-        _state("ETHP") = UdpPort.ToString()
 
         _running = True
-        Dim udpThread As New Thread(AddressOf ServeUdp) With {.IsBackground = True}
+        Listen(IPAddress.Loopback)
+        UdpPort = CType(_udp(0).Client.LocalEndPoint, IPEndPoint).Port
+        HttpPort = CType(_http(0).LocalEndpoint, IPEndPoint).Port
+        _state("ETHP") = UdpPort.ToString()
+    End Sub
+
+    ''' <summary>
+    ''' Answers UDP and HTTP at the address, on UdpPort and HttpPort.
+    ''' </summary>
+    Private Sub Listen(ByVal address As IPAddress)
+        Dim udp As New UdpClient(New IPEndPoint(address, UdpPort))
+        Dim http As New TcpListener(address, HttpPort)
+        http.Start()
+        _udp.Add(udp)
+        _http.Add(http)
+        Dim udpThread As New Thread(Sub() ServeUdp(udp)) With {.IsBackground = True}
         udpThread.Start()
-        Dim httpThread As New Thread(AddressOf ServeHttp) With {.IsBackground = True}
+        Dim httpThread As New Thread(Sub() ServeHttp(http)) With {.IsBackground = True}
         httpThread.Start()
     End Sub
 
     Public Sub [Stop]()
         _running = False
-        _udp.Close()
-        _http.Stop()
+        SyncLock _state
+            _udp.ForEach(Sub(u) u.Close())
+            _http.ForEach(Sub(h) h.Stop())
+        End SyncLock
     End Sub
 
-    Private Sub ServeUdp()
+    Private Sub ServeUdp(ByVal udp As UdpClient)
+        Dim at As String = CType(udp.Client.LocalEndPoint, IPEndPoint).Address.ToString()
         Do While _running
             Dim remote As New IPEndPoint(IPAddress.Any, 0)
             Dim request() As Byte
             Try
-                request = _udp.Receive(remote)
+                request = udp.Receive(remote)
             Catch ex As Exception
                 ' Closed by Stop, or a port-unreachable report about an earlier answer.
                 Continue Do
             End Try
             Dim reply() As Byte
             Try
-                reply = Answer(request)
+                reply = Answer(request, at)
             Catch ex As Exception
                 Log.WriteLine("UDP   request failed: " & ex.Message)
                 reply = Ascii("ERR")
             End Try
-            If reply IsNot Nothing Then _udp.Send(reply, reply.Length, remote)
+            If reply IsNot Nothing Then udp.Send(reply, reply.Length, remote)
         Loop
     End Sub
 
-    Private Function Answer(ByVal request() As Byte) As Byte()
+    Private Function Answer(ByVal request() As Byte, ByVal at As String) As Byte()
         SyncLock _state
+            Log.Write(at & " ")
             If request.Length > 0 AndAlso request(0) = AscW("#"c) Then
                 Dim text As String = Encoding.ASCII.GetString(request).TrimEnd(ChrW(13), ChrW(10))
                 Log.WriteLine("UDP < " & text)
@@ -170,6 +185,9 @@ Public Class StandInDevice
             Return prefix & stateKey & " ERR 002"
         End If
         _state(key) = param
+        ' A new address in the loopback range is answered at as well.
+        If key = "NTIP" AndAlso param.StartsWith("127.") AndAlso
+            Not _udp.Exists(Function(u) CType(u.Client.LocalEndPoint, IPEndPoint).Address.ToString() = param) Then Listen(IPAddress.Parse(param))
         Return prefix & key & If(param = "", "", " " & param) & " OK"
     End Function
 
@@ -232,11 +250,11 @@ Public Class StandInDevice
     ''' <summary>
     ''' GET /name answers the file of that name from the folder, or 404.
     ''' </summary>
-    Private Sub ServeHttp()
+    Private Sub ServeHttp(ByVal http As TcpListener)
         Do While _running
             Dim client As TcpClient
             Try
-                client = _http.AcceptTcpClient()
+                client = http.AcceptTcpClient()
             Catch ex As Exception
                 Continue Do
             End Try
@@ -247,7 +265,7 @@ Public Class StandInDevice
                     Dim requestLine As String = reader.ReadLine()
                     Do While Not String.IsNullOrEmpty(reader.ReadLine())
                     Loop
-                    Log.WriteLine("HTTP < " & requestLine)
+                    Log.WriteLine(CType(http.LocalEndpoint, IPEndPoint).Address.ToString() & " HTTP < " & requestLine)
                     Dim parts() As String = requestLine.Split(" "c)
                     Dim fileName As String = Path.Combine(Folder, Path.GetFileName(Uri.UnescapeDataString(parts(1))))
                     Dim status As String = "404 Not Found"
