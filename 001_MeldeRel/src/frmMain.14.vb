@@ -446,14 +446,18 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Device > Discover: lists the units that answered and connects to the one chosen over UDP,
-    ''' leaving the menus as Device > Connect does.
+    ''' Device > Discover: lists the units that answered (or says that none did) and connects to the
+    ''' one chosen over UDP, leaving the menus as Device > Connect does.
     ''' </summary>
     Private Sub DiscoverToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DiscoverToolStripMenuItem.Click
         StatusLabel.Text = "Discovering devices ..."
         SelectDeviceDlg.devices.Clear()
         SelectDeviceDlg.devices.AddRange(DiscoverDevices())
         StatusLabel.Text = "Ready"
+        If SelectDeviceDlg.devices.Count = 0 Then
+            MsgBox("No device answered.", MsgBoxStyle.Information)
+            Exit Sub
+        End If
         If SelectDeviceDlg.ShowDialog() <> Windows.Forms.DialogResult.OK OrElse SelectDeviceDlg.selectedDevice Is Nothing Then Exit Sub
 
         Dim d As DeviceDetail = SelectDeviceDlg.selectedDevice
