@@ -43,7 +43,7 @@ Partial Public Class frmMain
             Dim currentProjectFile2 As String = currentProjectFile
             currentProjectFile = currentProjectFile2
             ' The last path segment is the name. For example, "C:\jobs\room.kpr" gives "room.kpr".
-            Dim arr() = currentProjectFile2.Split("\")
+            Dim arr() = currentProjectFile2.Split(PathSeparators)
             Dim projectName = arr(arr.Length - 1)
 
             File.WriteAllText(projectFileFolder & "\info.txt", "ProjectName=" & projectName)
@@ -508,7 +508,7 @@ Partial Public Class frmMain
 
                     StatusLabel.Text = ProccessDescription & "  " & f
                     Me.ProgressBar1.Value = ProgressBar1.Value + 1
-                    Dim sarr() = f.Split("\")
+                    Dim sarr() = f.Split(PathSeparators)
                     Dim fileName = sarr(sarr.Length - 1)
                     ' Only the file name is sent, not its folder, with the byte count and a CR.
                     ' For example, a 2048-byte project file gives "#LOAD projectFile.kpr,2048".

@@ -14,6 +14,8 @@ Partial Public Class frmMain
     '**************************************************************************
     '                        G L O B A L     V A R I A B L E S              
     '**************************************************************************
+    ' Names are cut at either: Mono's file dialogs and folder listings give "/", the program builds with "\".
+    Private Shared ReadOnly PathSeparators() As Char = {"\"c, "/"c}
 
 #End Region
 
@@ -34,7 +36,7 @@ Partial Public Class frmMain
         currentProjectFile = projectFile
         ' Length runs from the last backslash to the last dot, so the name keeps its trailing dot
         ' and "kpr" or "cfg" can be appended. "C:\p\Room.kpr" gives "Room." here.
-        Dim filenameForZip As String = projectFile.Substring(projectFile.LastIndexOf("\") + 1, projectFile.LastIndexOf(".") - projectFile.LastIndexOf("\"))
+        Dim filenameForZip As String = projectFile.Substring(projectFile.LastIndexOfAny(PathSeparators) + 1, projectFile.LastIndexOf(".") - projectFile.LastIndexOfAny(PathSeparators))
         saveDialog.DefaultExt = "*.kpr"
         saveDialog.Filter = "Telvilor RC-SV Project Files (*.kpr)|*.kpr"
         saveDialog.InitialDirectory = Directory.GetCurrentDirectory
@@ -54,7 +56,7 @@ Partial Public Class frmMain
         If result = 1 Then
             Dim filefromgui = saveDialog.FileName
             currentProjectFile = filefromgui
-            fileNameForSaveas = saveDialog.FileName.Substring(saveDialog.FileName.LastIndexOf("\") + 1, saveDialog.FileName.LastIndexOf(".") - saveDialog.FileName.LastIndexOf("\"))
+            fileNameForSaveas = saveDialog.FileName.Substring(saveDialog.FileName.LastIndexOfAny(PathSeparators) + 1, saveDialog.FileName.LastIndexOf(".") - saveDialog.FileName.LastIndexOfAny(PathSeparators))
             ' The FileName property contains the selected file name
             Dim filenameForZip2 As String = filefromgui.Substring(0, filefromgui.LastIndexOf("."))
             Dim filelocationForZip2 As String = filefromgui.Substring(0, filefromgui.LastIndexOf(".")) & ".kpr"
@@ -79,7 +81,7 @@ Partial Public Class frmMain
             currentProjectFile = saveDialog.InitialDirectory & "\" & saveDialog.FileName
 
             'now get the name : 1 name for the module Name AND EXTENSION FOR THE config
-            fileNameForSaveas = saveDialog.FileName.Substring(saveDialog.FileName.LastIndexOf("\") + 1, saveDialog.FileName.LastIndexOf(".") - saveDialog.FileName.LastIndexOf("\"))
+            fileNameForSaveas = saveDialog.FileName.Substring(saveDialog.FileName.LastIndexOfAny(PathSeparators) + 1, saveDialog.FileName.LastIndexOf(".") - saveDialog.FileName.LastIndexOfAny(PathSeparators))
 
 
             SaveProjectFileToolStripMenuItem.Text = "Save " & saveDialog.FileName & " As..."
@@ -114,8 +116,8 @@ Partial Public Class frmMain
 
         Dim result As Integer = loadDialog.ShowDialog()
         If result = 1 Then
-            Dim fileDirectory As String = loadDialog.FileName.Substring(0, loadDialog.FileName.LastIndexOf("\"))
-            fileNameForLoad = loadDialog.FileName.Substring(loadDialog.FileName.LastIndexOf("\") + 1, loadDialog.FileName.LastIndexOf(".") - loadDialog.FileName.LastIndexOf("\"))
+            Dim fileDirectory As String = loadDialog.FileName.Substring(0, loadDialog.FileName.LastIndexOfAny(PathSeparators))
+            fileNameForLoad = loadDialog.FileName.Substring(loadDialog.FileName.LastIndexOfAny(PathSeparators) + 1, loadDialog.FileName.LastIndexOf(".") - loadDialog.FileName.LastIndexOfAny(PathSeparators))
             Dim tempFileDir As String = fileDirectory & "\" & "TelvilorTempFolder"
 
 
@@ -156,7 +158,7 @@ Partial Public Class frmMain
                 Dim allFiles As String() = System.IO.Directory.GetFiles(tempFileDir)
                 For Each FoundFile As String In allFiles
                     ' FoundFile will be like "PathToFolder\FileName.extension"
-                    Dim fName As String = FoundFile.Substring(FoundFile.LastIndexOf("\") + 1, FoundFile.Length - FoundFile.LastIndexOf("\") - 1)
+                    Dim fName As String = FoundFile.Substring(FoundFile.LastIndexOfAny(PathSeparators) + 1, FoundFile.Length - FoundFile.LastIndexOfAny(PathSeparators) - 1)
 
                     ' A driver is any file whose path contains ".drv". It is added only when no
                     ' driver of that file name is already known.
@@ -203,8 +205,8 @@ Partial Public Class frmMain
 
 
 
-            Dim fileDirectory As String = currentProjectFile.Substring(0, currentProjectFile.LastIndexOf("\"))
-            Dim fileNameForLoad As String = currentProjectFile.Substring(currentProjectFile.LastIndexOf("\") + 1, currentProjectFile.LastIndexOf(".") - currentProjectFile.LastIndexOf("\"))
+            Dim fileDirectory As String = currentProjectFile.Substring(0, currentProjectFile.LastIndexOfAny(PathSeparators))
+            Dim fileNameForLoad As String = currentProjectFile.Substring(currentProjectFile.LastIndexOfAny(PathSeparators) + 1, currentProjectFile.LastIndexOf(".") - currentProjectFile.LastIndexOfAny(PathSeparators))
             Dim tempFileDir As String = fileDirectory & "\" & "TelvilorTempFolder"
 
             SimpleUnzip.UnzipDirectory(filefromgui, tempFileDir)
@@ -225,12 +227,12 @@ Partial Public Class frmMain
                 Dim allFiles As String() = System.IO.Directory.GetFiles(tempFileDir)
                 For Each FoundFile As String In allFiles
                     ' FoundFile will be like "PathToFolder\FileName.extension"
-                    Dim fName As String = FoundFile.Substring(FoundFile.LastIndexOf("\") + 1, FoundFile.Length - FoundFile.LastIndexOf("\") - 1)
+                    Dim fName As String = FoundFile.Substring(FoundFile.LastIndexOfAny(PathSeparators) + 1, FoundFile.Length - FoundFile.LastIndexOfAny(PathSeparators) - 1)
                     If FoundFile.Contains(".drv") Then
                         If Not IsDriverExist(fName) Then
                             'move from temp folder the driver
                             Drivers.GetInstance().AddDriverFromFile(FoundFile)
-                            Drivers.Save(FoundFile)
+                            Drivers.Save(defaultDriversFileName)
                         End If
                     End If
 
@@ -322,7 +324,7 @@ Partial Public Class frmMain
             If currentProjectFile IsNot Nothing And currentProjectFile <> "" Then
                 ' Without ".kpr" in the name, or with no current project, the save goes to
                 ' projectFile.kpr.
-                Dim fileNameOnly As String = filefromgui.Substring(filefromgui.LastIndexOf("\") + 1, filefromgui.Length - (filefromgui.LastIndexOf("\") + 1))
+                Dim fileNameOnly As String = filefromgui.Substring(filefromgui.LastIndexOfAny(PathSeparators) + 1, filefromgui.Length - (filefromgui.LastIndexOfAny(PathSeparators) + 1))
                 If Not (fileNameOnly.Contains(".kpr")) Then
                     currentProjectFile = GetWorkingDirectory() & "\projectFile.kpr"
                     filefromgui = "projectFile.kpr"
@@ -341,7 +343,7 @@ Partial Public Class frmMain
 
         ' Same trick as on Save As: "projectFile.kpr" gives "projectFile.", folder "projectFile"
         ' and config "projectFile.cfg".
-        fileNameForSaveas = filefromgui.Substring(filefromgui.LastIndexOf("\") + 1, filefromgui.LastIndexOf(".") - filefromgui.LastIndexOf("\"))
+        fileNameForSaveas = filefromgui.Substring(filefromgui.LastIndexOfAny(PathSeparators) + 1, filefromgui.LastIndexOf(".") - filefromgui.LastIndexOfAny(PathSeparators))
         newProjFileName = filefromgui.Substring(0, filefromgui.LastIndexOf("."))
         filelocationForZip2 = filefromgui.Substring(0, filefromgui.LastIndexOf(".")) & ".kpr"
         savedDirectoryPath = newProjFileName
