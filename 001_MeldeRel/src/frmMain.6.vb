@@ -353,6 +353,8 @@ Partial Public Class frmMain
         Else
             WindowState = FormWindowState.Normal
         End If
+        ' Under Mono the designer's CenterScreen would be applied after Load and move the window.
+        StartPosition = FormStartPosition.Manual
         Location = Settings.GetInstance.window._location
         Size = Settings.GetInstance.window._size
 
