@@ -48,6 +48,42 @@ Public Class HandlerTests
     End Sub
 
     <Fact>
+    Public Sub SaveAsAndOpenProjectTakeTheSlashNameOfTheFileDialog()
+        Dim f As frmMain = NewMain(NewDir())
+        Dim rev As New Globals.Revision()
+        rev.SetName("1.0")
+        rev.Commands.Add(New Command("Power On", New Byte() {1}))
+        Dim dev As New Globals.Device()
+        dev.SetName("TV")
+        dev.Revisions.Add(rev)
+        Dim vendor As New Globals.Vendor()
+        vendor.SetName("VendorP")
+        vendor.Devices.Add(dev)
+        Drivers.GetInstance().GetVendors().Add(vendor)
+        Dim cmd As Command = PortCommand(f)
+        cmd.SetVendor("VendorP") : cmd.SetDevice("TV") : cmd.SetRevision("1.0")
+        RCDevice.GetInstance().GetButton(0).SetLabel("Projector")
+        RCDevice.GetInstance().GetButton(0).GetMacros()(0).SetCommands(New List(Of Command) From {cmd})
+        ' Mono's file dialogs return "/" paths.
+        Dim kpr As String = NewDir() & "/Room.kpr"
+        Try
+            Assert.Empty(AnswerModals(kpr, AddressOf f.SaveProjectFileToolStripMenuItem.PerformClick))
+            Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(kpr)
+                Assert.Equal({"Room.cfg", "VendorP_TV_1.0.drv"}, zip.EntryFileNames.OrderBy(Function(n) n))
+            End Using
+
+            RCDevice.GetInstance().GetButton(0).SetLabel("Changed")
+            ' The driver is installed already: no question about its commands.
+            Assert.Equal({"Configuration loaded successfully"}, AnswerModals(kpr, AddressOf f.LoadProjectToolStripMenuItem.PerformClick))
+            Assert.Equal("Projector", RCDevice.GetInstance().GetButton(0).GetLabel())
+            Assert.Equal("Save Room.kpr", f.SaveToolStripMenuItem1.Text)
+        Finally
+            Drivers.GetInstance().GetVendors().Remove(vendor)
+            ClearButtons()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DiscoverListsTheStandInAndConnectsToTheChosenOne()
         Dim unit As New DeviceStandIn.StandInDevice()
         unit.UdpPort = 0

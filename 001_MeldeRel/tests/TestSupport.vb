@@ -84,6 +84,37 @@ Friend Module TestSupport
     End Sub
 
     ''' <summary>
+    ''' Runs job and answers the modal windows it opens, which Mono draws as forms: a file dialog gets
+    ''' fileName typed in and its Open/Save button, any other window is closed. Returns the texts of
+    ''' the closed ones (a message box's message, else the form's name).
+    ''' </summary>
+    Function AnswerModals(ByVal fileName As String, ByVal job As Action) As List(Of String)
+        Dim closed As New List(Of String)
+        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim answer As EventHandler = Sub(s, e)
+                                         For Each open As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal AndAlso w.Visible).ToList()
+                                             Dim owner As FieldInfo = open.GetType().GetField("owner", flags)
+                                             Dim dlg As FileDialog = If(owner Is Nothing, Nothing, TryCast(owner.GetValue(open), FileDialog))
+                                             If dlg IsNot Nothing Then
+                                                 CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = fileName
+                                                 CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
+                                             Else
+                                                 Dim message As FieldInfo = open.GetType().GetField("msgbox_text", flags)
+                                                 closed.Add(If(message Is Nothing, open.Name, CStr(message.GetValue(open))))
+                                                 open.Close()
+                                             End If
+                                         Next
+                                     End Sub
+        AddHandler Application.Idle, answer
+        Try
+            job()
+        Finally
+            RemoveHandler Application.Idle, answer
+        End Try
+        Return closed
+    End Function
+
+    ''' <summary>
     ''' Runs job with the registry's working directory (where the program finds it at start, Save and
     ''' Read Configuration) set to dir as the working-directory dialog stores it, then puts the value
     ''' back as it was before (removed when there was none).
