@@ -533,9 +533,9 @@ Partial Public Class frmMain
             If Me.rbnDelaySeconds.Checked Then
                 delay = delay
             Else
-                ' Without the seconds option the value is multiplied by 1000 and rounded to one
-                ' decimal: 2 gives 2000.
-                delay = Math.Round(delay * 1000, 1)
+                ' Without the seconds option the text is read as milliseconds and rounded to one
+                ' decimal of a second: 1500 gives 1.5.
+                delay = Math.Round(delay / 1000, 1)
             End If
         End If
         cmd.SetDelay(delay)
