@@ -672,6 +672,8 @@ Partial Public Class frmMain
         pnlButtonProps.Enabled = False
         pnlButtonProps.Visible = False
         lstCommands.Items.Clear()
+        ' The emptied pane no longer edits the command that was open in it.
+        editCommand = Nothing
         RefreshButtonLabel()
     End Sub
 
