@@ -547,6 +547,10 @@ Partial Public Class frmMain
         Dim currentIndex As Integer = RCDevice.GetInstance().GetCurrentButtonIndex()
         Dim ib As RCButton = RCDevice.GetInstance().GetCurrentButton()
         If (ib Is Nothing) Then Return
+        ' The hold timings show this button's, and their TextChanged handlers write into it.
+        currentRCButton = ib
+        txtStartAfter.Text = ib.StartAfter.ToString()
+        txtRepeatEvery.Text = ib.RepeatEvery.ToString()
 
 
         Dim macroIndex As Integer = ib.GetCurrentMacroIndex()

@@ -666,6 +666,8 @@ Partial Public Class frmMain
                     currentButton.ClearMacros()
                     currentButton.SetMacros(RCMacro.RCMacroListFromCommandsList(currentConfig.buttons(i).macros))
                     currentButton.SetMode(currentConfig.buttons(i).mode)
+                    currentButton.StartAfter = currentConfig.buttons(i).startAfter
+                    currentButton.RepeatEvery = currentConfig.buttons(i).repeatEvery
 
                     'NewStyle
                     Select Case RCDevice.GetInstance.CurrentConfigurationSetup._standAloneDevice

@@ -135,6 +135,9 @@ Partial Public Class frmMain
 
             config.buttons(i).mode = ButtonModes.MACRO_ON_RELEASE
             config.buttons(i).name = ""
+            ' The hold timings go back to those of a new RCButton, which the buttons take from here.
+            config.buttons(i).startAfter = 0
+            config.buttons(i).repeatEvery = 5
             ' A new list is assigned rather than the old one cleared, so any other holder of the
             ' old list still sees its commands.
             config.buttons(i).commands = New List(Of Command)
