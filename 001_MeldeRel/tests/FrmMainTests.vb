@@ -34,6 +34,8 @@ Public Class FrmMainTests
                                      Finally
                                          Global.MeldeRel.My.MyProject.Forms.m_frmMain = Nothing
                                          f.Dispose()
+                                         ' A form raises Shown only once: the next start gets a new notice.
+                                         Global.MeldeRel.My.MyProject.Forms.NoDriversNoticeDlg = Nothing
                                          SetInstance(GetType(RCDevice), Nothing)
                                          SetInstance(GetType(Settings), oldSettings)
                                      End Try
@@ -47,6 +49,35 @@ Public Class FrmMainTests
         Dim drawn As Collection = CType(GetField(f, "deviceButtons"), Collection)
         Return drawn.Cast(Of Button)().OrderBy(Function(b) CType(b.Tag, Globals.DeviceButtonGUI).Index).ToList()
     End Function
+
+    ''' <summary>
+    ''' Clicks keypad button 1 and makes a new command for it in the editor: "Screen down", Open on
+    ''' RELAY_1.
+    ''' </summary>
+    Private Shared Function NewRelayCommand(ByVal f As frmMain) As Command
+        KeypadButtons(f)(0).PerformClick()
+        f.btnNew.PerformClick()
+        f.txtCommandDescription.Text = "Screen down"
+        f.cmbxPorts.SelectedIndex = f.cmbxPorts.Items.Cast(Of Globals.PortMap)().ToList().FindIndex(Function(p) p.portName = "RELAY_1")
+        f.cmbxCommands.SelectedIndex = f.cmbxCommands.FindStringExact("Open")
+        Return CType(f.lstCommands.SelectedItem, Command)
+    End Function
+
+    ''' <summary>
+    ''' Runs job, answering Yes (or OK) to every message box it opens (under Mono a message box is a
+    ''' form of its own).
+    ''' </summary>
+    Private Shared Sub AnsweringMessageBoxes(ByVal job As Action)
+        Using answer As New Timer() With {.Interval = 50}
+            AddHandler answer.Tick, Sub()
+                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.GetType().Name = "MessageBoxForm").ToList()
+                                            box.DialogResult = DialogResult.Yes
+                                        Next
+                                    End Sub
+            answer.Start()
+            job()
+        End Using
+    End Sub
 
     <Fact>
     Public Sub FirstStartDrawsTheDefaultKeypadWithNoButtonSelected()
@@ -89,6 +120,60 @@ Public Class FrmMainTests
                                   Dim script As String = f.WriteMacroScript(2).ToString()
                                   Assert.StartsWith(vbCrLf & "EXECUTE_WHENEVER(Buttons(RC_Keypad,2,""Pressed""))", script)
                                   Assert.Contains(vbTab & vbTab & "Relay_Open(RELAY_1)" & vbCrLf & vbTab & vbTab & "MacroMutex=0", script)
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WriteConfigurationKeepsTheCommandOpenInTheEditor()
+        Dim folder As String = NewDir()
+        Dim device As New DeviceStandIn.StandInDevice() With {.UdpPort = 0, .HttpPort = 0, .Folder = folder, .Log = TextWriter.Null}
+        device.Start()
+        Try
+            WithStartedMain(True, Sub(f, wd)
+                                      Assert.True(f.ConnectDevice(Globals.CommunicationMethods.Ethernet_UDP, "127.0.0.1", device.UdpPort, 1))
+                                      Dim cmd As Command = NewRelayCommand(f)
+
+                                      AnsweringMessageBoxes(Sub() Run(f, "btnWriteConfig_Click", Nothing, Nothing))
+
+                                      Assert.Equal(Globals.Ports.RELAY_1, cmd.Port)
+                                      Assert.Contains("Relay_Open(RELAY_1)", File.ReadAllText(Path.Combine(folder, "Script.ini")))
+                                  End Sub)
+        Finally
+            device.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DuplicateReadsTheDelayInMilliseconds()
+        WithStartedMain(True, Sub(f, wd)
+                                  NewRelayCommand(f)
+                                  f.rbnDelayMilliseconds.Checked = True
+                                  f.txtDelay.Text = "500"
+
+                                  f.btnDuplicate.PerformClick()
+
+                                  Assert.Equal(0.5, CType(f.lstCommands.SelectedItem, Command).GetDelay())
+                              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HoldTimingsGoToTheButtonAndComeBackWithTheConfiguration()
+        WithStartedMain(True, Sub(f, wd)
+                                  KeypadButtons(f)(0).PerformClick()
+                                  f.cmbxButtonMode.SelectedIndex = f.cmbxButtonMode.Items.Cast(Of Globals.ButtonModeOption)().ToList().FindIndex(Function(o) o.Mode = Globals.ButtonModes.MACRO_ON_HOLD)
+                                  f.txtStartAfter.Text = "7"
+                                  f.txtRepeatEvery.Text = "3"
+                                  Dim cfg As String = Path.Combine(wd, "hold.cfg")
+                                  Run(f, "SaveConfiguration", cfg, False)
+                                  ' An edit after the save, which the load takes back.
+                                  f.txtStartAfter.Text = "1"
+
+                                  Assert.True(CBool(Run(f, "LoadConfiguration", cfg)))
+                                  KeypadButtons(f)(0).PerformClick()
+
+                                  Dim button As RCButton = RCDevice.GetInstance().GetButton(0)
+                                  Assert.Equal({7.0, 3.0}, {button.StartAfter, button.RepeatEvery})
+                                  Assert.Equal("7", f.txtStartAfter.Text)
                               End Sub)
     End Sub
 End Class
