@@ -619,6 +619,8 @@ Partial Public Class frmMain
 
             grpRCCommand.Controls.Add(lblButtonColor)
             grpRCCommand.Controls.Add(cmbxState)
+            ' It lies over the Vendor and Device combos, so it is brought above them.
+            cmbxState.BringToFront()
             grpRCCommand.Controls.Add(lblState)
             ' On this port the command list holds the button to color.
             lblDriverCommandsList.Text = "Button ID"
