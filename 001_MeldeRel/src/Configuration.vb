@@ -26,6 +26,10 @@ Public Class Configuration
         Next
         portMappings = New List(Of Globals.PortMap)
         deviceProps = New Globals.DeviceProperties
+        ' Empty, as ClearConfiguration makes them, so a first start hands the device lists to fill.
+        rc4Macros = New List(Of RCMacro)
+        rc4In2Macros = New List(Of RCMacro)
+        monitorEventsMacros = New List(Of RCMacro)
     End Sub
 	Public Sub AddDefaultPorts()
 		Dim portNames() As String = [Enum].GetNames(GetType(Globals.Ports))
