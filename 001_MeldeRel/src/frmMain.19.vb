@@ -110,6 +110,9 @@ Partial Public Class frmMain
 
         End If
 
+        ' Mono's TabControl breaks when the selected page is removed, so a page that stays is
+        ' selected before any page is removed.
+        tabsDevice.SelectedTab = tabDeviceFrontPanel
         ' The Contains checks keep pages from being added twice when the model is set again.
         If props.Name.Contains("SL-14RC") Then
             ' special tab just for SL-14RC
