@@ -52,7 +52,7 @@ Partial Public Class frmMain
         Dim commandsValid As Boolean = True
 
         Dim sendIRData As String = "IRVal = get_data(IR_IN_" + IRInput.ToString + ")" + vbCrLf
-        Dim IRMainStr As String = "EXECUTE_WHENEVER(was_data_received(IR_IN_" + IRInput.ToString + ")" + vbCrLf
+        Dim IRMainStr As String = "EXECUTE_WHENEVER(was_data_received(IR_IN_" + IRInput.ToString + "))" + vbCrLf
 
         Dim TouchButtonMacroName As String
         Dim RCMacroEvent As RCMacro
