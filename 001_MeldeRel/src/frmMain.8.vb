@@ -409,14 +409,17 @@ Partial Public Class frmMain
         Me.cmbxChannelList.Items.Add("Aux in")
         Me.cmbxChannelList.Items.Add("Mixer")
         Me.cmbxState.DropDownStyle = ComboBoxStyle.DropDownList
-        Me.cmbxState.Items.Clear()
         Me.cmbxIgnoreButton.Items.Clear()
         Me.cmbxLockPanel.Items.Clear()
 
-        Me.cmbxState.Items.Add("On")
-        Me.cmbxState.Items.Add("Off")
-        Me.cmbxState.Items.Add("Fast Blink")
-        Me.cmbxState.Items.Add("Slow Blink")
+        ' The state list is filled once and not cleared: a DropDownList holds the chosen state only
+        ' as its selection, which the next update (its own SelectedIndexChanged runs one) reads.
+        If Me.cmbxState.Items.Count = 0 Then
+            Me.cmbxState.Items.Add("On")
+            Me.cmbxState.Items.Add("Off")
+            Me.cmbxState.Items.Add("Fast Blink")
+            Me.cmbxState.Items.Add("Slow Blink")
+        End If
         Me.cmbxIgnoreButton.Items.Add("Ignore")
         Me.cmbxIgnoreButton.Items.Add("Unignore")
         Me.cmbxLockPanel.Items.Add("Lock")
