@@ -635,6 +635,8 @@ Partial Public Class frmMain
             lblState.Text = "State"
 
             grpRCCommand.Controls.Add(cmbxIgnoreButton)
+            ' Like the Button Color state combo, it lies over the Vendor and Device combos.
+            cmbxIgnoreButton.BringToFront()
             grpRCCommand.Controls.Add(lblState)
             cmbxIgnoreButton.Visible = True
             lblState.Visible = True
