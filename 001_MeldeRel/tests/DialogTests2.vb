@@ -3,7 +3,7 @@ Imports MeldeRel
 Public Class DialogTests2
 
     <Fact>
-    Public Sub DriverManagerAddsACommandThatDriversHoldsAndSaves()
+    Public Sub DriverManagerAddsACommandAndAQueryThatDriversHoldsAndSaves()
         Dim driversFile As String = Path.Combine(Path.GetTempPath(), "drivers-" & Guid.NewGuid().ToString("N") & ".xml")
         ' Save writes to the main form's drivers file name.
         Dim main As frmMain = Global.MeldeRel.My.MyProject.Forms.frmMain
@@ -21,44 +21,20 @@ Public Class DialogTests2
             dlg.txtName.Text = "Power On"
             dlg.txtBytes.Text = """PW"",0x0D"
             dlg.btnAdd.PerformClick()
-            dlg.btnSave.PerformClick()
-
-            Dim rev As Globals.Revision = New Globals.DriverTreeNode("VendorT2\DeviceT2\RevT2").GetRevision()
-            Assert.Equal(New Byte() {80, 87, 13}, rev.GetCommands().Single(Function(c) c.GetName() = "Power On").Bytes)
-            Assert.Contains("Power On", File.ReadAllText(driversFile))
-        Finally
-            dlg.Dispose()
-            Drivers.GetInstance().GetVendors().RemoveAll(Function(v) v.Name = "VendorT2")
-            File.Delete(driversFile)
-            main.defaultDriversFileName = oldFile
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub DriverManagerAddsAPowerStatusQueryThatSaves()
-        Dim driversFile As String = Path.Combine(Path.GetTempPath(), "drivers-" & Guid.NewGuid().ToString("N") & ".xml")
-        Dim main As frmMain = Global.MeldeRel.My.MyProject.Forms.frmMain
-        Dim oldFile As String = main.defaultDriversFileName
-        main.defaultDriversFileName = driversFile
-        Dim dlg As New ManagerDriverDlg()
-        Try
-            dlg.Show()
-            dlg.RefreshTree()
-            For Each name As String In New String() {"VendorQ2", "DeviceQ2", "RevQ2"}
-                dlg.txtName.Text = name
-                dlg.btnAdd.PerformClick()
-            Next
-            ' The revision's first query is the one the write sends as its power status.
+            ' Beside the selected command, under its revision: the first query, sent as its power status.
             dlg.txtName.Text = "Power Status"
             dlg.btnAddQuery.PerformClick()
             dlg.btnSave.PerformClick()
 
+            Dim rev As Globals.Revision = New Globals.DriverTreeNode("VendorT2\DeviceT2\RevT2").GetRevision()
+            Assert.Equal(New Byte() {80, 87, 13}, rev.GetCommands().Single(Function(c) c.GetName() = "Power On").Bytes)
             Dim saved As String = File.ReadAllText(driversFile)
+            Assert.Contains("Power On", saved)
             Assert.Contains("<QueryName>Power Status</QueryName>", saved)
             Assert.Contains("<QueryType>POWER</QueryType>", saved)
         Finally
             dlg.Dispose()
-            Drivers.GetInstance().GetVendors().RemoveAll(Function(v) v.Name = "VendorQ2")
+            Drivers.GetInstance().GetVendors().RemoveAll(Function(v) v.Name = "VendorT2")
             File.Delete(driversFile)
             main.defaultDriversFileName = oldFile
         End Try
