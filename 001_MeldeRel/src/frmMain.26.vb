@@ -34,7 +34,7 @@ Partial Public Class frmMain
 
         Dim projectFile As String = currentProjectFile
         currentProjectFile = projectFile
-        ' Length runs from the last backslash to the last dot, so the name keeps its trailing dot
+        ' Length runs from the last "\" or "/" to the last dot, so the name keeps its trailing dot
         ' and "kpr" or "cfg" can be appended. "C:\p\Room.kpr" gives "Room." here.
         Dim filenameForZip As String = projectFile.Substring(projectFile.LastIndexOfAny(PathSeparators) + 1, projectFile.LastIndexOf(".") - projectFile.LastIndexOfAny(PathSeparators))
         saveDialog.DefaultExt = "*.kpr"
