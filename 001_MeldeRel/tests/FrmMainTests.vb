@@ -65,22 +65,6 @@ Public Class FrmMainTests
         Return CType(f.lstCommands.SelectedItem, Command)
     End Function
 
-    ''' <summary>
-    ''' Runs job, answering Yes (or OK) to every message box it opens (under Mono a message box is a
-    ''' form of its own).
-    ''' </summary>
-    Private Shared Sub AnsweringMessageBoxes(ByVal job As Action)
-        Using answer As New Timer() With {.Interval = 50}
-            AddHandler answer.Tick, Sub()
-                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.GetType().Name = "MessageBoxForm").ToList()
-                                            box.DialogResult = DialogResult.Yes
-                                        Next
-                                    End Sub
-            answer.Start()
-            job()
-        End Using
-    End Sub
-
     <Fact>
     Public Sub FirstStartDrawsTheDefaultKeypadWithNoButtonSelected()
         WithStartedMain(False, Sub(f, wd)
@@ -153,7 +137,7 @@ Public Class FrmMainTests
                                       Assert.True(f.ConnectDevice(Globals.CommunicationMethods.Ethernet_UDP, "127.0.0.1", device.UdpPort, 1))
                                       Dim cmd As Command = NewRelayCommand(f)
 
-                                      AnsweringMessageBoxes(Sub() Run(f, "btnWriteConfig_Click", Nothing, Nothing))
+                                      AnswerModals("", Sub() Run(f, "btnWriteConfig_Click", Nothing, Nothing))
 
                                       Assert.Equal(Globals.Ports.RELAY_1, cmd.Port)
                                       Assert.Contains("Relay_Open(RELAY_1)", File.ReadAllText(Path.Combine(folder, "Script.ini")))

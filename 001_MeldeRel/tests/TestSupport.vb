@@ -85,8 +85,8 @@ Friend Module TestSupport
 
     ''' <summary>
     ''' Runs job and answers the modal windows it opens, which Mono draws as forms: a file dialog gets
-    ''' fileName typed in and its Open/Save button, any other window is closed. Returns the texts of
-    ''' the closed ones (a message box's message, else the form's name).
+    ''' fileName typed in and its Open/Save button, any other window is answered Yes (or OK). Returns
+    ''' the texts of the answered ones (a message box's message, else the form's name).
     ''' </summary>
     Function AnswerModals(ByVal fileName As String, ByVal job As Action) As List(Of String)
         Dim closed As New List(Of String)
@@ -101,7 +101,7 @@ Friend Module TestSupport
                                              Else
                                                  Dim message As FieldInfo = open.GetType().GetField("msgbox_text", flags)
                                                  closed.Add(If(message Is Nothing, open.Name, CStr(message.GetValue(open))))
-                                                 open.Close()
+                                                 open.DialogResult = DialogResult.Yes
                                              End If
                                          Next
                                      End Sub
