@@ -150,12 +150,14 @@ Public Class RCButton
     End Sub
 
     ''' <summary>
-    ''' Mode, label and commands are reset. MacrosCount, colour, group and the macro objects
-    ''' themselves are kept.
+    ''' Mode with its hold timings, label and commands are reset. MacrosCount, colour, group and
+    ''' the macro objects themselves are kept.
     ''' </summary>
     Public Sub ResetDefault()
 
         Me.SetMode(ButtonModes.MACRO_ON_RELEASE)
+        _startAfter = 0
+        _repeatEvery = 5
         Me.SetLabel(String.Empty)
 
         For Each macro As RCMacro In Me.GetMacros()
@@ -171,6 +173,8 @@ Public Class RCButton
         End If
 
         Me.SetMode(otherButton.GetMode())
+        Me.StartAfter = otherButton.StartAfter
+        Me.RepeatEvery = otherButton.RepeatEvery
         ' MacrosCount is copied before the current index, so the index is clamped against the
         ' new count.
         Me.MacrosCount = otherButton.MacrosCount

@@ -180,4 +180,25 @@ Public Class FrmMainTests
                                   Assert.Equal("7", f.txtStartAfter.Text)
                               End Sub)
     End Sub
+
+    <Fact>
+    Public Sub SwapButtonsCarriesTheHoldTimingsWithTheButton()
+        WithStartedMain(True, Sub(f, wd)
+                                  KeypadButtons(f)(1).PerformClick()
+                                  f.cmbxButtonMode.SelectedIndex = f.cmbxButtonMode.Items.Cast(Of Globals.ButtonModeOption)().ToList().FindIndex(Function(o) o.Mode = Globals.ButtonModes.MACRO_ON_HOLD)
+                                  f.txtStartAfter.Text = "7"
+                                  f.txtRepeatEvery.Text = "3"
+                                  ' With button 2 selected, button 1 is right-clicked (the menu key's message) and swapped with it.
+                                  Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                  Dim first As Button = KeypadButtons(f)(0)
+                                  wndProc.Invoke(first, {Message.Create(first.Handle, &H7B, first.Handle, New IntPtr(-1))})
+                                  f.SwapButtonMenuItem.PerformClick()
+                                  f.ContextMenuDeviceButton.Close()
+
+                                  Dim button1 As RCButton = RCDevice.GetInstance().GetButtonByVisualIndex(1)
+                                  Dim button2 As RCButton = RCDevice.GetInstance().GetButtonByVisualIndex(2)
+                                  Assert.Equal({7.0, 3.0}, {button1.StartAfter, button1.RepeatEvery})
+                                  Assert.Equal({0.0, 5.0}, {button2.StartAfter, button2.RepeatEvery})
+                              End Sub)
+    End Sub
 End Class
