@@ -3358,6 +3358,8 @@ Public Module Globals
         Private _queryExceptedResult(4) As ExceptedResult
         Private _queryFormat As New QueryFormat
         Private _queryName As String
+        ' Written and read once, under the Alerts property.
+        <XmlIgnore()> _
         Public _alerts As List(Of Alerts)
         Public _queryExpectedResultKdrString As String
         Public _queryGeneralSettingsKdrString As String

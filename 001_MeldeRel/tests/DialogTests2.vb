@@ -24,14 +24,21 @@ Public Class DialogTests2
             ' Beside the selected command, under its revision: the first query, sent as its power status.
             dlg.txtName.Text = "Power Status"
             dlg.btnAddQuery.PerformClick()
+            Dim rev As Globals.Revision = New Globals.DriverTreeNode("VendorT2\DeviceT2\RevT2").GetRevision()
+            rev.Queries(0).Alerts.Add(New Globals.Alerts With {._value = "900"})
+            rev.Queries(0).Alerts.Add(New Globals.Alerts With {._value = "1000"})
             dlg.btnSave.PerformClick()
 
-            Dim rev As Globals.Revision = New Globals.DriverTreeNode("VendorT2\DeviceT2\RevT2").GetRevision()
             Assert.Equal(New Byte() {80, 87, 13}, rev.GetCommands().Single(Function(c) c.GetName() = "Power On").Bytes)
             Dim saved As String = File.ReadAllText(driversFile)
             Assert.Contains("Power On", saved)
             Assert.Contains("<QueryName>Power Status</QueryName>", saved)
             Assert.Contains("<QueryType>POWER</QueryType>", saved)
+            ' Read back as a start reads the file, the query has its two alerts, not four.
+            Using reader As New StreamReader(driversFile)
+                Dim vendors = CType(New Xml.Serialization.XmlSerializer(GetType(List(Of Globals.Vendor))).Deserialize(reader), List(Of Globals.Vendor))
+                Assert.Equal(2, vendors.Single(Function(v) v.Name = "VendorT2").Devices(0).Revisions(0).Queries(0).Alerts.Count)
+            End Using
         Finally
             dlg.Dispose()
             Drivers.GetInstance().GetVendors().RemoveAll(Function(v) v.Name = "VendorT2")
