@@ -138,10 +138,13 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub SendingWebFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendingWebFilesToolStripMenuItem.Click
+        ' The run starts from 0, as the write's does; a write leaves the bar at its maximum.
+        ProgressBar1.Value = 0
         If Not SendingWebFilesToDevice() Then MsgBox("Sending web files failed.")
     End Sub
 
     Private Sub SendingGLWebPageToDeviceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendingGLWebPageToDeviceToolStripMenuItem.Click
+        ProgressBar1.Value = 0
         If Not SendWebAccessFolderToDevice() Then MsgBox("Sending web pages failed.")
     End Sub
 
