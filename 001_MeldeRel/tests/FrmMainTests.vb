@@ -65,6 +65,16 @@ Public Class FrmMainTests
         Return CType(f.lstCommands.SelectedItem, Command)
     End Function
 
+    ''' <summary>
+    ''' Clicks keypad button index + 1 and sets it to "Activate while Pressed", Start After 7, Repeat Every 3.
+    ''' </summary>
+    Private Shared Sub HoldAt7And3(ByVal f As frmMain, ByVal index As Integer)
+        KeypadButtons(f)(index).PerformClick()
+        f.cmbxButtonMode.SelectedIndex = f.cmbxButtonMode.Items.Cast(Of Globals.ButtonModeOption)().ToList().FindIndex(Function(o) o.Mode = Globals.ButtonModes.MACRO_ON_HOLD)
+        f.txtStartAfter.Text = "7"
+        f.txtRepeatEvery.Text = "3"
+    End Sub
+
     <Fact>
     Public Sub FirstStartDrawsTheDefaultKeypadWithNoButtonSelected()
         WithStartedMain(False, Sub(f, wd)
@@ -163,10 +173,7 @@ Public Class FrmMainTests
     <Fact>
     Public Sub HoldTimingsGoToTheButtonAndComeBackWithTheConfiguration()
         WithStartedMain(True, Sub(f, wd)
-                                  KeypadButtons(f)(0).PerformClick()
-                                  f.cmbxButtonMode.SelectedIndex = f.cmbxButtonMode.Items.Cast(Of Globals.ButtonModeOption)().ToList().FindIndex(Function(o) o.Mode = Globals.ButtonModes.MACRO_ON_HOLD)
-                                  f.txtStartAfter.Text = "7"
-                                  f.txtRepeatEvery.Text = "3"
+                                  HoldAt7And3(f, 0)
                                   Dim cfg As String = Path.Combine(wd, "hold.cfg")
                                   Run(f, "SaveConfiguration", cfg, False)
                                   ' An edit after the save, which the load takes back.
@@ -184,10 +191,7 @@ Public Class FrmMainTests
     <Fact>
     Public Sub SwapButtonsCarriesTheHoldTimingsWithTheButton()
         WithStartedMain(True, Sub(f, wd)
-                                  KeypadButtons(f)(1).PerformClick()
-                                  f.cmbxButtonMode.SelectedIndex = f.cmbxButtonMode.Items.Cast(Of Globals.ButtonModeOption)().ToList().FindIndex(Function(o) o.Mode = Globals.ButtonModes.MACRO_ON_HOLD)
-                                  f.txtStartAfter.Text = "7"
-                                  f.txtRepeatEvery.Text = "3"
+                                  HoldAt7And3(f, 1)
                                   ' With button 2 selected, button 1 is right-clicked (the menu key's message) and swapped with it.
                                   Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                                   Dim first As Button = KeypadButtons(f)(0)
