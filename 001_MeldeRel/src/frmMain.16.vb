@@ -666,6 +666,7 @@ Partial Public Class frmMain
                     currentButton.ClearMacros()
                     currentButton.SetMacros(RCMacro.RCMacroListFromCommandsList(currentConfig.buttons(i).macros))
                     currentButton.SetMode(currentConfig.buttons(i).mode)
+                    currentButton.MacrosCount = currentConfig.buttons(i).macrosCount
                     currentButton.StartAfter = currentConfig.buttons(i).startAfter
                     currentButton.RepeatEvery = currentConfig.buttons(i).repeatEvery
 

@@ -70,9 +70,13 @@ Public Class FrmMainTests
     ''' </summary>
     Private Shared Sub HoldAt7And3(ByVal f As frmMain, ByVal index As Integer)
         KeypadButtons(f)(index).PerformClick()
-        f.cmbxButtonMode.SelectedIndex = f.cmbxButtonMode.Items.Cast(Of Globals.ButtonModeOption)().ToList().FindIndex(Function(o) o.Mode = Globals.ButtonModes.MACRO_ON_HOLD)
+        SelectMode(f, Globals.ButtonModes.MACRO_ON_HOLD)
         f.txtStartAfter.Text = "7"
         f.txtRepeatEvery.Text = "3"
+    End Sub
+
+    Private Shared Sub SelectMode(ByVal f As frmMain, ByVal mode As Globals.ButtonModes)
+        f.cmbxButtonMode.SelectedIndex = f.cmbxButtonMode.Items.Cast(Of Globals.ButtonModeOption)().ToList().FindIndex(Function(o) o.Mode = mode)
     End Sub
 
     <Fact>
@@ -174,9 +178,14 @@ Public Class FrmMainTests
     Public Sub HoldTimingsGoToTheButtonAndComeBackWithTheConfiguration()
         WithStartedMain(True, Sub(f, wd)
                                   HoldAt7And3(f, 0)
+                                  KeypadButtons(f)(1).PerformClick()
+                                  SelectMode(f, Globals.ButtonModes.MACRO_TOGGLE_STATES)
+                                  f.nudToggleStates.Value = 3
                                   Dim cfg As String = Path.Combine(wd, "hold.cfg")
                                   Run(f, "SaveConfiguration", cfg, False)
-                                  ' An edit after the save, which the load takes back.
+                                  ' Edits after the save, which the load takes back.
+                                  f.nudToggleStates.Value = 2
+                                  KeypadButtons(f)(0).PerformClick()
                                   f.txtStartAfter.Text = "1"
 
                                   Assert.True(CBool(Run(f, "LoadConfiguration", cfg)))
@@ -185,6 +194,7 @@ Public Class FrmMainTests
                                   Dim button As RCButton = RCDevice.GetInstance().GetButton(0)
                                   Assert.Equal({7.0, 3.0}, {button.StartAfter, button.RepeatEvery})
                                   Assert.Equal("7", f.txtStartAfter.Text)
+                                  Assert.Equal(3, RCDevice.GetInstance().GetButton(1).MacrosCount)
                               End Sub)
     End Sub
 
