@@ -30,9 +30,9 @@ namespace Telvilor.Internal.RCConfiguration.Controls
 
 		override public Telvilor.WebGenerator.ValidationResult Validate()
 		{
-			// The code rejects RGBEn only when Configurable is false, which is the opposite of
+			// The code rejects RGBEn only when Configurable is true, which matches
 			// what the message text says.
-			if (RGBEn && !Configurable)
+			if (RGBEn && Configurable)
 				return new Telvilor.WebGenerator.ValidationResult(false, "RGBEn could not be TRUE when Configurable also TRUE. " + GetControlDescription());
 			// Any group id above zero requires Configurable to be false. Zero and negative values
 			// are accepted.
