@@ -127,7 +127,12 @@ namespace Telvilor.Internal.RCConfiguration.Controls
 
             if (null != id1 && null != id2)
             {
-                // Ids are compared as strings, so "10" sorts before "9".
+                // Ids are compared as integers when both parse, otherwise as strings.
+                int n1, n2;
+                if (int.TryParse(id1, out n1) && int.TryParse(id2, out n2))
+                {
+                    return n1.CompareTo(n2);
+                }
                 return id1.CompareTo(id2);
             }
 
