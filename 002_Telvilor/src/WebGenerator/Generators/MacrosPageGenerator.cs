@@ -23,9 +23,8 @@ namespace Telvilor.WebGenerator.Generators
 			string buttonTemplate = ResourceGetter.GetString(ResourceGetter.RMType.ControlTemplates, BUTTON_TEMPLATE_FILE_NAME);
 			string commands = "";
 
-			// This check does not test Names for null, so a Macros object with null Names throws
-			// here before the later check is reached.
-			if (Configuration.Macros == null || Configuration.Macros.Names.Count == 0)
+			// This check also tests Names for null, in the same way as the later check.
+			if (Configuration.Macros == null || Configuration.Macros.Names == null || Configuration.Macros.Names.Count == 0)
 				page = page.Replace(Constants.MACRO_BUTTONS, "");
 			else
 			{
