@@ -24,7 +24,7 @@ namespace Telvilor.WebGenerator.Generators {
                     idStr = "0" + idStr;
                 }
                 template = template.Replace("%SLAVE_ID%", idStr);
-                template = template.Replace("%SLAVE_NAME%", setting.Name);
+                template = template.Replace("%SLAVE_NAME%", System.Net.WebUtility.HtmlEncode(setting.Name));
                 slavesHtml += template;
                 // One init call per secondary controller, so each settings block fetches its own
                 // id on page load.
@@ -32,7 +32,7 @@ namespace Telvilor.WebGenerator.Generators {
             }
             
             html = html.Replace("%SLAVES%", slavesHtml);
-            html = html.Replace("%MASTER_NAME%", Configuration.MasterSettings.Name);
+            html = html.Replace("%MASTER_NAME%", System.Net.WebUtility.HtmlEncode(Configuration.MasterSettings.Name));
  
             html = html.Replace("%SLAVE_SETTINGS_INIT_SCRIPTS%", scriptsHtml);
             // Panels are filled after the body, so their placeholders may also sit inside the
