@@ -32,10 +32,10 @@ namespace Telvilor.WebGenerator.Generators
 			Dictionary<string, List<Command>> irCommandsMap = new Dictionary<string, List<Command>>();
 			List<Command> commandList = Port.Commands;
 
-			// With no command list, the result is an empty page with no navigation or header, not
-			// a template with placeholders left in it.
+			// With no command list, the result is a page with no buttons, not a template with
+			// placeholders left in it.
 			if (commandList == null)
-				return string.Empty;
+				commandList = new List<Command>();
 			
 			foreach (Command command in commandList)
 			{
