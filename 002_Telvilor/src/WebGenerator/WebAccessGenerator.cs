@@ -78,6 +78,31 @@ namespace Telvilor.WebGenerator {
             }
         }
 
+        private void CopyImages(List<RCControl> controls, string id) {
+            int count = 0;
+            string filePath;
+            foreach(RCControl control in controls) {
+                if(control.GetType() == typeof(Telvilor.Internal.RCConfiguration.Controls.Image) &&
+                    File.Exists(((Telvilor.Internal.RCConfiguration.Controls.Image)control).FilePath)) {
+
+                    try {
+                        filePath = Utils.GetPathWithSlash(_configuration.WorkingDirectoryFolder.Path);
+                        // Existing files in the output folder are overwritten.
+                        File.Copy(((Telvilor.Internal.RCConfiguration.Controls.Image)control).FilePath, filePath + "image" + id + "_" + count + "." +  Utils.GetExtension(((Telvilor.Internal.RCConfiguration.Controls.Image)control).FilePath), true);
+                    } catch {
+                        throw new GenerationException(
+                            GenerationResult.Error.CopyResourseFilesToOutputFolderFailed,
+                            "Could not copy image file to the output directory: '" + 
+                            ((Telvilor.Internal.RCConfiguration.Controls.Image)control).FilePath, "");
+                    }
+                }
+                // Numbered as the device page numbers them: images and panel titles alike.
+                if(control.GetType() == typeof(Telvilor.Internal.RCConfiguration.Controls.Image) || control.GetType() == typeof(PanelTitle)) {
+                    count++;
+                }
+            }
+        }
+
         private void CheckAndCreatePath(string path) {
 			if(Directory.Exists(path) == false) {
 				try {
@@ -198,6 +223,11 @@ namespace Telvilor.WebGenerator {
                 // internal error.
                 DeviceXml mainControls = RCXmlConfiguration.Load(configuration.MasterSettings.ConfigurationFilePath);
                 List<RCControl> controls = mainControls.GetAllControls();
+                id = configuration.MasterSettings.ID;
+                if(id.Length == 1) {
+                    id = "0" + id;
+                }
+                CopyImages(controls, id);
                 foreach(SlaveSettings setting in _configuration.SlaveSettings) {
                     id = setting.ID;
                     if(id.Length == 1) {
@@ -206,31 +236,8 @@ namespace Telvilor.WebGenerator {
 
                     if(setting.ConfigurationFilePath != null && File.Exists(setting.ConfigurationFilePath)) {
                         DeviceXml devControls = RCXmlConfiguration.Load(setting.ConfigurationFilePath);
-                        // Controls accumulate across slaves, so images of earlier controllers are
-                        // copied again under each later slave id.
-                        controls.AddRange(devControls.GetAllControls());
-                        int count;
-                        string filePath;
-                        foreach(RCControl control in controls) {
-                            // The counter restarts for every control, so every image of one slave
-                            // is written as "image<id>_0" and overwrites the previous one.
-                            count = 0;
-                            if(control.GetType() == typeof(Telvilor.Internal.RCConfiguration.Controls.Image) &&
-                                File.Exists(((Telvilor.Internal.RCConfiguration.Controls.Image)control).FilePath)) {
-
-                                try {
-                                    filePath = Utils.GetPathWithSlash(_configuration.WorkingDirectoryFolder.Path);
-                                    // Existing files in the output folder are overwritten.
-                                    File.Copy(((Telvilor.Internal.RCConfiguration.Controls.Image)control).FilePath, filePath + "image" + id + "_" + count + "." +  Utils.GetExtension(((Telvilor.Internal.RCConfiguration.Controls.Image)control).FilePath), true);
-                                    count++;
-                                } catch {
-                                    throw new GenerationException(
-                                        GenerationResult.Error.CopyResourseFilesToOutputFolderFailed,
-                                        "Could not copy image file to the output directory: '" + 
-                                        ((Telvilor.Internal.RCConfiguration.Controls.Image)control).FilePath, "");
-                                }
-                            }
-                        }
+                        controls = devControls.GetAllControls();
+                        CopyImages(controls, id);
                     }
                 }
                 // copy logo
