@@ -22,7 +22,7 @@ public class WebAccessGeneratorTests : IDisposable
 
     private const string SlaveXml = @"<DeviceXml><Panels><Panel Id=""1""><PanelType>Keypad</PanelType>
 <PanelSize>200,100</PanelSize><PanelPosition>0,0</PanelPosition><PanelTitle Position=""0,0"" Size=""200,20"" Name=""Desk""/>
-<Buttons><Button Id=""1"" Position=""10,30"" Size=""60,30"" FixedLabel=""Go""/><Button Id=""2"" Position=""80,30"" Size=""60,30"" FixedLabel=""Stop""/></Buttons>
+<Buttons><Button Id=""1"" Position=""10,30"" Size=""60,30"" FixedLabel=""Go""/><Button Id=""2"" Position=""80,30"" Size=""60,30"" FixedLabel=""Stop"" RGBEn=""true"" Configurable=""false""/></Buttons>
 </Panel></Panels></DeviceXml>";
 
     private readonly string _dir = Path.Combine(Path.GetTempPath(), "telvilor-" + Guid.NewGuid().ToString("N"));
@@ -65,6 +65,9 @@ public class WebAccessGeneratorTests : IDisposable
     [Fact]
     public void GenerateAndWrite_WritesEveryPageWithTheIniValues()
     {
+        string image = "<Image Position=\"150,60\" Size=\"20,20\" filePath=\"" + Path.Combine(_dir, "logo.png") + "\"/>";
+        File.WriteAllText(_masterXml, MasterXml.Replace("</Panel>", "<Images>" + image + "</Images></Panel>"));
+        File.WriteAllText(Path.Combine(_dir, "RC_63DL.xml"), SlaveXml.Replace("</Panel>", "<Images>" + image + image + "</Images></Panel>"));
         GenerationResult result = new WebAccessGenerator().GenerateAndWrite(_ini);
 
         Assert.True(result.isSuccessful(), result.Description);
@@ -81,8 +84,11 @@ public class WebAccessGeneratorTests : IDisposable
             Assert.DoesNotMatch(new Regex("%[A-Z0-9_]+%"), page);
         }
         Assert.Contains(">Stop<", File.ReadAllText(Path.Combine(_out, "slave2.htm")));
+        Assert.Contains("rgbBtn2", File.ReadAllText(Path.Combine(_out, "slave2.htm")));
+        // The page numbers images after the panel title, each controller under its own id.
+        Assert.Contains("src=\"image01_1.png\"", File.ReadAllText(Path.Combine(_out, "master.htm")));
         Assert.Contains("Acme Player 2.0", File.ReadAllText(Path.Combine(_out, "device_IR_77_1.htm")));
-        foreach (string file in new[] { "device_RS232_3641_1.htm", "main.css", "webaccess.js", "sprites.gif", "logo.png" })
+        foreach (string file in new[] { "device_RS232_3641_1.htm", "main.css", "webaccess.js", "sprites.gif", "logo.png", "image01_1.png", "image02_1.png", "image02_2.png" })
             Assert.True(File.Exists(Path.Combine(_out, file)), file);
     }
 
