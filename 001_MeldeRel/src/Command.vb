@@ -133,7 +133,7 @@ Public Class Command
     ''' Ports 64 to 67 count as IR outputs, and the packets send a reply length of 0 for them.
     ''' </summary>
     Function GetIsIRPort() As Boolean
-        If Me.Port >= 64 And Me.Port <= 67 Then
+        If Me.Port >= PORT_IR_FIRST And Me.Port <= PORT_IR_LAST Then
             Return True
         Else
             Return False
@@ -207,8 +207,8 @@ Public Class Command
         End If
 
         Dim cmdName As String = String.Empty
-        Dim cmdMsDelay As String = String.Empty
-        Dim cmdPortNum As String = String.Empty
+        Dim delayText As String = String.Empty
+        Dim portText As String = String.Empty
         Dim cmdSDForm As String = String.Empty
 
         If String.IsNullOrEmpty(Description) Then
@@ -225,22 +225,22 @@ Public Class Command
         End If
 
         If Delay > 0 Then
-            cmdMsDelay = CStr(Delay) + "s"
+            delayText = CStr(Delay) + "s"
         End If
 
-        cmdPortNum = frmMain.currentConfig.GetPortMapDescription(Port.ToString())
+        portText = frmMain.currentConfig.GetPortMapDescription(Port.ToString())
 
         '25 25 10
         cmdName = cmdName.Substring(0, Math.Min(cmdName.Length, 25)).PadRight(25)
-        cmdMsDelay = cmdMsDelay.PadLeft(6)
-        cmdPortNum = cmdPortNum.PadRight(10)
+        delayText = delayText.PadLeft(6)
+        portText = portText.PadRight(10)
 
         ' When the port maps to a description containing "None", the delay and port columns are
         ' dropped.
-        If cmdPortNum.Contains("None") Then
+        If portText.Contains("None") Then
             cmdSDForm = cmdName
         Else
-            cmdSDForm = cmdName + " " + cmdMsDelay + " " + cmdPortNum
+            cmdSDForm = cmdName + " " + delayText + " " + portText
         End If
 
         Return cmdSDForm
@@ -477,11 +477,9 @@ Public Class Command
 
         ' Over 30 bytes the user is warned and the previous response is left as it was. A length
         ' of 30 fits the Byte ResponseLength.
-        Const MAX_BYTES As Integer = 30
-
         'Fill the response length and bytes
-        If aResponseBytes.Length > MAX_BYTES Then
-            MsgBox("Max. bytes in response is " & MAX_BYTES, MsgBoxStyle.Critical)
+        If aResponseBytes.Length > MAX_RESPONSE_LENGTH Then
+            MsgBox("Max. bytes in response is " & MAX_RESPONSE_LENGTH, MsgBoxStyle.Critical)
             Exit Sub
         Else
             Me.ResponseLength = aResponseBytes.Length
@@ -527,13 +525,13 @@ Public Class Command
 
         If buttonName Is Nothing Then buttonName = ""
         ' Names are cut to 32 characters and zero-padded to fill bytes 8-39.
-        If buttonName.Length > 32 Then buttonName = Left(buttonName, 32)
+        If buttonName.Length > MAX_BUTTON_NAME_LENGTH Then buttonName = Left(buttonName, MAX_BUTTON_NAME_LENGTH)
 
         For i = 0 To buttonName.Length - 1
             commArr(8 + i) = System.Text.Encoding.ASCII.GetBytes(buttonName)(i)
         Next
 
-        For i = buttonName.Length To 31
+        For i = buttonName.Length To MAX_BUTTON_NAME_LENGTH - 1
             commArr(8 + i) = 0
         Next
 
@@ -563,16 +561,16 @@ Public Class Command
             commArr(45) = (len And &HFF&)
 
             For i = 0 To len - 1
-                If (i < 400) Then
+                If (i < MAX_COMMAND_LENGTH) Then
                     commArr(46 + i) = Bytes(i)
                 End If
             Next
 
             ' Reply bytes follow the command bytes only when BranchCase is 2, and the two together
             ' may not exceed 400.
-            If BranchCase = 2 Then
-                If len + resLen > 400 Then
-                    MsgBox("Total bytes for command and response should be less than or equal to " & 400 & ".", MsgBoxStyle.Critical)
+            If BranchCase = BranchCases.Response_Mismatch Then
+                If len + resLen > MAX_COMMAND_LENGTH Then
+                    MsgBox("Total bytes for command and response should be less than or equal to " & MAX_COMMAND_LENGTH & ".", MsgBoxStyle.Critical)
                     Return Nothing
                 End If
 
@@ -624,22 +622,22 @@ Public Class Command
         commArr(5) = Math.Floor(maxNameLen / 256)
         commArr(6) = (maxNameLen Mod 256)
 
-        commArr(55) = macroIndex
-        commArr(56) = commandIndex
+        commArr(PROTOCOL_INDEX_MACRO_INDEX) = macroIndex
+        commArr(PROTOCOL_INDEX_COMMAND_INDEX) = commandIndex
 
         ' The description is cut to 25 ASCII bytes and zero-padded.
-        For i = 0 To 24
+        For i = 0 To MAX_COMMAND_DESCRIPTION_LENGTH - 1
             If i < Description.Length Then
-                commArr(57 + i) = System.Text.Encoding.ASCII.GetBytes(Description)(i)
+                commArr(PROTOCOL_INDEX_COMMAND_DESCRIPTION + i) = System.Text.Encoding.ASCII.GetBytes(Description)(i)
             Else
-                commArr(57 + i) = 0
+                commArr(PROTOCOL_INDEX_COMMAND_DESCRIPTION + i) = 0
             End If
         Next
 
         ' The And rounds Delay to a whole number, stored high byte first, so 300 gives 1 and 44.
-        commArr(82) = Math.Floor((Delay And &HFF00&) / 256)
-        commArr(83) = (Delay And &HFF&)
-        commArr(84) = Port
+        commArr(PROTOCOL_INDEX_COMMAND_DELAY) = Math.Floor((Delay And &HFF00&) / 256)
+        commArr(PROTOCOL_INDEX_COMMAND_DELAY + 1) = (Delay And &HFF&)
+        commArr(PROTOCOL_INDEX_COMMAND_PORT) = Port
 
         If (Bytes IsNot Nothing) Or (ResponseBytes IsNot Nothing) Then
             If Bytes Is Nothing Then
@@ -654,49 +652,49 @@ Public Class Command
                 resLen = ResponseBytes.Length
             End If
 
-            commArr(85) = ((len And &HFF00) / 256)
-            commArr(86) = (len And &HFF)
+            commArr(PROTOCOL_INDEX_COMMAND_LENGTH) = ((len And &HFF00) / 256)
+            commArr(PROTOCOL_INDEX_COMMAND_LENGTH + 1) = (len And &HFF)
 
             For i = 0 To len - 1
-                If (i < 400) Then
-                    commArr(87 + i) = Bytes(i)
+                If (i < MAX_COMMAND_LENGTH) Then
+                    commArr(PROTOCOL_INDEX_COMMAND_BYTES + i) = Bytes(i)
                 End If
             Next
 
-            If BranchCase = 2 Then
-                If len + resLen > 400 Then
-                    MsgBox("Total bytes for command and response should be less than or equal to " & 400 & ".", MsgBoxStyle.Critical)
+            If BranchCase = BranchCases.Response_Mismatch Then
+                If len + resLen > MAX_COMMAND_LENGTH Then
+                    MsgBox("Total bytes for command and response should be less than or equal to " & MAX_COMMAND_LENGTH & ".", MsgBoxStyle.Critical)
                     Return Nothing
                 End If
 
                 For i = 0 To resLen - 1
-                    commArr(87 + len + i) = ResponseBytes(i)
+                    commArr(PROTOCOL_INDEX_COMMAND_BYTES + len + i) = ResponseBytes(i)
                 Next
             End If
         Else
-            commArr(85) = 0
-            commArr(86) = 0
+            commArr(PROTOCOL_INDEX_COMMAND_LENGTH) = 0
+            commArr(PROTOCOL_INDEX_COMMAND_LENGTH + 1) = 0
 
             ' Filler runs from 87 to 410, ending just before the LED masks at 411.
             For i = 0 To 399 - 76
-                commArr(87 + i) = &H55
+                commArr(PROTOCOL_INDEX_COMMAND_BYTES + i) = &H55
             Next
 
         End If
 
         ' Each 32-bit mask goes out low byte first. For example, &H0102 gives 2, 1, 0, 0.
-        commArr(411) = CByte(Math.Floor(LedsEnableFlag / (256 ^ 0)) Mod (256))
-        commArr(412) = CByte(Math.Floor(LedsEnableFlag / (256 ^ 1)) Mod (256))
-        commArr(413) = CByte(Math.Floor(LedsEnableFlag / (256 ^ 2)) Mod (256))
-        commArr(414) = CByte(Math.Floor(LedsEnableFlag / (256 ^ 3)) Mod (256))
-        commArr(415) = CByte(Math.Floor(LedsStatusFlag / (256 ^ 0)) Mod (256))
-        commArr(416) = CByte(Math.Floor(LedsStatusFlag / (256 ^ 1)) Mod (256))
-        commArr(417) = CByte(Math.Floor(LedsStatusFlag / (256 ^ 2)) Mod (256))
-        commArr(418) = CByte(Math.Floor(LedsStatusFlag / (256 ^ 3)) Mod (256))
-        commArr(419) = resLen
-        commArr(420) = ResponseDelay
-        commArr(421) = BranchCase
-        commArr(422) = BranchAct
+        commArr(PROTOCOL_INDEX_COMMAND_LEDS_ENABLE) = CByte(Math.Floor(LedsEnableFlag / (256 ^ 0)) Mod (256))
+        commArr(PROTOCOL_INDEX_COMMAND_LEDS_ENABLE + 1) = CByte(Math.Floor(LedsEnableFlag / (256 ^ 1)) Mod (256))
+        commArr(PROTOCOL_INDEX_COMMAND_LEDS_ENABLE + 2) = CByte(Math.Floor(LedsEnableFlag / (256 ^ 2)) Mod (256))
+        commArr(PROTOCOL_INDEX_COMMAND_LEDS_ENABLE + 3) = CByte(Math.Floor(LedsEnableFlag / (256 ^ 3)) Mod (256))
+        commArr(PROTOCOL_INDEX_COMMAND_LEDS_SET) = CByte(Math.Floor(LedsStatusFlag / (256 ^ 0)) Mod (256))
+        commArr(PROTOCOL_INDEX_COMMAND_LEDS_SET + 1) = CByte(Math.Floor(LedsStatusFlag / (256 ^ 1)) Mod (256))
+        commArr(PROTOCOL_INDEX_COMMAND_LEDS_SET + 2) = CByte(Math.Floor(LedsStatusFlag / (256 ^ 2)) Mod (256))
+        commArr(PROTOCOL_INDEX_COMMAND_LEDS_SET + 3) = CByte(Math.Floor(LedsStatusFlag / (256 ^ 3)) Mod (256))
+        commArr(PROTOCOL_INDEX_COMMAND_RESPONSE_LENGTH) = resLen
+        commArr(PROTOCOL_INDEX_COMMAND_RESPONSE_DELAY) = ResponseDelay
+        commArr(PROTOCOL_INDEX_COMMAND_BRANCH_CASE) = BranchCase
+        commArr(PROTOCOL_INDEX_COMMAND_BRANCH_ACTION) = BranchAct
 
         Return commArr
     End Function
@@ -723,9 +721,9 @@ Public Class Command
         commArr(6) = (maxNameLen Mod 256)
 
         commArr(7) = 1
-        commArr(56) = commandIndex
+        commArr(PROTOCOL_INDEX_COMMAND_INDEX) = commandIndex
 
-        commArr(84) = 255
+        commArr(PROTOCOL_INDEX_COMMAND_PORT) = PORT_UNDEFINED
 
         Return commArr
     End Function

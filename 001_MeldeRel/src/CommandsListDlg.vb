@@ -38,14 +38,14 @@ Public Class CommandsListDlg
         rtbSelectedCommandData.Text = String.Empty
 
         'List Box header
-        Dim temp2 As String = ""
+        Dim header As String = ""
         Dim i As Integer
         ' Each label, such as "007 ", takes four characters, as each response byte does below, so
         ' columns match byte positions.
         For i = 0 To 456
-            temp2 = temp2 & i.ToString.PadLeft(3, "0"c) & " "
+            header = header & i.ToString.PadLeft(3, "0"c) & " "
         Next
-        lstMacroCommandsData.Items.Add(temp2)
+        lstMacroCommandsData.Items.Add(header)
         lstMacroCommandsData.Items.Add("".PadLeft(1824, "="c))
 
         Dim command_number As Integer
@@ -66,8 +66,8 @@ Public Class CommandsListDlg
                 devCommand(6) = 1
                 devCommand(7) = command_index
 
-                devCommand(55) = Macro_index
-                devCommand(56) = command_index
+                devCommand(PROTOCOL_INDEX_MACRO_INDEX) = Macro_index
+                devCommand(PROTOCOL_INDEX_COMMAND_INDEX) = command_index
 
                 Nb_bytes_read = CommSocket.GetInstance.CommunicateWithConnectedDevice(devCommand, devResponse)
                 ' A zero or negative count ends the whole read; rows already listed stay.

@@ -16,12 +16,10 @@ Public Class Configuration
     Public deviceProps As Globals.DeviceProperties
 	Public deviceWebSettings As Globals.DeviceWebSettings
     Public deviceConfigurationSetup As Globals.ConfigurationSetupStructure
-	'[Begin] RC10-125 - Add volume type to config file
 	Public volumeControlType As String
-	'[End] RC10-125
 	Public answersCommandList As List(Of Command)
     Public Sub New()
-        For i = 0 To 47
+        For i = 0 To MAX_BUTTON_COUNT - 1
             buttons(i) = New cfgButton
         Next
         portMappings = New List(Of Globals.PortMap)
@@ -135,10 +133,10 @@ Public Class Configuration
 
             ' Older files with fewer buttons are padded to 48, keeping the existing entries.
             ' Entries past index 47 are left as loaded.
-            If config.buttons.Length < 48 Then
-                ReDim Preserve config.buttons(47)
+            If config.buttons.Length < MAX_BUTTON_COUNT Then
+                ReDim Preserve config.buttons(MAX_BUTTON_COUNT - 1)
             End If
-            For i = 0 To 47
+            For i = 0 To MAX_BUTTON_COUNT - 1
                 If config.buttons(i) Is Nothing Then config.buttons(i) = New cfgButton
                 ' Every button is normalised, including ones that came back Nothing from the file.
                 config.buttons(i).Initialize()

@@ -4,7 +4,7 @@ Public Class ConnectionDetails
     ''' <summary>
     ''' Neither constructor sets this, so it stays 50000 unless a caller assigns it directly.
     ''' </summary>
-    Public _UDPPort As Integer = 50000
+    Public _UDPPort As Integer = UDP_DEFAULT_PORT
     Public _ComPort As Integer
     Public _EthPort As Integer
 
@@ -15,7 +15,7 @@ Public Class ConnectionDetails
         ' Defaults used when nothing is set.
         _CommunicationMethod = Globals.CommunicationMethods.No_Communication
         _IPAddress = "0.0.0.0"
-        _EthPort = 50000
+        _EthPort = UDP_DEFAULT_PORT
         _ComPort = 1
 
     End Sub

@@ -85,8 +85,8 @@ Public Class RCButton
                 value = 0
             End If
 
-            If value > 4 Then
-                value = 4
+            If value > MAX_MACROS_IN_BUTTON Then
+                value = MAX_MACROS_IN_BUTTON
             End If
 
             _macrosCount = value
@@ -129,7 +129,7 @@ Public Class RCButton
         _macros = New List(Of RCMacro)()
         ' Four slots are always created, whatever MacrosCount is, so raising MacrosCount later
         ' needs no new macros.
-        For j As Integer = 0 To 3
+        For j As Integer = 0 To MAX_MACROS_IN_BUTTON - 1
             _macros.Add(New RCMacro())
         Next
 

@@ -41,8 +41,8 @@ Public Class UdpTool
         Dim RegsiterRead() As Byte = {&H0, &H1, &H0, &H4, CByte(ChksumAddition), &H0, &H0}
 
         GroupIP = New Globals.IPAddress(GroupBytes.ToString)
-        GroupEP = New IPEndPoint(127000000001L, 50000)
-        ListenUdp = New UdpClient(50000)
+        GroupEP = New IPEndPoint(127000000001L, UDP_DEFAULT_PORT)
+        ListenUdp = New UdpClient(UDP_DEFAULT_PORT)
         ListenUdp.Connect(GroupEP)
 
         ' Raised on the background thread once port 50000 is bound, before the first receive, so
