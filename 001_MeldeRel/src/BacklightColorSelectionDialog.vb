@@ -17,7 +17,7 @@ Public Class BacklightColorSelectionDialog
         Dim newPanel As Panel
         Dim canCreate As Boolean
         Dim Rval, Gval, Bval As Byte
-        Dim rowv, colv As Byte
+        Dim green, blue As Byte
         Dim red As Byte
         Dim steps() As Byte
         ' All indices used below are 0 to 3, the same range the sliders give (Maximum 3,
@@ -44,28 +44,28 @@ Public Class BacklightColorSelectionDialog
                 'top left cross
                 If r <= 3 And c <= 3 Then
                     red = 3
-                    colv = CByte(r)
-                    rowv = CByte(c)
+                    green = CByte(r)
+                    blue = CByte(c)
                     'bottom left cross
                 ElseIf r > 3 And c <= 2 Then
                     red = 6 - r
-                    colv = 3
-                    rowv = CByte(c)
+                    green = 3
+                    blue = CByte(c)
                     'top right cross
                 ElseIf r <= 3 And c > 3 Then
                     red = 6 - c
-                    colv = CByte(r)
-                    rowv = 3
+                    green = CByte(r)
+                    blue = 3
                 Else
                     canCreate = False
                 End If
 
                 If canCreate = True Then
                     Rval = steps(red)
-                    Gval = steps(colv)
-                    Bval = steps(rowv)
+                    Gval = steps(green)
+                    Bval = steps(blue)
                     newPanel.BackColor = Color.FromArgb(Rval, Gval, Bval)
-                    newPanel.Tag = New BacklightColor(red, colv, rowv, 5)
+                    newPanel.Tag = New BacklightColor(red, green, blue, 5)
                     AddHandler newPanel.MouseClick, AddressOf ColorPanelClicked
                 Else
                     newPanel.BackColor = Color.FromArgb(128, 128, 128)

@@ -148,7 +148,7 @@ Public Class CommSocket
     ''' <summary>
     ''' Serial counterpart of the UDP file send: each packet must be acknowledged without "ERR".
     ''' </summary>
-    Public Function SendFileToDeviceThrowConnectedSerialPort(ByVal packets()() As Byte, ByVal fileName As String) As Boolean
+    Public Function SendFileToDeviceThroughConnectedSerialPort(ByVal packets()() As Byte, ByVal fileName As String) As Boolean
         Dim response() As Byte = Nothing
         For Each packet As Byte() In packets
             If CommunicateWithDeviceCOM(connection._ComPort, packet, response) <= 0 Then Return False

@@ -68,7 +68,7 @@ Public Class ConfigurationSetup
     End Sub
 
     Private Sub FillMasterSlaveDevices()
-        Dim MasterDevices() As String = {"RC-62", _
+        Dim SlaveDevices() As String = {"RC-62", _
                                          "RC-62L", _
                                          "RC-62E", _
                                          "RC-62EL", _
@@ -84,7 +84,7 @@ Public Class ConfigurationSetup
                                          "RC-53DL", _
                                          "RC-53EDL"}
 
-        Dim SlaveDevices() As String = {"SV-551", "SV-552", "SL-1", "SL-12"}
+        Dim MasterDevices() As String = {"SV-551", "SV-552", "SL-1", "SL-12"}
 
         cmbxMaster.Items.Clear()
         cmbxSlave.Items.Clear()
@@ -92,12 +92,12 @@ Public Class ConfigurationSetup
         ' The master combo receives the SV/SL models and the slave combo the RC models.
         ' FindConfiguration relies on this, matching master names like "SV-551" and reading the
         ' "E" from the slave's RC name.
-        For Each Item As String In SlaveDevices
+        For Each Item As String In MasterDevices
             cmbxMaster.Items.Add(Item)
 
         Next
 
-        For Each Item As String In MasterDevices
+        For Each Item As String In SlaveDevices
             cmbxSlave.Items.Add(Item)
         Next
 

@@ -57,7 +57,7 @@ Public Class LoadFirmwareUpgrade
             If CommSocket.GetInstance().CommunicateWithDeviceUDPForSendingConfScript(conn._IPAddress, conn._EthPort, packets, response) <= 0 Then Return False
             Return Encoding.ASCII.GetString(response).Contains("OK")
         Else
-            Return CommSocket.GetInstance().SendFileToDeviceThrowConnectedSerialPort(packets, name)
+            Return CommSocket.GetInstance().SendFileToDeviceThroughConnectedSerialPort(packets, name)
         End If
     End Function
 End Class

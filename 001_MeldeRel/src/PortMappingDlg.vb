@@ -137,7 +137,7 @@ Public Class PortMappingDlg
             Me.tblPorts.Controls.Add(txtDescription, 1, Me.tblPorts.RowCount - 1)
 
             'Add the Validated event handler - responsible for checking if the description is empty
-            AddHandler txtDescription.Validated, AddressOf HandlePortDescriptionTextChanged
+            AddHandler txtDescription.Validated, AddressOf HandlePortDescriptionValidated
 
             'Add the Main Display selection and the Settings label for serial/ethernet ports
             If Not portMap.IsRelayPort() Then
@@ -148,9 +148,9 @@ Public Class PortMappingDlg
                     rdMainDisptlay.Text = ""
                     rdMainDisptlay.AutoSize = False
                     ' All radio buttons share tblPorts as their parent, so checking one clears the
-                    ' others. HandleCmbxMainDisplay then keeps the PortMap flags in step.
+                    ' others. HandleMainDisplayClick then keeps the PortMap flags in step.
                     Me.tblPorts.Controls.Add(rdMainDisptlay, 3, Me.tblPorts.RowCount - 1)
-                    AddHandler rdMainDisptlay.Click, AddressOf HandleCmbxMainDisplay
+                    AddHandler rdMainDisptlay.Click, AddressOf HandleMainDisplayClick
 
                     rdMainDisptlay.Checked = portMap.mainDisplayPort
                     If portMap.portName.Contains("RS232_1") Then
@@ -228,7 +228,7 @@ Public Class PortMappingDlg
     ''' An empty description is stored as the port name, which RefreshPort then shows with the
     ''' empty-field color.
     ''' </summary>
-    Private Sub HandlePortDescriptionTextChanged(sender As Object, e As EventArgs)
+    Private Sub HandlePortDescriptionValidated(sender As Object, e As EventArgs)
         Dim port = Me.GetPortMap(Me.tblPorts.GetCellPosition(sender).Row)
         If (port Is Nothing) Then Exit Sub
         port.portDescription = (CType(sender, TextBox)).Text
@@ -240,7 +240,7 @@ Public Class PortMappingDlg
     ''' Clears the flag on every listed port that also exists in the configuration, then sets it
     ''' only on the clicked port.
     ''' </summary>
-    Private Sub HandleCmbxMainDisplay(sender As Object, e As EventArgs)
+    Private Sub HandleMainDisplayClick(sender As Object, e As EventArgs)
         Dim portMap As Globals.PortMap = Nothing
         Dim configPortMap As Globals.PortMap = Nothing
 
@@ -514,7 +514,7 @@ Public Class PortMappingDlg
             configPortMap = Me.GetConfigurationPortMap(portMap)
             If Not portMap Is Nothing And Not configPortMap Is Nothing Then
                 ' An empty description is saved as the port name, the same rule as
-                ' HandlePortDescriptionTextChanged.
+                ' HandlePortDescriptionValidated.
                 configPortMap.portDescription = CType(IIf(String.IsNullOrEmpty(portMap.portDescription), portMap.portName, portMap.portDescription), String)
                 configPortMap.portDefaultDriver = portMap.portDefaultDriver
                 configPortMap.portSerialParameters = New Globals.SerialParams(portMap.portSerialParameters)

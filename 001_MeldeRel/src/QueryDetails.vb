@@ -175,7 +175,7 @@ Public Class QueryDetails
         ' field as ASCII.
         rbnFormatString.Checked = True
 
-        ' This repeats CheckBox1_CheckedChanged because assigning Checked its current value raises
+        ' This repeats chbxAlertsEnabled_CheckedChanged because assigning Checked its current value raises
         ' no event.
         If chbxAlertsEnabled.Checked Then
             grpAlerts.Enabled = True
@@ -920,7 +920,7 @@ Public Class QueryDetails
         End If
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbxAlertsEnabled.CheckedChanged
+    Private Sub chbxAlertsEnabled_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbxAlertsEnabled.CheckedChanged
         If chbxAlertsEnabled.Checked Then
             grpAlerts.Enabled = True
             ' The flag is written to the query at once, not on Apply or OK.
@@ -1007,7 +1007,7 @@ Public Class QueryDetails
         btnApply.Enabled = True
     End Sub
 
-    Private Sub tabQueryDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tabQueryDetails.SelectedIndexChanged
+    Private Sub tabQueryDetails_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tabQueryDetails.SelectedIndexChanged
         btnApply.Enabled = True
     End Sub
 End Class

@@ -702,7 +702,7 @@ Partial Public Class frmMain
         packetDataLength = CInt((paketsList.Length / 100).ToString())
 
 
-        If Not CommSocket.GetInstance.SendFileToDeviceThrowConnectedSerialPort(paketsList, fileName) Then
+        If Not CommSocket.GetInstance.SendFileToDeviceThroughConnectedSerialPort(paketsList, fileName) Then
             Return False
         Else
             Return True
