@@ -74,7 +74,6 @@ Public Class ConfigurationTransferDlg
         Dim strKeypadLCD As String = "RC_Keypad," '' buttons
         Dim strKnob As String = "Master_Knob = Knob:1:1"
         Dim currentPort As Integer
-        Dim rcName As String
         prb1.Visible = True
         Dim portInfo() As String
         Dim RcBtn As RCButton
@@ -163,7 +162,6 @@ RE:
                 ' driver initiliarization
                 sbConfigTxt.Append(str & "=Serial:1:4" & vbCrLf)
             End If
-            rcName = sbConfigTxt.ToString
         Next
         sbConfigTxt.Append(vbCrLf & ":PROGRAM")
 
@@ -196,7 +194,6 @@ RE:
         ' and an empty list throws here.
         sbConfigTxt.Append(frmMain.WriteStartupMacroScript(rcSpecialMacros(0).Commands))
         sbConfigTxt.Append(vbCr)
-        rcName = sbConfigTxt.ToString
 
         ' Each of these pauses blocks the calling thread for 500 ms, which adds two seconds to
         ' every call.
@@ -205,7 +202,6 @@ RE:
         If Globals.ENABLED_ADVANCED_FEATURES Then
             sbConfigTxt.Append(frmMain.WriteScheduleMacrosScript(rcSpecialMacros))
             sbConfigTxt.Append(vbCr)
-            rcName = sbConfigTxt.ToString
             If Not RCDevice.GetInstance.ScheduleTaskList Is Nothing Then
                 If RCDevice.GetInstance.ScheduleTaskList.Count > 0 Then
                     frmMain.GetSchdeulerScript()
@@ -231,7 +227,6 @@ RE:
         System.Threading.Thread.Sleep(500)
 
         sbConfigTxt.Append(vbCrLf & vbCrLf & ":TRIGGERS" & vbCrLf)
-        rcName = sbConfigTxt.ToString
         For i = 0 To nButtonsCount - 1
             currentPort = i + 1
             RcBtn = RCDevice.GetInstance().GetButton(currentPort - 1)
@@ -265,7 +260,6 @@ RE:
         If Globals.ENABLED_ADVANCED_FEATURES Then
             sbConfigTxt.Append(vbCr)
             sbConfigTxt.Append(frmMain.WriteInactivityTimeOutMacrosScript(rcSpecialMacros))
-            rcName = sbConfigTxt.ToString
         End If
         System.Threading.Thread.Sleep(500)
         ' Sending and saving to disk are exclusive. With IsScriptSavingFlag set, nothing goes to
@@ -495,19 +489,16 @@ RE:
 
         Dim nButtonsCount As Integer = frmMain.GetCurrentDeviceProperties().ButtonsCount
         Dim btnIDs() As Integer = frmMain.GetButtonIDs()
-        Dim RcStatus As Integer
         ' Negative button IDs are skipped.
         For Each rc_id As Integer In btnIDs
-            RcStatus = rc_id
-            If RcStatus >= 0 Then
+            If rc_id >= 0 Then
                 frmMain.ReadMacrosFromButton(rc_id)
             End If
         Next
         ' Special macros are read from IDs 41 and 42. Each one is copied into the first local
         ' special macro of the same Type, and one with no matching Type is dropped.
         For i As Integer = 41 To 42
-            RcStatus = i
-            Dim specialMacro As RCMacro = RCDevice.GetInstance().ReadSpecialMacroFromButton(RcStatus)
+            Dim specialMacro As RCMacro = RCDevice.GetInstance().ReadSpecialMacroFromButton(i)
             If (Not specialMacro Is Nothing) Then
                 For Each macro As RCMacro In RCDevice.GetInstance().SpecialMacros
                     If (macro.Type = specialMacro.Type) Then

@@ -28,7 +28,6 @@ Public Module SimpleUnzip
         Catch ex As Exception
         End Try
     End Sub
-    'MODIFICATION 20090220
     Public Sub ZipDirectory(ByVal directory As String, ByVal targetZip As String)
         Using zip As ZipFile = New ZipFile()
             ' Set before AddDirectory so every entry added afterwards is encrypted with this
