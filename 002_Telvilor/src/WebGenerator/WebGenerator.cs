@@ -201,9 +201,9 @@ namespace Telvilor.WebGenerator
 		public static string GetShortFileName(string fileName)
 		{
 			string ret = fileName;
-			int symbolNum = ret.LastIndexOf(@"\");
-			symbolNum ++;
-			ret = ret.Substring(symbolNum, ret.Length - symbolNum);
+			int slashPos = ret.LastIndexOf(@"\");
+			slashPos ++;
+			ret = ret.Substring(slashPos, ret.Length - slashPos);
 			return ret;
 		}
 
@@ -213,8 +213,8 @@ namespace Telvilor.WebGenerator
 		public static string GetFileNameWithoutExtension(string fileName)
 		{
 			string ret = fileName;
-			int symbolNum = ret.LastIndexOf(".");
-			ret = ret.Substring(0, symbolNum);
+			int dotPos = ret.LastIndexOf(".");
+			ret = ret.Substring(0, dotPos);
 			return ret;
 		}
 
@@ -225,8 +225,8 @@ namespace Telvilor.WebGenerator
 		public static string GetExtension(string fileName)
 		{
 			string ret = fileName;
-			int symbolNum = ret.LastIndexOf(".");
-			ret = ret.Substring(symbolNum + 1, ret.Length - symbolNum - 1);
+			int dotPos = ret.LastIndexOf(".");
+			ret = ret.Substring(dotPos + 1, ret.Length - dotPos - 1);
 			return ret;
 		}
 

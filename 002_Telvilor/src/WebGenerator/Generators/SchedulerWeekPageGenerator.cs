@@ -43,12 +43,12 @@ namespace Telvilor.WebGenerator.Generators
                 for (int i = 0; i < Configuration.Macros.Names.Count; i++)
                 {
                     string fullName = Configuration.Macros.Names[i];
-                    string fileName = Macros.GetName(fullName);
+                    string macroName = Macros.GetName(fullName);
                     string userName = Macros.GetUserName(fullName);
                     
                     // Both names are escaped because they are placed inside single-quoted script
                     // strings.
-                    string res = String.Format(GET_MACRO_NAME, EscapeJsString(fileName), EscapeJsString(userName));
+                    string res = String.Format(GET_MACRO_NAME, EscapeJsString(macroName), EscapeJsString(userName));
 
                     if (i > 0)
                     {

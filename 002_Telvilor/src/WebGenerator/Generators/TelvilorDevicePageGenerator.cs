@@ -50,7 +50,7 @@ namespace Telvilor.WebGenerator.Generators
             // copy.
             string html = ResourceGetter.GetString(ResourceGetter.RMType.Templates, TEMPLATE_FILE_NAME);
 
-            string deviceID = ID.ToString();
+            string deviceID = ID;
             string fileName = "";
 
             // The master page takes its ID and configuration file from MasterSettings; every other
@@ -313,11 +313,11 @@ namespace Telvilor.WebGenerator.Generators
 
             if ( btn.Configurable)
             {
-                button = button.Replace("%RC_CLICK_FUNC%", "" + BTN_CLICK_FUNC);
+                button = button.Replace("%RC_CLICK_FUNC%", BTN_CLICK_FUNC);
             }
             else
             {
-                button = button.Replace("%RC_CLICK_FUNC%", "" + AV_CLICK_FUNC);
+                button = button.Replace("%RC_CLICK_FUNC%", AV_CLICK_FUNC);
             }
 
             // RGB buttons are checked first, so a configurable RGB button still gets the "rgbBtn"
@@ -470,7 +470,7 @@ namespace Telvilor.WebGenerator.Generators
         /// </summary>
         private string GenerateLed(Telvilor.Internal.RCConfiguration.Controls.Knob parent, Telvilor.Internal.RCConfiguration.Controls.Led led, int ledId)
         {
-            string knob = ResourceGetter.GetString(ResourceGetter.RMType.ControlTemplates, "ledRCControl.htm");
+            string ledHtml = ResourceGetter.GetString(ResourceGetter.RMType.ControlTemplates, "ledRCControl.htm");
 
             int left = led.GetIntLeft();
             int top  = led.GetIntTop();
@@ -479,17 +479,17 @@ namespace Telvilor.WebGenerator.Generators
                 left += led.ParentPanel.GetIntLeft() + 2;
                 top  += led.ParentPanel.GetIntTop() + 2;
             }
-            knob = knob.Replace("%RC_CONTROL_ID%",                  "led" + ledId);
-            knob = knob.Replace("%RC_CONTROL_LEFT%",                "" + left);
-            knob = knob.Replace("%RC_CONTROL_TOP%",                 "" + top);
-            knob = knob.Replace("%RC_CONTROL_WIDTH%",               led.GetWidth());
-            knob = knob.Replace("%RC_CONTROL_HEIGHT%",              led.GetHeight());
-            knob = knob.Replace("%RC_CONTROL_DISABLED_COLOR%",      led.GetRGBDisabledColor());
-            knob = knob.Replace("%RC_CONTROL_ENABLED_COLOR%",       led.GetRGBEnabledColor());
-            knob = knob.Replace("%RC_PARENT_ID%",                   "knob" + parent.Id);
-            knob = knob.Replace("%RC_PARENT_TYPE%",                 parent.GetType().Name);
+            ledHtml = ledHtml.Replace("%RC_CONTROL_ID%",                  "led" + ledId);
+            ledHtml = ledHtml.Replace("%RC_CONTROL_LEFT%",                "" + left);
+            ledHtml = ledHtml.Replace("%RC_CONTROL_TOP%",                 "" + top);
+            ledHtml = ledHtml.Replace("%RC_CONTROL_WIDTH%",               led.GetWidth());
+            ledHtml = ledHtml.Replace("%RC_CONTROL_HEIGHT%",              led.GetHeight());
+            ledHtml = ledHtml.Replace("%RC_CONTROL_DISABLED_COLOR%",      led.GetRGBDisabledColor());
+            ledHtml = ledHtml.Replace("%RC_CONTROL_ENABLED_COLOR%",       led.GetRGBEnabledColor());
+            ledHtml = ledHtml.Replace("%RC_PARENT_ID%",                   "knob" + parent.Id);
+            ledHtml = ledHtml.Replace("%RC_PARENT_TYPE%",                 parent.GetType().Name);
 
-            return knob;
+            return ledHtml;
         }
 
         /// <summary>
@@ -535,12 +535,12 @@ namespace Telvilor.WebGenerator.Generators
         
         private string GeneratePanelTitle(int id, RCControl control)
         {
-            string text = ResourceGetter.GetString(ResourceGetter.RMType.ControlTemplates, "panelTitleRCControl.htm");
+            string title = ResourceGetter.GetString(ResourceGetter.RMType.ControlTemplates, "panelTitleRCControl.htm");
 
-            text = text.Replace("%RC_CONTROL_ID%", "text" + id);
-            text = text.Replace("%RC_CONTROL_LABEL%", WebUtility.HtmlEncode(((Telvilor.Internal.RCConfiguration.Controls.PanelTitle)control).Name));
+            title = title.Replace("%RC_CONTROL_ID%", "text" + id);
+            title = title.Replace("%RC_CONTROL_LABEL%", WebUtility.HtmlEncode(((Telvilor.Internal.RCConfiguration.Controls.PanelTitle)control).Name));
 
-            return text;
+            return title;
         }
     }
 }

@@ -40,9 +40,9 @@ namespace Telvilor.Internal.Configuration.Sections
 			{
 				// The id is the text after the first colon, for example "Master_Settings:3" gives
 				// "3". With no colon, or a colon at position 0, the id stays null.
-				int posPos = section.Name.IndexOf(":");
-				if ( posPos > 0)
-					_id = section.Name.Substring(posPos + 1);
+				int colonPos = section.Name.IndexOf(":");
+				if ( colonPos > 0)
+					_id = section.Name.Substring(colonPos + 1);
 
                 _name = Convert.ToString(section.KeyPairs["Model Name"]);
                 _ip = Convert.ToString(section.KeyPairs["IP Address"]);

@@ -16,9 +16,9 @@ namespace Telvilor.Internal.Configuration.Sections
 			if (section != null && section.Name != null && section.Name.Contains("Slave_Settings"))
 			{
 				// The id is the text after the first colon, "Slave_Settings:2" gives "2".
-				int posPos = section.Name.IndexOf(":");
-				if (posPos > 0)
-					_id = section.Name.Substring(posPos + 1);
+				int colonPos = section.Name.IndexOf(":");
+				if (colonPos > 0)
+					_id = section.Name.Substring(colonPos + 1);
 
 				_name = Convert.ToString(section.KeyPairs["Model Name"]);
 				_configurationFilePath = Convert.ToString(section.KeyPairs["ConfigurationfilePath"]);
