@@ -17,9 +17,6 @@ namespace Telvilor.Internal.RCConfiguration
 
         public Indicators()
         {
-            // The field initialiser already creates a list; the constructor replaces it with
-            // another empty one.
-            this.Leds = new List<Led>();
         }
     }
 }

@@ -48,8 +48,6 @@ namespace Telvilor.WebGenerator.Generators {
 
             if(mainDevice != null) {
                 html = GetDeviceHtml(html, mainDevice, 0, ref functions);
-
-                Port port = Configuration.GetMainScreenPort();
                 html = html.Replace("%MAINSCRREN_VISIBLE%", "");
             } else {
                 html = html.Replace("%MAINSCRREN_VISIBLE%", "display:none");
@@ -59,7 +57,6 @@ namespace Telvilor.WebGenerator.Generators {
 			html = html.Replace("%STATUSES_INITIALIATION%", functions);
 
             html = html.Replace("%DEVICE_ROWS%", body);
-			html = html.Replace("%DEVICE_ROWS%", body);
             html = NavigationPanelGenerator.GeneratePanel(html,this.Configuration, new SelectedMenu());
 			html = HeaderPanelGenerator.GeneratePanel(html, this.Configuration);
             return html;
@@ -77,8 +74,8 @@ namespace Telvilor.WebGenerator.Generators {
 			portHtml = portHtml.Replace("%DEVICE_COLOR%", (num % 2 == 0) ? ODD_STYLE : EVEN_STYLE);
 			portHtml = portHtml.Replace("%DEVICE_LINK%", "device_" + port.GetPortId() + ".htm");
 
-			portHtml = portHtml.Replace("%DEVICE_LAMP_ID%", id + "lamp");
-			portHtml = portHtml.Replace("%DEVICE_POWER_ID%", id + "power");
+			portHtml = portHtml.Replace("%DEVICE_LAMP_ID%", id + Constants.LAMP_ELEMENT_SUFFIX);
+			portHtml = portHtml.Replace("%DEVICE_POWER_ID%", id + Constants.POWER_ELEMENT_SUFFIX);
 
             // The lamp column is hidden for devices without lamp query.
             portHtml = portHtml.Replace("%DEVICE_LAMP_VISIBLE%", lamp ? "" : "display:none");

@@ -21,9 +21,8 @@ namespace Telvilor.WebGenerator.Generators
 		{
 			string page = ResourceGetter.GetString(ResourceGetter.RMType.Templates, TEMPLATE_FILE_NAME);
 			string buttonTemplate = ResourceGetter.GetString(ResourceGetter.RMType.ControlTemplates, BUTTON_TEMPLATE_FILE_NAME);
-			string commands = "";
+			string buttons = "";
 
-			// This check also tests Names for null, in the same way as the later check.
 			if (Configuration.Macros == null || Configuration.Macros.Names == null || Configuration.Macros.Names.Count == 0)
 				page = page.Replace(Constants.MACRO_BUTTONS, "");
 			else
@@ -34,17 +33,14 @@ namespace Telvilor.WebGenerator.Generators
 				names.Sort();
 				foreach (string macroName in names)
 				{
-                    string comm = Telvilor.Internal.Configuration.Sections.Macros.GetName(macroName);
-					// Clone on a string returns the same instance, and Replace returns a new
-					// string, so the template is never modified.
-					string comm2 = buttonTemplate.Clone().ToString();
-					comm2 = comm2.Replace(Constants.MACRO_NAME, comm);
+                    string name = Telvilor.Internal.Configuration.Sections.Macros.GetName(macroName);
+					string button = buttonTemplate.Replace(Constants.MACRO_NAME, name);
 
-                    comm2 = comm2.Replace(Constants.MACRO_USER_NAME, Telvilor.Internal.Configuration.Sections.Macros.GetUserName(macroName));
+                    button = button.Replace(Constants.MACRO_USER_NAME, Telvilor.Internal.Configuration.Sections.Macros.GetUserName(macroName));
 
-					commands += comm2 + "\r\n";
+					buttons += button + "\r\n";
 				}
-				page = page.Replace(Constants.MACRO_BUTTONS, commands);
+				page = page.Replace(Constants.MACRO_BUTTONS, buttons);
 			}
 
             // WITH_MACROS and WITHOUT_MACROS are always set as a pair, so exactly one of the two

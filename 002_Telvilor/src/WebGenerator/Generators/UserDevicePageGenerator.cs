@@ -42,9 +42,9 @@ namespace Telvilor.WebGenerator.Generators
 				// A port is either IR or serial, so only one of the two maps is ever filled for a
 				// page.
 				if (Port.IsIRPort())
-					irCommandsMap = SeparateGroupAndName(irCommandsMap, command);
+					irCommandsMap = AddToGroup(irCommandsMap, command);
 				else
-					serialCommandsMap = SeparateGroupAndName(serialCommandsMap, command);
+					serialCommandsMap = AddToGroup(serialCommandsMap, command);
 			}
 
 			// Each button identifies its target as "Type:DeviceId:DeviceNum", for example
@@ -58,15 +58,15 @@ namespace Telvilor.WebGenerator.Generators
 				foreach (string groupName in irCommandsMap.Keys)
 				{
 					string template = buttonGroupTemplate.Replace(Constants.BUTTON_GROUP_NAME, groupName);
-					string commscsList = "";
+					string groupButtons = "";
 					foreach (Command command in irCommandsMap[groupName])
 					{
-						string comm = buttonTemplate.Replace(Constants.COMMAND_NAME, command.Name);
-						comm = comm.Replace(Constants.USER_COMMAND_NAME, command.UserName);
-						comm = comm.Replace(Constants.COMMAND_PORT, commandPort);
-						commscsList += comm;
+						string button = buttonTemplate.Replace(Constants.COMMAND_NAME, command.Name);
+						button = button.Replace(Constants.USER_COMMAND_NAME, command.UserName);
+						button = button.Replace(Constants.COMMAND_PORT, commandPort);
+						groupButtons += button;
 					}
-					template = template.Replace(Constants.BUTTONS, commscsList);
+					template = template.Replace(Constants.BUTTONS, groupButtons);
 					commands += template;
 				}
 				// Only the active section's button token is filled. The other section's token is
@@ -81,15 +81,15 @@ namespace Telvilor.WebGenerator.Generators
 				foreach (string groupName in serialCommandsMap.Keys)
 				{
 					string template = buttonGroupTemplate.Replace(Constants.BUTTON_GROUP_NAME, groupName);
-					string commscsList = "";
+					string groupButtons = "";
 					foreach (Command command in serialCommandsMap[groupName])
 					{
-						string comm = buttonTemplate.Replace(Constants.COMMAND_NAME, command.Name);
-						comm = comm.Replace(Constants.USER_COMMAND_NAME, command.UserName);
-						comm = comm.Replace(Constants.COMMAND_PORT, commandPort);
-						commscsList += comm;
+						string button = buttonTemplate.Replace(Constants.COMMAND_NAME, command.Name);
+						button = button.Replace(Constants.USER_COMMAND_NAME, command.UserName);
+						button = button.Replace(Constants.COMMAND_PORT, commandPort);
+						groupButtons += button;
 					}
-					template = template.Replace(Constants.BUTTONS, commscsList);
+					template = template.Replace(Constants.BUTTONS, groupButtons);
 					commands += template;
 				}
 				page = page.Replace(Constants.SERIAL_BUTTONS, commands);
@@ -110,7 +110,7 @@ namespace Telvilor.WebGenerator.Generators
 		/// Appends the command to the list for its Group, creating the list on first use. Null
 		/// commands are skipped, and a null Group throws when used as a key.
 		/// </summary>
-		private Dictionary<string, List<Command>> SeparateGroupAndName(Dictionary<string, List<Command>> map, Command command)
+		private Dictionary<string, List<Command>> AddToGroup(Dictionary<string, List<Command>> map, Command command)
 		{
 			if (command == null)
 				return map;
@@ -127,11 +127,8 @@ namespace Telvilor.WebGenerator.Generators
 
 			if (neededGroupExists)
 			{
-				// The list is a reference, so the reassignment back into the map is redundant but
-				// harmless.
 				List<Command> list = map[command.Group];
 				list.Add(command);
-				map[command.Group] = list;
 			}
 			else
 			{

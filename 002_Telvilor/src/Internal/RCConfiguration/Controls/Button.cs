@@ -30,8 +30,7 @@ namespace Telvilor.Internal.RCConfiguration.Controls
 
 		override public Telvilor.WebGenerator.ValidationResult Validate()
 		{
-			// The code rejects RGBEn only when Configurable is true, which matches
-			// what the message text says.
+			// RGBEn is allowed only on buttons that are not configurable.
 			if (RGBEn && Configurable)
 				return new Telvilor.WebGenerator.ValidationResult(false, "RGBEn could not be TRUE when Configurable also TRUE. " + GetControlDescription());
 			// Any group id above zero requires Configurable to be false. Zero and negative values
