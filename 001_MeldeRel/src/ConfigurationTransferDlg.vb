@@ -204,7 +204,7 @@ RE:
             sbConfigTxt.Append(vbCr)
             If Not RCDevice.GetInstance.ScheduleTaskList Is Nothing Then
                 If RCDevice.GetInstance.ScheduleTaskList.Count > 0 Then
-                    frmMain.GetSchdeulerScript()
+                    frmMain.GetSchedulerScript()
                 End If
             End If
             ' The scheduler file is written to the local GL folder before it is sent, so the local

@@ -122,7 +122,7 @@ Partial Public Class frmMain
 
             ' MouseDown is used instead of Click so that right presses reach the color menu logic
             ' as well.
-            AddHandler objButton.MouseDown, AddressOf HandelMouseDown
+            AddHandler objButton.MouseDown, AddressOf HandleButtonLightingMouseDown
 
             pnlButtonLighting.Controls.Add(objButton)
         Next
@@ -131,7 +131,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub HandelMouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub HandleButtonLightingMouseDown(sender As Object, e As MouseEventArgs)
 
         Dim obj As Windows.Forms.Button = CType(sender, Windows.Forms.Button)
 
@@ -146,7 +146,7 @@ Partial Public Class frmMain
                         ContextMenuButtonColor.Visible = True
                         ' Stores the clicked button in the menu's Tag so that menu items know
                         ' which button to recolor.
-                        HandleButtonLightingRigthClick(sender, e)
+                        HandleButtonLightingRightClick(sender, e)
                     Else
                         ContextMenuButtonColor.Visible = False
                         obj.ContextMenuStrip = Nothing
@@ -161,12 +161,12 @@ Partial Public Class frmMain
         End Select
     End Sub
 
-    Private Sub HandleButtonLightingRigthClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleButtonLightingRightClick(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If Not TypeOf (sender) Is Windows.Forms.Button Then Return
 
         Dim button As Windows.Forms.Button = CType(sender, Windows.Forms.Button)
-        ' ContextMenuStrip is set by HandelMouseDown just before this call. This method is only
+        ' ContextMenuStrip is set by HandleButtonLightingMouseDown just before this call. This method is only
         ' reached from there.
         button.ContextMenuStrip.Tag = button
 

@@ -489,20 +489,20 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' The add* flags record which special macro types the file already has, so the defaults added
+    ''' The has* flags record which special macro types the file already has, so the defaults added
     ''' below never duplicate them.
     ''' </summary>
     Private Sub BuildSpecialMacroListNewVersion(ByVal config As Configuration)
-        Dim addButtonOn As Boolean = False
-        Dim addButtonOff As Boolean = False
-        Dim addStartup As Boolean = False
-        Dim addInactivity As Boolean = False
-        Dim addLctSwitch As Boolean = False
-        Dim addCustomMacro As Boolean = False
-        Dim addSet As Boolean = False
-        Dim addGet As Boolean = False
-        Dim addDigitalIn As Boolean = False
-        Dim addMonitorEvents As Boolean = False
+        Dim hasAllOn As Boolean = False
+        Dim hasAllOff As Boolean = False
+        Dim hasStartup As Boolean = False
+        Dim hasInactivity As Boolean = False
+        Dim hasLctSwitch As Boolean = False
+        Dim hasCustomMacro As Boolean = False
+        Dim hasSet As Boolean = False
+        Dim hasGet As Boolean = False
+        Dim hasDigitalIn As Boolean = False
+        Dim hasMonitorEvents As Boolean = False
 
 
         'if statup exist - disable add
@@ -510,25 +510,25 @@ Partial Public Class frmMain
             For Each macro As RCMacro In config.specialMacros
                 Select Case macro.Type
                     Case MacroTypes.ALL_OFF
-                        addButtonOff = True
+                        hasAllOff = True
                     Case MacroTypes.ALL_ON
-                        addButtonOn = True
+                        hasAllOn = True
                     Case MacroTypes.STARTUP
-                        addStartup = True
+                        hasStartup = True
                     Case MacroTypes.INACTIVITY
-                        addInactivity = True
+                        hasInactivity = True
                     Case MacroTypes.CUSTOM1
-                        addCustomMacro = True
+                        hasCustomMacro = True
                     Case MacroTypes.LCT_SWITCH
-                        addLctSwitch = True
+                        hasLctSwitch = True
                     Case MacroTypes.GET1
-                        addGet = True
+                        hasGet = True
                     Case MacroTypes.SET1
-                        addSet = True
+                        hasSet = True
                     Case MacroTypes.MONITOR_EVENT1
-                        addMonitorEvents = True
+                        hasMonitorEvents = True
                     Case MacroTypes.DIGITAL_IN
-                        addDigitalIn = True
+                        hasDigitalIn = True
 
                 End Select
             Next
@@ -559,20 +559,20 @@ Partial Public Class frmMain
 
         If config.deviceProps.Name.Contains("RC-62") Or config.deviceProps.Name.Contains("RC-63") Or config.deviceProps.Name.Contains("RC-52") Or config.deviceProps.Name.Contains("SV") Or config.deviceProps.Name.Contains("SL") Or config.deviceProps.Name.Contains("WP-500") Then
             ' A new STARTUP macro is added only when the file has neither STARTUP nor INACTIVITY.
-            If Not addStartup And Not addInactivity Then
+            If Not hasStartup And Not hasInactivity Then
                 config.specialMacros.Add(New RCMacro(MacroTypes.STARTUP))
             End If
 
             If Globals.ENABLED_ADVANCED_FEATURES Or config.deviceProps.Name.Contains("RC-52") Then
-                If Not addInactivity Then
+                If Not hasInactivity Then
                     config.specialMacros.Add(New RCMacro(MacroTypes.INACTIVITY))
                 End If
-                If Not addButtonOn Then
+                If Not hasAllOn Then
                     ' ALL_ON is skipped when the list already has an ALL_ON macro, and
                     ' ALL_OFF when it has an ALL_OFF macro.
                     config.specialMacros.Add(New RCMacro(MacroTypes.ALL_ON))
                 End If
-                If Not addButtonOff Then
+                If Not hasAllOff Then
                     config.specialMacros.Add(New RCMacro(MacroTypes.ALL_OFF))
                 End If
 
@@ -581,7 +581,7 @@ Partial Public Class frmMain
             If Globals.ENABLED_ADVANCED_FEATURES Then
                 ' Only CUSTOM1 is checked, and all five custom macros are added together. A file
                 ' with CUSTOM1 gets none of them, even if some of CUSTOM2 to CUSTOM5 are missing.
-                If Not config.deviceProps.Name.Contains("RC-52") And Not config.deviceProps.Type = Globals.DeviceTypes.RC6263 And Not config.deviceProps.Type = Globals.DeviceTypes.RC6263E And Not addCustomMacro Then
+                If Not config.deviceProps.Name.Contains("RC-52") And Not config.deviceProps.Type = Globals.DeviceTypes.RC6263 And Not config.deviceProps.Type = Globals.DeviceTypes.RC6263E And Not hasCustomMacro Then
 
 
                     config.specialMacros.Add(New RCMacro(MacroTypes.CUSTOM1))
@@ -623,7 +623,7 @@ Partial Public Class frmMain
         End If
 
         ' Only SL-14RC gets a DIGITAL_IN macro, and only when the file has none.
-        If config.deviceProps.Name.Contains("SL-14RC") And Not addDigitalIn Then
+        If config.deviceProps.Name.Contains("SL-14RC") And Not hasDigitalIn Then
             config.specialMacros.Add(New RCMacro(MacroTypes.DIGITAL_IN))
         End If
     End Sub

@@ -320,7 +320,7 @@ Partial Public Class frmMain
       ' The dialog edits the settings in place; GenerateTelvilorConfFileForGlobalLogic writes them
       ' into TelvilorConf.ini on the next write.
       If RCDevice.GetInstance().DeviceWebSettings Is Nothing Then
-         WebSeetingsInit()
+         WebSettingsInit()
       End If
       WebSettingsDlg.ShowDialog()
 
@@ -766,9 +766,9 @@ Partial Public Class frmMain
          ' shows as 2 h 15 min. Hours are capped at 23, and a remainder of 0 is shown as 1.
          ' Setting these values raises nudInactivityTimeout_ValueChanged, which writes the shown
          ' time back to the macro, so 120 is stored as 121 after selection.
-         Dim seconds As Integer = macro.InactivityTimeout
-         nudInactivityTimeoutHours.Value = Math.Min(23, Math.Floor(seconds / 60))
-         nudInactivityTimeoutMinutes.Value = Math.Floor(seconds Mod 60)
+         Dim totalMinutes As Integer = macro.InactivityTimeout
+         nudInactivityTimeoutHours.Value = Math.Min(23, Math.Floor(totalMinutes / 60))
+         nudInactivityTimeoutMinutes.Value = Math.Floor(totalMinutes Mod 60)
          If nudInactivityTimeoutMinutes.Value = 0 Then
             nudInactivityTimeoutMinutes.Value = 1
          End If

@@ -381,7 +381,7 @@ Partial Public Class frmMain
             If (RCDevice.GetInstance().ScheduleTaskList IsNot Nothing) Then
                 If (RCDevice.GetInstance().ScheduleTaskList.Count > 0) Then
 
-                    GetSchdeulerScript()
+                    GetSchedulerScript()
 
                 End If
             End If

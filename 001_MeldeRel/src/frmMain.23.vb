@@ -251,7 +251,7 @@ Partial Public Class frmMain
         Next
 
         If RCDevice.GetInstance.DeviceWebSettings Is Nothing Then
-            WebSeetingsInit()
+            WebSettingsInit()
         End If
         Dim Slave_Settings As String = "" & vbCrLf & _
              "[Slave_Settings:2]" & vbCrLf & _
@@ -324,7 +324,7 @@ Partial Public Class frmMain
                         "KNET_1" & vbCrLf & _
                         "KNET_2" & vbCrLf
 
-        ' The settings can still be missing after WebSeetingsInit, so English and a logo of "N/A"
+        ' The settings can still be missing after WebSettingsInit, so English and a logo of "N/A"
         ' are set here and used by the lines below.
         If RCDevice.GetInstance().DeviceWebSettings Is Nothing Then
             Dim newWebGenSet As DeviceWebSettings = New DeviceWebSettings
@@ -379,7 +379,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Public Sub GetSchdeulerScript()
+    Public Sub GetSchedulerScript()
         Dim MacrosKnetScript As String = ""
         Dim macroScript As String = ""
         Dim macros As New List(Of RCMacro)
@@ -562,7 +562,7 @@ Partial Public Class frmMain
 
                         If System.Text.ASCIIEncoding.ASCII.GetString(commandResultBuffer).Contains("READY") Then
                             Thread.Sleep(500)
-                            If Not SendingFileThrowSerialPort(ms, commandResult, fileName) Then
+                            If Not SendingFileThroughSerialPort(ms, commandResult, fileName) Then
                                 ms.Close()
                                 Return False
                             End If
@@ -620,7 +620,7 @@ Partial Public Class frmMain
                 CommSocket.GetInstance().CommunicateWithDeviceUDPForSendingFiles(currentConn.IP, currentConn.Port, ms, reply)
             Else
                 Thread.Sleep(500)
-                If Not SendingFileThrowSerialPort(ms, StringResult, fileName) Then Return False
+                If Not SendingFileThroughSerialPort(ms, StringResult, fileName) Then Return False
             End If
         Next
         Return True

@@ -27,13 +27,13 @@ Partial Public Class frmMain
                                ByVal FileType As FileTypes, _
                                ByVal fileName As String) As Boolean
 
-        Dim sExpectedString As String
+        Dim scriptOkReply As String
         Dim sOutputBuffer As String
         Dim stStartTransferCommand As String
         Dim sBytesInputBuffer As Byte()
-        Dim stRestartCommand As String
+        Dim scriptErrReply As String
         Dim stFormatRestartCommand As String
-        Dim stFormatScript As String
+        Dim portDefLoadCommand As String
         Dim baStartDatTransferCmd As Byte()
         Dim baBytesExpectedToReceive As Byte()
         Dim baOutputScriptBuffer As Byte()
@@ -41,12 +41,12 @@ Partial Public Class frmMain
         Dim expectedAfterSending As String
         Dim baResetComand As Byte()
         Dim baFormatResetCommand As Byte()
-        Dim commandToRestart As String
-        Dim formatCmd As String
-        Dim serverIp As String
-        Dim [cmd] As String
+        Dim driverLoadCommand As String
+        Dim portDefOkReply As String
+        Dim portDefErrReply As String
+        Dim driverErrReply As String
         Dim any As String
-        Dim response As String
+        Dim driverOkReply As String
         Dim com As String
         Dim ex As Byte()
 
@@ -67,18 +67,18 @@ Partial Public Class frmMain
             stStartTransferCommand = "#LDKS " & ex.Length.ToString & vbCr
             ' Each load command carries the byte count; a 130-byte port definition file sends
             ' "#LDPD 130" followed by CR.
-            stFormatScript = "#LDPD " & ex.Length.ToString & vbCr
-            commandToRestart = "#LDRV " & fileName & "," & ex.Length.ToString & vbCr
+            portDefLoadCommand = "#LDPD " & ex.Length.ToString & vbCr
+            driverLoadCommand = "#LDRV " & fileName & "," & ex.Length.ToString & vbCr
 
             'Expected responce from devices
-            sExpectedString = "LDKS " & ex.Length.ToString & " OK" & vbCr
+            scriptOkReply = "LDKS " & ex.Length.ToString & " OK" & vbCr
             ' Port definition and driver replies end in CR LF, the script reply in CR only.
-            formatCmd = "LDPD " & ex.Length.ToString & " OK" & vbCr & vbLf
-            response = "LDRV " & ex.Length.ToString & " OK" & vbCr & vbLf
+            portDefOkReply = "LDPD " & ex.Length.ToString & " OK" & vbCr & vbLf
+            driverOkReply = "LDRV " & ex.Length.ToString & " OK" & vbCr & vbLf
 
-            stRestartCommand = "LDKS " & ex.Length.ToString & " ERR###"
-            serverIp = "LDPD " & ex.Length.ToString & " ERR###"
-            [cmd] = "LDRV " & ex.Length.ToString & " ERR###"
+            scriptErrReply = "LDKS " & ex.Length.ToString & " ERR###"
+            portDefErrReply = "LDPD " & ex.Length.ToString & " ERR###"
+            driverErrReply = "LDRV " & ex.Length.ToString & " ERR###"
 
             com = "#GET MAIN.KSC" & vbCr
             any = "#ntip?" & vbCr
@@ -92,7 +92,7 @@ Partial Public Class frmMain
 
 
             'Byte array with expected responce
-            baOutputScriptBuffer = New Byte(sExpectedString.Length - 1) {}
+            baOutputScriptBuffer = New Byte(scriptOkReply.Length - 1) {}
 
             'init bytes arrays
             baStartDatTransferCmd = New Byte() {}
@@ -103,22 +103,22 @@ Partial Public Class frmMain
             If FileType = FileTypes.MAIN_SCRIPT Then
 
                 baStartDatTransferCmd = System.Text.Encoding.ASCII.GetBytes(stStartTransferCommand)
-                sBytesInputBuffer = System.Text.Encoding.ASCII.GetBytes(sExpectedString)
-                baResetComand = System.Text.Encoding.ASCII.GetBytes(stRestartCommand)
-                stFormatRestartCommand = sExpectedString
+                sBytesInputBuffer = System.Text.Encoding.ASCII.GetBytes(scriptOkReply)
+                baResetComand = System.Text.Encoding.ASCII.GetBytes(scriptErrReply)
+                stFormatRestartCommand = scriptOkReply
 
             ElseIf FileType = FileTypes.PORT_DEF Then
 
-                baStartDatTransferCmd = System.Text.Encoding.ASCII.GetBytes(stFormatScript)
-                sBytesInputBuffer = System.Text.Encoding.ASCII.GetBytes(formatCmd)
-                baResetComand = System.Text.Encoding.ASCII.GetBytes(serverIp)
-                stFormatRestartCommand = formatCmd
+                baStartDatTransferCmd = System.Text.Encoding.ASCII.GetBytes(portDefLoadCommand)
+                sBytesInputBuffer = System.Text.Encoding.ASCII.GetBytes(portDefOkReply)
+                baResetComand = System.Text.Encoding.ASCII.GetBytes(portDefErrReply)
+                stFormatRestartCommand = portDefOkReply
             ElseIf FileType = FileTypes.KDR Then
 
-                baStartDatTransferCmd = System.Text.Encoding.ASCII.GetBytes(commandToRestart)
-                sBytesInputBuffer = System.Text.Encoding.ASCII.GetBytes(response)
-                baResetComand = System.Text.Encoding.ASCII.GetBytes([cmd])
-                stFormatRestartCommand = response
+                baStartDatTransferCmd = System.Text.Encoding.ASCII.GetBytes(driverLoadCommand)
+                sBytesInputBuffer = System.Text.Encoding.ASCII.GetBytes(driverOkReply)
+                baResetComand = System.Text.Encoding.ASCII.GetBytes(driverErrReply)
+                stFormatRestartCommand = driverOkReply
             End If
 
             'Show massage himself
@@ -137,7 +137,7 @@ Partial Public Class frmMain
             If CommSocket.GetInstance().connection._CommunicationMethod = CommunicationMethods.Ethernet_UDP Then
 
                 'Creating packets to send
-                'Creat ack response for each packet
+                'Creat ack driverOkReply for each packet
                 Dim pakets As Byte()() = createPaketsForScript([File])
 
                 'Send ATA to device
@@ -260,7 +260,7 @@ Partial Public Class frmMain
                         Return False
                     ElseIf StringResult.Contains("READY") Then
                         System.Threading.Thread.Sleep(100)
-                        If SendingUpgardeFileThrowUsb([File]) = True Then
+                        If SendingUpgradeFileThroughUsb([File]) = True Then
                             If FileType = FileTypes.MAIN_SCRIPT Then
                             End If
                             Return True
@@ -684,7 +684,7 @@ Partial Public Class frmMain
     ''' Builds packets from the stream and sends them through CommSocket; the result is whatever
     ''' that send returns.
     ''' </summary>
-    Private Function SendingFileThrowSerialPort(ByVal f As System.IO.MemoryStream, ByRef res As String, ByVal fileName As String) As Boolean
+    Private Function SendingFileThroughSerialPort(ByVal f As System.IO.MemoryStream, ByRef res As String, ByVal fileName As String) As Boolean
         Dim strings(), orderedStings() As String
         Dim packetDataLength As Integer
         Dim fileLenght As Int32 = f.Length
@@ -716,7 +716,7 @@ Partial Public Class frmMain
     ''' success, while a timeout after any packet fails. Any reply containing "ERR" stops the
     ''' transfer.
     ''' </summary>
-    Private Function SendingUpgardeFileThrowUsb(ByVal File As StringBuilder) As Boolean
+    Private Function SendingUpgradeFileThroughUsb(ByVal File As StringBuilder) As Boolean
 
         Dim i As Double
         Dim maxLineLength As Int32 = 60

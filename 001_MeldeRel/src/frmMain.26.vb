@@ -258,9 +258,9 @@ Partial Public Class frmMain
             DeactivateDeviceButton()
             My.Forms.ConfigurationSetup.ShowDialog()
             NewChangeDeviceType()
-            ' WebSeetingsInit picks the keypad model from the current setup's slave device, so
+            ' WebSettingsInit picks the keypad model from the current setup's slave device, so
             ' that setup must be in place before it runs.
-            WebSeetingsInit()
+            WebSettingsInit()
 
             SetButtonsByConfiguration()
             SetDeviceTypeByConfiguration()
@@ -274,7 +274,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub WebSeetingsInit()
+    Private Sub WebSettingsInit()
         RCDevice.GetInstance.DeviceWebSettings = New DeviceWebSettings
         RCDevice.GetInstance.DeviceWebSettings.LogoFileName = GLTelvilorFilesFolder & "\TelvilorLogo.png"
         RCDevice.GetInstance.DeviceWebSettings.LogoURL = " http://www.vendor.example"
@@ -359,13 +359,13 @@ Partial Public Class frmMain
 
 #Region "WebGenrator Proccess"
     Private Sub WebGenratorProccessToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WebGenratorProccessToolStripMenuItem.Click
-        If WebGeneratorProccess() Then
+        If WebGeneratorProcess() Then
             MsgBox("WebGenrator Success")
         Else
             MsgBox("WebGenrator Failed")
         End If
     End Sub
-    Private Function WebGeneratorProccess() As Boolean
+    Private Function WebGeneratorProcess() As Boolean
         Dim webAccessGenerator As New Telvilor.WebGenerator.WebAccessGenerator
         ' The generator always reads TelvilorConf.ini under mainDirectory\GL\TelvilorFiles.
         GLTelvilorConfPath = mainDirectory & "\GL\TelvilorFiles\TelvilorConf.ini"
@@ -691,13 +691,13 @@ Partial Public Class frmMain
 
         If (tabsDevice.SelectedTab.Name = tabDeviceRC4_1.Name) Then
 
-            Dim _in1Marcos As List(Of RCMacro)
-            _in1Marcos = RCDevice.GetInstance.RC4In1Macros
+            Dim in1Macros As List(Of RCMacro)
+            in1Macros = RCDevice.GetInstance.RC4In1Macros
 
-            If (Not (_in1Marcos Is Nothing)) Then
+            If (Not (in1Macros Is Nothing)) Then
 
                 For Each c As Control In PictureBox1.Controls
-                    For Each in1Macro As RCMacro In _in1Marcos
+                    For Each in1Macro As RCMacro In in1Macros
                         ' A macro attaches to every child control whose name is contained in the
                         ' macro name.
                         If (in1Macro.Name.Contains(c.Name)) Then
@@ -715,13 +715,13 @@ Partial Public Class frmMain
 
         If (tabsDevice.SelectedTab.Name = tabDeviceRC4_2.Name) Then
 
-            Dim _in2Marcos As List(Of RCMacro)
-            _in2Marcos = RCDevice.GetInstance.RC4In2Macros
+            Dim in2Macros As List(Of RCMacro)
+            in2Macros = RCDevice.GetInstance.RC4In2Macros
 
-            If (Not (_in2Marcos Is Nothing)) Then
+            If (Not (in2Macros Is Nothing)) Then
 
                 For Each c As Control In PictureBox2.Controls
-                    For Each in2Macro As RCMacro In _in2Marcos
+                    For Each in2Macro As RCMacro In in2Macros
                         ' On the second keypad only labels receive macros.
                         If (TypeOf c Is Label) Then
                             If (in2Macro.Name.Contains(c.Name)) Then

@@ -389,7 +389,7 @@ Partial Public Class frmMain
         ' Web settings are initialised only when the device has none yet, so loaded settings are
         ' kept.
         If RCDevice.GetInstance().DeviceWebSettings Is Nothing Then
-            WebSeetingsInit()
+            WebSettingsInit()
         End If
 
         ' btnWriteConfig was disabled earlier in this method and is enabled again only for a
