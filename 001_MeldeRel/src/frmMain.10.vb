@@ -357,7 +357,7 @@ Partial Public Class frmMain
         Dim StrBuild As New StringBuilder()
         Dim ChanelArray As String
         Dim macroStr, strVolume As String
-        Dim MonitorMacroEvent, Posi, NegaPosi As String
+        Dim MonitorMacroEvent, mutexLock, mutexRelease As String
         Dim SetColor, EndExecute, SendCmd As String
         Dim tempSleep As Double = 0.0
         Dim commandOK As Boolean = True
@@ -371,7 +371,7 @@ Partial Public Class frmMain
         Dim HasSleep As Boolean
         Dim MacroCmd As String
         Dim Keypad As String
-        Dim cmbStatus, cmbEnable As Byte
+        Dim ledStatusBits, ledEnableBits As Byte
         Dim TurnKeyLight As String
         Dim DriverComand As String
         Dim Value As Integer
@@ -387,8 +387,8 @@ Partial Public Class frmMain
         SetColor = "Set_Button_Color("
         MonitorMacroEvent = "MACRO_START("
         macroStr = "IF(MacroMutex==0)"
-        Posi = "MacroMutex=1"
-        NegaPosi = "MacroMutex=0"
+        mutexLock = "MacroMutex=1"
+        mutexRelease = "MacroMutex=0"
         MacroCmd = "RC_Keypad,"
 
         EndExecute = "ENDEXECUTE"
@@ -416,7 +416,7 @@ Partial Public Class frmMain
             tabLevel += 1
             StrBuild.Append(vbCrLf + TabConcat(tabLevel) + macroStr)
             tabLevel += 1
-            StrBuild.Append(vbCrLf + TabConcat(tabLevel) + Posi)
+            StrBuild.Append(vbCrLf + TabConcat(tabLevel) + mutexLock)
             StrBuild.Append(vbCrLf + TabConcat(tabLevel) + "Array_get_data(" + Table + "," + Table + "_pArr);")
             ' n is one-based and counts entries in list order. For example, the third macro tests
             ' IO1_IN_3.
@@ -511,20 +511,20 @@ Partial Public Class frmMain
                                     ' matching status bit sets it On or Off. For example, an
                                     ' enable of 5 and a status of 4 give LED1 Off and LED3 On.
                                     ' LEDs whose enable bit is clear get no line.
-                                    cmbEnable = commands(j).LedsEnableFlag
-                                    cmbStatus = commands(j).LedsStatusFlag
+                                    ledEnableBits = commands(j).LedsEnableFlag
+                                    ledStatusBits = commands(j).LedsStatusFlag
 
                                     'preparing the leds command
                                     For i As Integer = 0 To 7
-                                        If cmbEnable Mod 2 = 1 Then
-                                            If cmbStatus Mod 2 = 1 Then
+                                        If ledEnableBits Mod 2 = 1 Then
+                                            If ledStatusBits Mod 2 = 1 Then
                                                 StrBuild.Append(vbCrLf + TabConcat(tabLevel) + TurnKeyLight + MacroCmd + (i + 1).ToString() + ",""On"")")
                                             Else
                                                 StrBuild.Append(vbCrLf + TabConcat(tabLevel) + TurnKeyLight + MacroCmd + (i + 1).ToString() + ",""Off"")")
                                             End If
                                         End If
-                                        cmbEnable = Math.Floor(cmbEnable / 2)
-                                        cmbStatus = Math.Floor(cmbStatus / 2)
+                                        ledEnableBits = Math.Floor(ledEnableBits / 2)
+                                        ledStatusBits = Math.Floor(ledStatusBits / 2)
                                     Next
                                 Catch
                                 End Try
@@ -539,7 +539,7 @@ Partial Public Class frmMain
             Next
 
             ' MacroMutex is cleared before the block ends, so the next event for this key can run.
-            StrBuild.Append(vbCrLf + TabConcat(tabLevel) + NegaPosi)
+            StrBuild.Append(vbCrLf + TabConcat(tabLevel) + mutexRelease)
             tabLevel -= 1
             StrBuild.Append(vbCrLf + TabConcat(tabLevel) + "EndIF")
             tabLevel -= 1

@@ -31,13 +31,13 @@ Partial Public Class frmMain
         Dim EXECUTE_WHENEVER As String = "EXECUTE_WHENEVER(Buttons("
         Dim ENDEXECUTE As String = "ENDEXECUTE"
 
-        Dim INITDelay As Boolean = False
+        Dim hasDelays As Boolean = False
 
         Dim RC4Macro As List(Of RCMacro)
         Dim InitCmds As String = "RC_Keypad = Keypad:2:1"
         Dim KeyReleasedStr As String = ",""Pressed""))"
-        Dim InitRelease As String = "Send_Command("
-        Dim KeyMacrosCounter As Integer = 0
+        Dim sendCommand As String = "Send_Command("
+        Dim openDelayBlocks As Integer = 0
         Dim KeyMacrosTotal As Integer
         Dim InitDefaultCms As Boolean = False
 
@@ -51,7 +51,7 @@ Partial Public Class frmMain
 
         Dim commandsValid As Boolean = True
 
-        Dim sendIRData As String = "IRVal = get_data(IR_IN_" + IRInput.ToString + ")" + vbCrLf
+        Dim readIRValueLine As String = "IRVal = get_data(IR_IN_" + IRInput.ToString + ")" + vbCrLf
         Dim IRMainStr As String = "EXECUTE_WHENEVER(was_data_received(IR_IN_" + IRInput.ToString + "))" + vbCrLf
 
         Dim TouchButtonMacroName As String
@@ -65,7 +65,7 @@ Partial Public Class frmMain
         Dim CommandsConfiguration As List(Of Command)
         Dim indent_counter As Integer
 
-        INITDelay = False
+        hasDelays = False
 
         indent_counter = 0
 
@@ -79,7 +79,7 @@ Partial Public Class frmMain
 
         MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + MacroMutexStr1)
 
-        MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + sendIRData)
+        MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + readIRValueLine)
 
         'inserting the IR Macros that were copied by the user
         For Each RCMacroEvent In RC4Macro
@@ -115,7 +115,7 @@ Partial Public Class frmMain
                             ' This line is written before the byte list is read, so it appears
                             ' even when the bytes are missing or empty.
                             If CommandsConfiguration(indx).Port.ToString.Contains("KEYPAD_LCD") Then
-                                MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + InitRelease + indexName + """" + CommandsConfiguration(indx).DriverCommand + """)")
+                                MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + sendCommand + indexName + """" + CommandsConfiguration(indx).DriverCommand + """)")
                             End If
 
                             For Each itm As Integer In CommandsConfiguration(indx).Bytes
@@ -142,7 +142,7 @@ Partial Public Class frmMain
                                     ' reached for it.
                                     If CommandsConfiguration(indx).Port.ToString().Contains("IR") Or CommandsConfiguration(indx).Port.ToString().Contains("RS") Then
 
-                                        MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + InitRelease + indexName + """" + CommandsConfiguration(indx).CommandAlias + """)")
+                                        MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + sendCommand + indexName + """" + CommandsConfiguration(indx).CommandAlias + """)")
 
                                     ElseIf CommandsConfiguration(indx).Port.ToString().Contains("RELAY") Then
 
@@ -161,7 +161,7 @@ Partial Public Class frmMain
 
                                     ElseIf CommandsConfiguration(indx).Port.ToString().Contains("KEYPAD_LCD") Then
 
-                                        MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + InitRelease + indexName + """" + CommandsConfiguration(indx).DriverCommand + """)")
+                                        MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + sendCommand + indexName + """" + CommandsConfiguration(indx).DriverCommand + """)")
 
                                     ElseIf CommandsConfiguration(indx).Port.ToString().Contains("IGNORE_BUTTON") Then
 
@@ -206,7 +206,7 @@ Partial Public Class frmMain
                                 indexName = CommandsConfiguration(indx).Port.ToString() + ","
                                 ' Element 2 of PowerAmpCmd is placed after "Volume " inside the
                                 ' quoted command.
-                                MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + InitRelease + indexName + """Volume " + CommandsConfiguration(indx).PowerAmpCmd.GetValue(2) + """)")
+                                MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + sendCommand + indexName + """Volume " + CommandsConfiguration(indx).PowerAmpCmd.GetValue(2) + """)")
                             End If
 
                             Dim originalLedsEnableFlag As Byte = CType(CommandsConfiguration(indx).LedsEnableFlag, Byte)
@@ -237,12 +237,12 @@ Partial Public Class frmMain
                             ' every later command nests inside it and its delay adds to the
                             ' earlier ones. For example, delays 2 and 3 put the next command 5
                             ' after the start. The block is closed only after the loop over all
-                            ' commands, and it is counted in KeyMacrosCounter.
+                            ' commands, and it is counted in openDelayBlocks.
                             tempDelay = CommandsConfiguration(indx).Delay
                             DelayString = "EXECUTE_IN(" + tempDelay.ToString() + ")"
                             MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + DelayString)
                             indent_counter = indent_counter + 1
-                            KeyMacrosCounter = KeyMacrosCounter + 1
+                            openDelayBlocks = openDelayBlocks + 1
                         End If
 
                     Next
@@ -252,40 +252,40 @@ Partial Public Class frmMain
             End If
         Next
 
-        If KeyMacrosCounter > 0 Then
-            INITDelay = True
+        If openDelayBlocks > 0 Then
+            hasDelays = True
         Else
-            INITDelay = False
+            hasDelays = False
         End If
 
         ' Any EXECUTE_IN opened by a delayed step keeps MacroMutex at 1 until the last delayed
         ' step has run, because the reset is then written inside the innermost EXECUTE_IN (see
         ' below). Without delays the reset is written straight into the IF block, and the indent
         ' drops from 2 to 1 for its EndIF.
-        If Not INITDelay Then
+        If Not hasDelays Then
             MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + MacroMutexStr0)
             indent_counter = indent_counter - 1
         End If
 
-        ' This closes the KeyMacrosCounter open EXECUTE_IN blocks from the innermost outward.
+        ' This closes the openDelayBlocks open EXECUTE_IN blocks from the innermost outward.
         ' MacroMutex=0 is written once, at the deepest level, before the first ENDEXECUTE. With
         ' two delays the indent after the loop is 4: the reset goes at 4, ENDEXECUTE at 3 and 2,
         ' EndIF at 1, and the outer ENDEXECUTE at 0.
-        KeyMacrosTotal = KeyMacrosCounter
-        While KeyMacrosCounter > 0
+        KeyMacrosTotal = openDelayBlocks
+        While openDelayBlocks > 0
 
-            If KeyMacrosTotal = KeyMacrosCounter Then
+            If KeyMacrosTotal = openDelayBlocks Then
                 MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + MacroMutexStr0)
             End If
 
-            KeyMacrosCounter = KeyMacrosCounter - 1
+            openDelayBlocks = openDelayBlocks - 1
             indent_counter = indent_counter - 1
 
             MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + ENDEXECUTE)
 
         End While
 
-        If INITDelay Then
+        If hasDelays Then
             indent_counter = indent_counter - 1
         End If
         MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + "EndIF")
@@ -437,12 +437,12 @@ Partial Public Class frmMain
         Dim EXECUTE_WHENEVER As String = "EXECUTE_WHENEVER(Buttons("
         Dim ENDEXECUTE As String = "ENDEXECUTE"
 
-        Dim INITDelay As Boolean = False
+        Dim hasDelays As Boolean = False
 
         Dim InitCmds As String = "RC_Keypad = Keypad:2:1"
         Dim KeyReleasedStr As String = ",""Pressed""))"
-        Dim InitRelease As String = "Send_Command("
-        Dim KeyMacrosCounter As Integer = 0
+        Dim sendCommand As String = "Send_Command("
+        Dim openDelayBlocks As Integer = 0
         Dim KeyMacrosTotal As Integer
         Dim InitDefaultCms As Boolean = False
 
@@ -464,7 +464,7 @@ Partial Public Class frmMain
         ' Entries 0 and 1 of the list are never written as schedule macros.
         For MacroIndx = 2 To SchedulMacro.Count - 1
 
-            INITDelay = False
+            hasDelays = False
             CommandsConfiguration = SchedulMacro(MacroIndx).GetCommands()
 
 
@@ -500,7 +500,7 @@ Partial Public Class frmMain
                         indexName = CommandsConfiguration(indx).Port.ToString + ","
 
                         If CommandsConfiguration(indx).Port.ToString.Contains("KEYPAD_LCD") Then
-                            ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + InitRelease + indexName + """" + CommandsConfiguration(indx).DriverCommand + """)")
+                            ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + sendCommand + indexName + """" + CommandsConfiguration(indx).DriverCommand + """)")
                         End If
 
                         ' When Bytes is Nothing, DataString stays "". A relay then closes, and a
@@ -523,7 +523,7 @@ Partial Public Class frmMain
 
                                 If CommandsConfiguration(indx).Port.ToString().Contains("IR") Or CommandsConfiguration(indx).Port.ToString().Contains("RS") Then
 
-                                    ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + InitRelease + indexName + """" + CommandsConfiguration(indx).CommandAlias + """)")
+                                    ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + sendCommand + indexName + """" + CommandsConfiguration(indx).CommandAlias + """)")
 
                                 ElseIf CommandsConfiguration(indx).Port.ToString().Contains("RELAY") Then
 
@@ -539,7 +539,7 @@ Partial Public Class frmMain
 
                                 ElseIf CommandsConfiguration(indx).Port.ToString().Contains("KEYPAD_LCD") Then
 
-                                    ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + InitRelease + indexName + """" + CommandsConfiguration(indx).DriverCommand + """)")
+                                    ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + sendCommand + indexName + """" + CommandsConfiguration(indx).DriverCommand + """)")
 
                                 ElseIf CommandsConfiguration(indx).Port.ToString().Contains("IGNORE_BUTTON") Then
 
@@ -576,7 +576,7 @@ Partial Public Class frmMain
                             End If
                         Else
                             indexName = CommandsConfiguration(indx).Port.ToString() + ","
-                            ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + InitRelease + indexName + """Volume " + CommandsConfiguration(indx).PowerAmpCmd.GetValue(2) + """)")
+                            ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + sendCommand + indexName + """Volume " + CommandsConfiguration(indx).PowerAmpCmd.GetValue(2) + """)")
                         End If
 
                         Dim originalLedsEnableFlag As Byte = CType(CommandsConfiguration(indx).LedsEnableFlag, Byte)
@@ -603,41 +603,41 @@ Partial Public Class frmMain
                         DelayString = "EXECUTE_IN(" + tempDelay.ToString() + ")"
                         ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + DelayString)
                         indent_counter = indent_counter + 1
-                        KeyMacrosCounter = KeyMacrosCounter + 1
+                        openDelayBlocks = openDelayBlocks + 1
                     End If
 
                 Next
 
-                If KeyMacrosCounter > 0 Then
-                    INITDelay = True
+                If openDelayBlocks > 0 Then
+                    hasDelays = True
                 Else
-                    INITDelay = False
+                    hasDelays = False
                 End If
 
 
-                If Not INITDelay Then
+                If Not hasDelays Then
                     ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + MacroMutexStr0)
                     indent_counter = indent_counter - 1
                 End If
 
-                ' KeyMacrosCounter is counted down to 0 here and indent_counter returns to 0
+                ' openDelayBlocks is counted down to 0 here and indent_counter returns to 0
                 ' below, so each schedule macro starts from a clean count even though both are
                 ' declared outside the loop.
-                KeyMacrosTotal = KeyMacrosCounter
-                While KeyMacrosCounter > 0
+                KeyMacrosTotal = openDelayBlocks
+                While openDelayBlocks > 0
 
-                    If KeyMacrosTotal = KeyMacrosCounter Then
+                    If KeyMacrosTotal = openDelayBlocks Then
                         ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + MacroMutexStr0)
                     End If
 
-                    KeyMacrosCounter = KeyMacrosCounter - 1
+                    openDelayBlocks = openDelayBlocks - 1
                     indent_counter = indent_counter - 1
 
                     ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + ENDEXECUTE)
 
                 End While
 
-                If INITDelay Then
+                If hasDelays Then
                     indent_counter = indent_counter - 1
                 End If
                 ScheduleMacrosScript.Append(vbCrLf + TabConcat(indent_counter) + "EndIF")

@@ -15,32 +15,32 @@ Partial Public Class frmMain
         Dim result As New DeviceDetail()
 
         Dim TempString As String = vbNullChar
-        Dim ResponseADMIN_PASSWORD As String = "#PASS? ADMIN" & vbCr
-        Dim ResponseDESCRIPTION As String = "#DESCRIPTION? 1" & vbCr   '<-DESCRIPTION
-        Dim ResponseUSER_PASSWORD As String = "#PASS? USER" & vbCr
-        Dim ResponseSECUR As String = "#SECUR?" & vbCr                 '<-SECURITY CODE?
-        Dim ResponseLOCK_KEY As String = "#LOCK-KEY?" & vbCr
-        Dim ResponseADDR As String = "#" & vbCr
-        Dim ResponseVERSION As String = "#VERSION?" & vbCr             '<-FIRMWARE
-        Dim ResponseMODEL As String = "#MODEL?" & vbCr                 '<-MODEL
-        Dim ResponseSN As String = "#SN?" & vbCr                       '<-Serial Num
-        Dim ResponseNAME As String = "#NAME?" & vbCr
-        Dim ResponseNETMash As String = "#NTMSK?" & vbCr
-        Dim ResponceDHCP As String = "#NTDH?" & vbCr
-        Dim ResponseMAC As String = "#NTMC?" & vbCr
-        Dim ResponseIP As String = "#NTIP?" & vbCr
-        Dim ResponseGATE As String = "#NTGT?" & vbCr
-        Dim ResponseBACKLIT As String = "#BACKLIT?" & vbCr
-        Dim ResponseETHP As String = "#ETHP?" & vbCr
+        Dim QueryADMIN_PASSWORD As String = "#PASS? ADMIN" & vbCr
+        Dim QueryDESCRIPTION As String = "#DESCRIPTION? 1" & vbCr   '<-DESCRIPTION
+        Dim QueryUSER_PASSWORD As String = "#PASS? USER" & vbCr
+        Dim QuerySECUR As String = "#SECUR?" & vbCr                 '<-SECURITY CODE?
+        Dim QueryLOCK_KEY As String = "#LOCK-KEY?" & vbCr
+        Dim QueryADDR As String = "#" & vbCr
+        Dim QueryVERSION As String = "#VERSION?" & vbCr             '<-FIRMWARE
+        Dim QueryMODEL As String = "#MODEL?" & vbCr                 '<-MODEL
+        Dim QuerySN As String = "#SN?" & vbCr                       '<-Serial Num
+        Dim QueryNAME As String = "#NAME?" & vbCr
+        Dim QueryNETMASK As String = "#NTMSK?" & vbCr
+        Dim QueryDHCP As String = "#NTDH?" & vbCr
+        Dim QueryMAC As String = "#NTMC?" & vbCr
+        Dim QueryIP As String = "#NTIP?" & vbCr
+        Dim QueryGATE As String = "#NTGT?" & vbCr
+        Dim QueryBACKLIT As String = "#BACKLIT?" & vbCr
+        Dim QueryETHP As String = "#ETHP?" & vbCr
 
         ' Only these commands are sent. Each reply is parsed by the Select Case branch whose
         ' string equals the command, so a command string and its branch must stay identical.
-        Dim command As String() = {ResponseNAME, _
-                                   ResponseBACKLIT, _
-                                   ResponseUSER_PASSWORD, ResponseADMIN_PASSWORD, _
-                                   ResponseSECUR, ResponseLOCK_KEY, _
-                                   ResponseADDR, _
-                                   ResponseMODEL, ResponseSN, ResponseVERSION}
+        Dim command As String() = {QueryNAME, _
+                                   QueryBACKLIT, _
+                                   QueryUSER_PASSWORD, QueryADMIN_PASSWORD, _
+                                   QuerySECUR, QueryLOCK_KEY, _
+                                   QueryADDR, _
+                                   QueryMODEL, QuerySN, QueryVERSION}
         Dim responseArray As String()
         responseArray = New String(11) {}
 
@@ -64,30 +64,30 @@ Partial Public Class frmMain
                 CommSocket.GetInstance().CloseCOM()
 
                 Select Case command(i)
-                    Case ResponseGATE
+                    Case QueryGATE
                         respStrArry = respStr.Split(" ")
                         result.gateway = respStrArry(1)
                         CheckIPvalidation(result.gateway)
                         respStrArry = Nothing
 
-                    Case ResponseNETMash
+                    Case QueryNETMASK
                         respStrArry = respStr.Split(" ")
                         result.netMask = respStrArry(1)
                         CheckIPvalidation(result.netMask)
                         respStrArry = Nothing
 
-                    Case ResponseIP
+                    Case QueryIP
                         respStrArry = respStr.Split(" ")
                         result.ip = respStrArry(1)
                         CheckIPvalidation(result.ip)
                         respStrArry = Nothing
 
-                    Case ResponseMAC
+                    Case QueryMAC
                         respStrArry = respStr.Split(" ")
                         result.mac = respStrArry(1)
                         respStrArry = Nothing
 
-                    Case ResponseUSER_PASSWORD
+                    Case QueryUSER_PASSWORD
                         ' Passwords are read only when the device name contains RC-6, so other
                         ' models leave userPass and adminPass unset. The value comes after the
                         ' comma in the second space-separated word. For example, "~01@PASS
@@ -106,7 +106,7 @@ Partial Public Class frmMain
                         End If
 
 
-                    Case ResponseADMIN_PASSWORD
+                    Case QueryADMIN_PASSWORD
                         If currentConfig.deviceProps.Name.Contains("RC-6") Then
                             respStrArry = respStr.Split(" ")
                             If respStrArry.Length > 1 Then
@@ -120,7 +120,7 @@ Partial Public Class frmMain
                             End If
                         End If
 
-                    Case ResponseSECUR 'Secure mode
+                    Case QuerySECUR 'Secure mode
 
                         respStrArry = respStr.Split(" ")
                         If respStrArry.Length > 1 Then
@@ -131,14 +131,14 @@ Partial Public Class frmMain
 
                         End If
 
-                    Case ResponseNAME
+                    Case QueryNAME
                         respStrArry = respStr.Split(" ")
                         If respStrArry.Length > 1 Then
                             result.name = respStrArry(1)
                             respStrArry = Nothing
                         End If
 
-                    Case ResponseDESCRIPTION '"#DESCRIPTION? 1"
+                    Case QueryDESCRIPTION '"#DESCRIPTION? 1"
 
                         If respStr.Contains("ERR") Then
                             result.desc = ""
@@ -152,14 +152,14 @@ Partial Public Class frmMain
                             End If
                         End If
 
-                    Case ResponseBACKLIT
+                    Case QueryBACKLIT
                         respStrArry = respStr.Split(" ")
                         If respStrArry.Length > 1 Then
                             result.dimlightPower = respStrArry(1)
                             respStrArry = Nothing
                         End If
 
-                    Case ResponseLOCK_KEY
+                    Case QueryLOCK_KEY
                         respStrArry = respStr.Split(" ")
                         If respStrArry.Length > 1 Then
                             result.unlockKeypadpinCode = respStrArry(1)
@@ -168,7 +168,7 @@ Partial Public Class frmMain
 
                     ' knetID is the text between the first "~" and the following "@". For example,
                     ' "~05@ OK" gives "05".
-                    Case ResponseADDR
+                    Case QueryADDR
 
                         respStrArry = respStr.Split("~")
                         If respStrArry.Length > 1 Then
@@ -177,12 +177,12 @@ Partial Public Class frmMain
                         End If
                         respStrArry = Nothing
 
-                    Case ResponseETHP
+                    Case QueryETHP
                         respStrArry = respStr.Split(" ")
                         result.port = respStrArry(1)
                         respStrArry = Nothing
 
-                    Case ResponceDHCP
+                    Case QueryDHCP
                         respStrArry = respStr.Split(" ")
                         If respStrArry(1) = "0" Then
                             result.dhcpEnabeld = False
@@ -193,7 +193,7 @@ Partial Public Class frmMain
 
                     ' The firmware is the second word of the second reply line. For example, "x" &
                     ' vbLf & "VERSION 1.2" gives "1.2".
-                    Case ResponseVERSION
+                    Case QueryVERSION
                         respStrArry = respStr.Split(vbLf)
                         If respStrArry.Length > 1 Then
                             Dim firmwareLine As String = respStrArry(1)
@@ -204,7 +204,7 @@ Partial Public Class frmMain
 
                     ' Model and serial number are the second space-separated word, cut at the
                     ' first "~".
-                    Case ResponseMODEL
+                    Case QueryMODEL
                         respStrArry = respStr.Split(" ")
                         If respStrArry.Length > 1 Then
                             respStrArry = respStrArry(1).Split("~")
@@ -212,7 +212,7 @@ Partial Public Class frmMain
                             respStrArry = Nothing
 
                         End If
-                    Case ResponseSN
+                    Case QuerySN
                         respStrArry = respStr.Split(" ")
                         If respStrArry.Length > 1 Then
                             respStrArry = respStrArry(1).Split("~")

@@ -211,8 +211,8 @@ Partial Public Class frmMain
     Private Sub InsertCommand(ByVal index As Integer)
         ' ValidateParameters returns False on failure, so this flag is True when the command must
         ' not be inserted.
-        Dim isValid As Boolean = Not ValidateParameters(True)
-        If isValid Then Return
+        Dim isInvalid As Boolean = Not ValidateParameters(True)
+        If isInvalid Then Return
         '* Single macro per button is supported, single macro step per macro is supported
         Dim macroSrc As RCMacro = GetActiveMacro()
         If macroSrc Is Nothing Then Return
@@ -233,8 +233,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ModifyCommand(ByVal index As Integer)
-        Dim isValid As Boolean = Not ValidateParameters(False)
-        If isValid Then Return
+        Dim isInvalid As Boolean = Not ValidateParameters(False)
+        If isInvalid Then Return
 
         Dim macroSrc As RCMacro = GetActiveMacro()
         If macroSrc Is Nothing Then Return
@@ -483,8 +483,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function UpdateCommandWithParameters(ByRef cmd As Command) As Boolean
 
-        Dim isValid As Boolean = Not ValidateParameters(False)
-        If isValid Then Return False
+        Dim isInvalid As Boolean = Not ValidateParameters(False)
+        If isInvalid Then Return False
 
         Dim responseTrigger As Byte() = New Byte(31) {}, responseData As Byte() = New Byte(31) {}
 
