@@ -224,7 +224,7 @@ Partial Public Class frmMain
             Return False
         End If
 
-        If buttonIndex < 1 Or buttonIndex > 48 Then
+        If buttonIndex < 1 Or buttonIndex > MAX_BUTTON_COUNT Then
             'wrong button index
             Return False
         End If

@@ -317,9 +317,9 @@ Partial Public Class frmMain
             count += responseBytes.Length
         End If
 
-        If count > 400 Then
+        If count > MAX_COMMAND_LENGTH Then
             ' The index is zero-based, so the message shows index + 1.
-            MsgBox("Error: invalid command (" & (index + 1) & ")" & vbCrLf & vbCrLf & "command string + response string > " & 400 & " bytes", MsgBoxStyle.Critical)
+            MsgBox("Error: invalid command (" & (index + 1) & ")" & vbCrLf & vbCrLf & "command string + response string > " & MAX_COMMAND_LENGTH & " bytes", MsgBoxStyle.Critical)
             Return False
         End If
 

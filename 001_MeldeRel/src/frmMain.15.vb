@@ -603,7 +603,7 @@ Partial Public Class frmMain
                 End If
             End If
             ' LCD ports skip selecting the command by name.
-            If Not CType(lCommand.Port, Ports).ToString.Contains("LCD") Then
+            If Not lCommand.Port.ToString.Contains("LCD") Then
                 cmbxCommands.SelectedIndex = cmbxCommands.FindStringExact(CommandName)
             End If
         End If
@@ -683,7 +683,6 @@ Partial Public Class frmMain
 
 
     Private Sub lstCommands_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstCommands.SelectedIndexChanged
-        editCommand = editCommand
         ' This is Nothing when the list has no selection. Later edits go to whatever command is
         ' held here.
         editCommand = CType(lstCommands.SelectedItem, Command)
@@ -734,7 +733,7 @@ Partial Public Class frmMain
 
         '*****************************************************************************
         ' Clear and save all buttons macros.
-        For i As Integer = 0 To 47 '****************************************************************************
+        For i As Integer = 0 To MAX_BUTTON_COUNT - 1 '****************************************************************************
             ' SAVE ALL BUTTON MACROS
 
             Dim lButton As RCButton = RCDevice.GetInstance().GetButton(CByte(i))

@@ -24,7 +24,7 @@ Partial Public Class frmMain
         'we add the drivers that use current configuration
         Dim curPortmap As Globals.PortMap
 
-        For i As Integer = 0 To 47
+        For i As Integer = 0 To MAX_BUTTON_COUNT - 1
             butt = RCDevice.GetInstance().GetButton(i)
             For Each macro As RCMacro In butt.GetMacros()
                 For Each com As Command In macro.GetCommands()
@@ -39,13 +39,13 @@ Partial Public Class frmMain
                     Next
                     If Not isExist Then
                         Dim drvRev As Revision
-                        drvRev = getDriverRevision(CType(com, Command))
+                        drvRev = getDriverRevision(com)
                         ' A driver is listed only when its revision is found in the loaded driver
                         ' catalog. A command whose driver is not installed is left out without any
                         ' message.
                         If Not drvRev Is Nothing Then
                             fileList.Add(curDrvFileName)
-                            DrvsVersions.Add(curDrvFileName, getDriverRevision(CType(com, Command)))
+                            DrvsVersions.Add(curDrvFileName, getDriverRevision(com))
                         End If
                     End If
                 Next
@@ -64,10 +64,10 @@ Partial Public Class frmMain
                 Next
                 If Not isExist Then
                     Dim drvRev As Revision
-                    drvRev = getDriverRevision(CType(com, Command))
+                    drvRev = getDriverRevision(com)
                     If Not drvRev Is Nothing Then
                         fileList.Add(curDrvFileName)
-                        DrvsVersions.Add(curDrvFileName, getDriverRevision(CType(com, Command)))
+                        DrvsVersions.Add(curDrvFileName, getDriverRevision(com))
                     End If
                 End If
             Next
@@ -85,10 +85,10 @@ Partial Public Class frmMain
                     Next
                     If Not isExist Then
                         Dim drvRev As Revision
-                        drvRev = getDriverRevision(CType(com, Command))
+                        drvRev = getDriverRevision(com)
                         If Not drvRev Is Nothing Then
                             fileList.Add(curDrvFileName)
-                            DrvsVersions.Add(curDrvFileName, getDriverRevision(CType(com, Command)))
+                            DrvsVersions.Add(curDrvFileName, getDriverRevision(com))
                         End If
                     End If
                 Next
@@ -106,10 +106,10 @@ Partial Public Class frmMain
                     Next
                     If Not isExist Then
                         Dim drvRev As Revision
-                        drvRev = getDriverRevision(CType(answerCom, Command))
+                        drvRev = getDriverRevision(answerCom)
                         If Not drvRev Is Nothing Then
                             fileList.Add(curDrvFileName)
-                            DrvsVersions.Add(curDrvFileName, getDriverRevision(CType(answerCom, Command)))
+                            DrvsVersions.Add(curDrvFileName, getDriverRevision(answerCom))
                         End If
                     End If
                 End If
@@ -122,7 +122,7 @@ Partial Public Class frmMain
             ' Changing the For variable inside the loop is allowed in VB. This While moves i past
             ' every port that is invalid for the device or not mappable, so each pass of the For
             ' handles the next usable port. Index 0 is never checked.
-            While i <= portNames.Length - 1 AndAlso (Not IsDevicePortValid(currentConfig.deviceProps, New Globals.PortMap(portNames(i))) Or Not CType(New Globals.PortMap(portNames(i)), Globals.PortMap).IsMappable)
+            While i <= portNames.Length - 1 AndAlso (Not IsDevicePortValid(currentConfig.deviceProps, New Globals.PortMap(portNames(i))) Or Not New Globals.PortMap(portNames(i)).IsMappable)
                 i = i + 1
             End While
             If i > portNames.Length - 1 Then
@@ -637,14 +637,14 @@ Partial Public Class frmMain
 
         ' When no saved button has a visual index above 0, as in a new configuration, the buttons
         ' are placed in order with indices 1 to 48.
-        For i As Integer = 0 To 47
+        For i As Integer = 0 To MAX_BUTTON_COUNT - 1
             If currentConfig.buttons(i).visualIndex > 0 Then
                 isArrangeButtons = False
                 Exit For
             End If
         Next
 
-        For i As Integer = 0 To 47
+        For i As Integer = 0 To MAX_BUTTON_COUNT - 1
             Dim currentButton As RCButton
             Dim logicalIndex As Integer
             Dim visualIndex As Integer

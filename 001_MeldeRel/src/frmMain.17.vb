@@ -21,10 +21,10 @@ Partial Public Class frmMain
         Dim config As New Configuration()
         ' ReDim with upper bound 47 gives 48 buttons, indices 0 to 47, each filled below with an
         ' empty command list.
-        ReDim config.buttons(47)
+        ReDim config.buttons(MAX_BUTTON_COUNT - 1)
 
         Dim i As Integer
-        For i = 0 To 47
+        For i = 0 To MAX_BUTTON_COUNT - 1
             config.buttons(i) = New cfgButton
             config.buttons(i).commands = New List(Of Command)
         Next

@@ -103,7 +103,7 @@ Partial Public Class frmMain
 
         Dim btn As RCButton
         ' Indices 0 to &H2F cover 48 buttons. Indices the device returns Nothing for are skipped.
-        For i = 0 To &H2F
+        For i = 0 To MAX_BUTTON_COUNT - 1
             btn = RCDevice.GetInstance.GetButton(CByte((i)))
             If btn Is Nothing = False Then btn.SetLabel("")
         Next

@@ -677,13 +677,13 @@ Partial Public Class frmMain
         If Not bytes Is Nothing Then
             Select Case displayResponseAs
 
-                Case 0
+                Case BytesDisplayFormats.BYTES_DISPLAY_HEX
 
                     str = BytesVectorToHex(bytes)
-                Case 1
+                Case BytesDisplayFormats.BYTES_DISPLAY_DECIMAL
 
                     str = BytesVectorToDecimal(bytes)
-                Case 2
+                Case BytesDisplayFormats.BYTES_DISPLAY_STRING
 
                     str = BytesVectorToMix(bytes)
                 Case Else
@@ -700,39 +700,38 @@ Partial Public Class frmMain
 
     Private Sub HexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HexToolStripMenuItem.Click
         ' The mode is set before reformatting, and the menu ticks are updated last.
-        ' displayResponseAs starts at 0, so hex is the initial format.
-        displayResponseAs = 0 '0 -> Hex, 1 -> Decimal, 2 ->String 
+        displayResponseAs = BytesDisplayFormats.BYTES_DISPLAY_HEX
         RefreshSpecificResponse()
         RefreshDisplayResponseOptions()
     End Sub
 
 
     Private Sub DecimalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DecimalToolStripMenuItem.Click
-        displayResponseAs = 1 '0 -> Hex, 1 -> Decimal, 2 ->String 
+        displayResponseAs = BytesDisplayFormats.BYTES_DISPLAY_DECIMAL
         RefreshSpecificResponse()
         RefreshDisplayResponseOptions()
     End Sub
 
     Private Sub StringToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StringToolStripMenuItem.Click
-        displayResponseAs = 2 '0 -> Hex, 1 -> Decimal, 2 ->String        
+        displayResponseAs = BytesDisplayFormats.BYTES_DISPLAY_STRING
         RefreshSpecificResponse()
         RefreshDisplayResponseOptions()
     End Sub
 
     Private Sub RefreshDisplayResponseOptions()
-        If displayResponseAs = 0 Then
+        If displayResponseAs = BytesDisplayFormats.BYTES_DISPLAY_HEX Then
             HexToolStripMenuItem.Checked = True
         Else
             HexToolStripMenuItem.Checked = False
         End If
 
-        If displayResponseAs = 1 Then
+        If displayResponseAs = BytesDisplayFormats.BYTES_DISPLAY_DECIMAL Then
             DecimalToolStripMenuItem.Checked = True
         Else
             DecimalToolStripMenuItem.Checked = False
         End If
 
-        If displayResponseAs = 2 Then
+        If displayResponseAs = BytesDisplayFormats.BYTES_DISPLAY_STRING Then
             StringToolStripMenuItem.Checked = True
         Else
             StringToolStripMenuItem.Checked = False

@@ -77,7 +77,7 @@ Partial Public Class frmMain
     Private deviceCheckRadioButtons As New Collection ' store all CheckRadioButtons on device
     Private deviceLabels As New Collection
     Private bIsLastPortRelay As Boolean = False
-    Private displayResponseAs As Integer = 2
+    Private displayResponseAs As Integer = BytesDisplayFormats.BYTES_DISPLAY_STRING
 
     Private autoCommandFieldsValidation As Boolean = True
     Private doApplyButtonMacroIndex As Boolean = True ' in svsi macro has 2 indexes, one for the on and one for the off

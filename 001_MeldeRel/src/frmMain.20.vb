@@ -92,7 +92,7 @@ Partial Public Class frmMain
             rbnToggle3.Width = 40
             rbnToggle4.Width = 40
 
-            ' The limits are set before Value is assigned at 136, because NumericUpDown rejects
+            ' The limits are set before Value is assigned below, because NumericUpDown rejects
             ' values outside Minimum..Maximum.
             nudToggleStates.Minimum = 2
             nudToggleStates.Maximum = 4
@@ -652,7 +652,7 @@ Partial Public Class frmMain
                     SaveToolStripMenuItem1_Click(Nothing, Nothing)
                 ElseIf Value = MsgBoxResult.Cancel Then
                     ' Cancel returns here with currentConfig.deviceProps already set to the new
-                    ' type at 502, but SetDeviceType and the tab and menu updates below are
+                    ' type above, but SetDeviceType and the tab and menu updates below are
                     ' skipped.
                     Exit Sub
                 End If
@@ -668,7 +668,7 @@ Partial Public Class frmMain
 
         End If
 
-        ' DeviceProperty was created with New at 501, so SetDeviceType is always called here.
+        ' DeviceProperty was created with New above, so SetDeviceType is always called here.
         If DeviceProperty Is Nothing = False Then
             SetDeviceType(DeviceProperty)
         End If

@@ -904,11 +904,6 @@ Partial Public Class frmMain
 
    Private Sub btnApplyConfiguration_EnabledChanged(sender As System.Object, e As System.EventArgs) Handles btnApplyConfiguration.EnabledChanged
       If btnApplyConfiguration.Enabled Then
-         ' adding color change as part of FB5329 - 8.3.9
-         btnApplyConfiguration.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), _
-                         CType(CType(255, Byte), Integer), _
-                         CType(CType(192, Byte), Integer))
-
          ' Light green when enabled, system Control colour when disabled.
          btnApplyConfiguration.BackColor = Color.LightGreen
       Else

@@ -41,7 +41,6 @@ Partial Public Class frmMain
             SimpleUnzip.UnzipDirectory(projectFile, projectFileFolder)
 
             Dim currentProjectFile2 As String = currentProjectFile
-            currentProjectFile = currentProjectFile2
             ' The last path segment is the name. For example, "C:\jobs\room.kpr" gives "room.kpr".
             Dim arr() = currentProjectFile2.Split(PathSeparators)
             Dim projectName = arr(arr.Length - 1)

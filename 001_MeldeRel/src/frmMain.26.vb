@@ -33,7 +33,6 @@ Partial Public Class frmMain
         Dim saveDialog As New SaveFileDialog
 
         Dim projectFile As String = currentProjectFile
-        currentProjectFile = projectFile
         ' Length runs from the last "\" or "/" to the last dot, so the name keeps its trailing dot
         ' and "kpr" or "cfg" can be appended. "C:\p\Room.kpr" gives "Room." here.
         Dim filenameForZip As String = projectFile.Substring(projectFile.LastIndexOfAny(PathSeparators) + 1, projectFile.LastIndexOf(".") - projectFile.LastIndexOfAny(PathSeparators))
@@ -312,7 +311,6 @@ Partial Public Class frmMain
     Private Sub SaveToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem1.Click
 
         Dim filefromgui As String = currentProjectFile
-        currentProjectFile = filefromgui
         Dim fileNameForSaveas As String
         Dim newProjFileName As String
         Dim savedDirectoryPath As String

@@ -361,9 +361,9 @@ Partial Public Class frmMain
         Location = Settings.GetInstance.window._location
         Size = Settings.GetInstance.window._size
 
-        ToggleShowDelay(CBool(Settings.GetInstance.application._showDelay))
-        ToggleShowButtonLighting(CBool(Settings.GetInstance.application._showButtonLighting))
-        ToggleShowResponseQuerying(CBool(Settings.GetInstance.application._showResponseQuerying))
+        ToggleShowDelay(Settings.GetInstance.application._showDelay)
+        ToggleShowButtonLighting(Settings.GetInstance.application._showButtonLighting)
+        ToggleShowResponseQuerying(Settings.GetInstance.application._showResponseQuerying)
 
         RefreshPorts()
 

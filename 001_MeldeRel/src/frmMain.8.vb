@@ -525,7 +525,6 @@ Partial Public Class frmMain
         cmd.SetPanelLock(Me.cmbxLockPanel.Text)
         cmd.SetPowerAmp(Me.cmbxCommands.Text, Me.cmbxChannelList.Text, Me.trbDbValue.Value.ToString(), Me.cmbxDirection.Text, Me.cmbxStage.Text, Me.cmbxDynamicCombo.Text, Me.cmbxStereo.Text)
 
-        'Version 1.4 - conversion to seconds
         Dim delay As Double
         If Me.txtDelay.Text <> "" Then
             delay = CType(Me.txtDelay.Text, Double)
@@ -542,7 +541,6 @@ Partial Public Class frmMain
             End If
         End If
         cmd.SetDelay(delay)
-        'Version 1.4 - conversion to seconds
 
         GetLedsData(responseTrigger, responseData)
         cmd.SetLeds(responseTrigger, responseData)
