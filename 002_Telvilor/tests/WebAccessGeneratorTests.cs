@@ -5,7 +5,7 @@ using Telvilor.WebGenerator;
 using Xunit;
 
 // Generates the web-access site from a TelvilorConf.ini shaped like the one the configuration
-// program writes (frmMain.23.vb / frmMain.24.vb), with a master and one slave layout.
+// program writes (frmMain.DeviceFileUpload.vb / frmMain.KdrExport.vb), with a master and one slave layout.
 public class WebAccessGeneratorTests : IDisposable
 {
     private const string MasterXml = @"<DeviceXml><Panels><Panel Id=""1""><PanelType>Keypad</PanelType>
