@@ -218,7 +218,7 @@ Partial Public Class frmMain
     ''' missing, when a command fails validation, or when any write fails.
     ''' </summary>
     Public Function AssignMacrosToButton(ByVal buttonIndex As Integer) As Boolean
-        Dim logicalButtonIndex As Integer, currentMacro As Integer
+        Dim logicalButtonIndex As Integer, logicalCommandIndex As Integer
         Dim buttonFixedLabel As String, buttonLabel As String, buttonNameToPrint As String
         If Not IsDeviceConnected() Then
             Return False
@@ -278,14 +278,14 @@ Partial Public Class frmMain
                     ' Only button 13 writes headers, one per panel 0..3, each with mode 1. The
                     ' other RC84 buttons past 12 write no header here.
                     For currentPanel As Integer = 0 To 3
-                        VisualIndexToLogicalIndex(buttonIndex, currentPanel, 0, logicalButtonIndex, currentMacro)
+                        VisualIndexToLogicalIndex(buttonIndex, currentPanel, 0, logicalButtonIndex, logicalCommandIndex)
                         ' And evaluates both sides, so all four headers are sent even after one
                         ' fails. The result is still False in that case.
                         macroValidFlag = macroValidFlag And (CommSocket.GetInstance().CommSetButtonHeader(Nothing, logicalButtonIndex, button.GetLabel(), CType(1, Byte), CType(button.MacrosCount, Byte)))
                     Next
                 End If
             Else
-                VisualIndexToLogicalIndex(buttonIndex, 0, 0, logicalButtonIndex, currentMacro)
+                VisualIndexToLogicalIndex(buttonIndex, 0, 0, logicalButtonIndex, logicalCommandIndex)
                 macroValidFlag = CommSocket.GetInstance().CommSetButtonHeader(Nothing, logicalButtonIndex, button.GetLabel(), CType(button.GetMode, Byte), CType(button.MacrosCount, Byte))
             End If
 
@@ -294,25 +294,25 @@ Partial Public Class frmMain
                 For i = 0 To macroCount - 1
                     Dim commands As List(Of Command) = buttonMacros(i).GetCommands()
                     Dim cmd As Command
-                    Dim isFirstAssignment As Boolean
+                    Dim isErase As Boolean
                     For j As Integer = 0 To commands.Count - 1
                         cmd = commands(j)
                         If (currentConfig.deviceProps.Family = Globals.DeviceFamilies.RC84) And buttonIndex > 12 Then
-                            VisualIndexToLogicalIndex(buttonIndex, i, 0, logicalButtonIndex, currentMacro)
+                            VisualIndexToLogicalIndex(buttonIndex, i, 0, logicalButtonIndex, logicalCommandIndex)
                             ' For these buttons, the first command of each macro is sent to the
                             ' slot mapped for command 0.
                             cmd = commands(0)
-                            isFirstAssignment = False
+                            isErase = False
                         Else
-                            VisualIndexToLogicalIndex(buttonIndex, i, j, logicalButtonIndex, currentMacro)
-                            isFirstAssignment = False
+                            VisualIndexToLogicalIndex(buttonIndex, i, j, logicalButtonIndex, logicalCommandIndex)
+                            isErase = False
                         End If
 
                         Dim buttonmode As Byte = IIf(i = 0, button.GetMode, 1)
 
-                        ' The command slot passed on is currentMacro + 1, which is one-based. The
+                        ' The command slot passed on is logicalCommandIndex + 1, which is one-based. The
                         ' first failed write stops the current macro.
-                        If Not AssignCommandToButton(cmd, logicalButtonIndex, i, currentMacro + 1, isFirstAssignment) Then
+                        If Not AssignCommandToButton(cmd, logicalButtonIndex, i, logicalCommandIndex + 1, isErase) Then
                             macroValidFlag = False
                             Exit For
                         End If

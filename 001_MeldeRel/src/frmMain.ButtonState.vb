@@ -406,10 +406,10 @@ Partial Public Class frmMain
     End Function
 
     Private Sub ReadConfiguration()
-        Dim sourcePW As String = GLTelvilorFilesFolder & "TempDownloading\projectFile.kpr"
-        Dim orgFileNameDesPath As String
+        Dim downloadedProjectFile As String = GLTelvilorFilesFolder & "TempDownloading\projectFile.kpr"
+        Dim originalFileName As String
         Dim extractPath As String
-        Dim infoPath As String
+        Dim infoText As String
         extractPath = GetWorkingDirectory() & "\Temp"
 
         ' The form stays disabled during the download and extraction. The Finally block re-enables
@@ -423,25 +423,25 @@ Partial Public Class frmMain
                 Exit Sub
             End If
 
-            currentProjectFile = sourcePW
+            currentProjectFile = downloadedProjectFile
             System.IO.Directory.CreateDirectory(extractPath)
-            SimpleUnzip.UnzipDirectory(sourcePW, extractPath)
-            infoPath = File.ReadAllText(extractPath & "\info.txt")
+            SimpleUnzip.UnzipDirectory(downloadedProjectFile, extractPath)
+            infoText = File.ReadAllText(extractPath & "\info.txt")
             ' info.txt is read as name=value and only the text after the first '=' is kept. A file
             ' with no '=' throws and falls into the Catch.
-            Dim str As String() = infoPath.Split(New [Char]() {"="})
-            orgFileNameDesPath = str(1)
+            Dim str As String() = infoText.Split(New [Char]() {"="})
+            originalFileName = str(1)
 
             'copy to the original file name
             Dim extractFolderFull As String = Path.GetFullPath(extractPath).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
-            Dim destinationFull As String = Path.GetFullPath(extractPath & "\" & orgFileNameDesPath)
+            Dim destinationFull As String = Path.GetFullPath(extractPath & "\" & originalFileName)
             ' The saved name is resolved against the extraction folder, and a name that resolves
             ' anywhere else is refused before the copy.
             If Not destinationFull.StartsWith(extractFolderFull, StringComparison.OrdinalIgnoreCase) Then
                 Throw New IOException("Project file name is outside the extraction folder.")
             End If
-            File.Copy(currentProjectFile, extractPath & "\" & orgFileNameDesPath, True)
-            currentProjectFile = extractPath & "\" & orgFileNameDesPath
+            File.Copy(currentProjectFile, extractPath & "\" & originalFileName, True)
+            currentProjectFile = extractPath & "\" & originalFileName
             OpenLastProjectFile()
             ' The download folder is removed only after a successful open. A failure leaves it in
             ' place.

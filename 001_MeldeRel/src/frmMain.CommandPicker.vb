@@ -13,14 +13,14 @@ Partial Public Class frmMain
         ' branches narrow it to 40.
         cmbxCommands.Width = 120
         cmbxCommands.DropDownWidth = 120
-        Dim spm As Globals.PortMap = DirectCast(cmbxPorts.SelectedItem, Globals.PortMap)
+        Dim selectedPort As Globals.PortMap = DirectCast(cmbxPorts.SelectedItem, Globals.PortMap)
 
         ' An empty port adds nothing. The count check at the end then disables the list and
         ' refreshes the byte view.
-        If spm IsNot Nothing AndAlso spm.IsEmptyPort Then      'There is no port selected, hence no commands to show
-        ElseIf spm IsNot Nothing AndAlso spm.IsRelayPort Then
+        If selectedPort IsNot Nothing AndAlso selectedPort.IsEmptyPort Then      'There is no port selected, hence no commands to show
+        ElseIf selectedPort IsNot Nothing AndAlso selectedPort.IsRelayPort Then
             AddOpenCloseCommands()
-        ElseIf spm IsNot Nothing AndAlso spm.IsInnerPort Then
+        ElseIf selectedPort IsNot Nothing AndAlso selectedPort.IsInnerPort Then
             ' Only the RC84 family gets bank commands; any other inner port ends with an empty,
             ' disabled list.
             If currentConfig.deviceProps.Family = Globals.DeviceFamilies.RC84 Then
@@ -33,23 +33,23 @@ Partial Public Class frmMain
                     cmbxCommands.Items.Add(bankCommand)
                 Next
             End If
-        ElseIf spm IsNot Nothing AndAlso spm.IsSwitcherPort Then
+        ElseIf selectedPort IsNot Nothing AndAlso selectedPort.IsSwitcherPort Then
             AddSwitcherCommands()
-        ElseIf spm IsNot Nothing AndAlso spm.IsPowerAmpPort Then
+        ElseIf selectedPort IsNot Nothing AndAlso selectedPort.IsPowerAmpPort Then
             ' Unsorted, so the commands stay in the order they are added.
             cmbxCommands.Sorted = False
             AddPwrAmpCommands()
-        ElseIf spm IsNot Nothing AndAlso spm.IsButtonColor Then
+        ElseIf selectedPort IsNot Nothing AndAlso selectedPort.IsButtonColor Then
             cmbxCommands.Width = 40
             cmbxCommands.DropDownWidth = 40
             cmbxCommands.Sorted = False
             AddButtonColorCommands()
-        ElseIf spm IsNot Nothing AndAlso spm.IsIgnoreButton Then
+        ElseIf selectedPort IsNot Nothing AndAlso selectedPort.IsIgnoreButton Then
             cmbxCommands.Width = 40
             cmbxCommands.DropDownWidth = 40
             cmbxCommands.Sorted = False
             AddButtonColorCommands()
-        ElseIf spm IsNot Nothing AndAlso spm.IsKeypadLcdPort Then
+        ElseIf selectedPort IsNot Nothing AndAlso selectedPort.IsKeypadLcdPort Then
         Else
             ' SelectedItem is used late-bound below and is Nothing when no revision is chosen, so
             ' leave early with the list disabled.
@@ -62,11 +62,11 @@ Partial Public Class frmMain
             Dim showIR As Boolean
             Dim showRS422 As Boolean
 
-            If spm Is Nothing Then
+            If selectedPort Is Nothing Then
                 showIR = False
                 showRS422 = False
 
-            ElseIf spm.IsIRPort() Then
+            ElseIf selectedPort.IsIRPort() Then
                 showIR = True
                 showRS422 = False
             Else
@@ -97,7 +97,7 @@ Partial Public Class frmMain
         Else
             ' An LCD port keeps the list enabled and the bytes untouched even when it holds no
             ' items. Its text changes are picked up by cmbxCmds_Enter.
-            If spm Is Nothing OrElse Not spm.IsKeypadLcdPort Then
+            If selectedPort Is Nothing OrElse Not selectedPort.IsKeypadLcdPort Then
                 cmbxCommands.Enabled = False
                 RefreshCommandBytes()
             End If

@@ -54,7 +54,7 @@ Partial Public Class frmMain
         Dim readIRValueLine As String = "IRVal = get_data(IR_IN_" + IRInput.ToString + ")" + vbCrLf
         Dim IRMainStr As String = "EXECUTE_WHENEVER(was_data_received(IR_IN_" + IRInput.ToString + "))" + vbCrLf
 
-        Dim TouchButtonMacroName As String
+        Dim irCode As String
         Dim RCMacroEvent As RCMacro
         ' Input 1 uses the In1 macro list; any other value uses the In2 list.
         If IRInput = 1 Then
@@ -92,8 +92,8 @@ Partial Public Class frmMain
                     ' unquoted into the comparison. For example, "A_B_12" gives "if(IRVal == 12)".
                     ' A name with fewer than three parts throws here, outside the Try, and this
                     ' ends the whole method.
-                    TouchButtonMacroName = RCMacroEvent.Name.Split("_")(2)
-                    MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + "if(IRVal == " + TouchButtonMacroName + ")" + vbCrLf)
+                    irCode = RCMacroEvent.Name.Split("_")(2)
+                    MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + "if(IRVal == " + irCode + ")" + vbCrLf)
                     indent_counter = indent_counter + 1
                     For indx = 0 To CommandsConfiguration.Count - 1
 
