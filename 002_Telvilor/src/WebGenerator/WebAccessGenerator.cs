@@ -79,6 +79,9 @@ namespace Telvilor.WebGenerator {
         }
 
         private void CopyImages(List<RCControl> controls, string id) {
+            if(id.Length == 1) {
+                id = "0" + id;
+            }
             int count = 0;
             string filePath;
             foreach(RCControl control in controls) {
@@ -217,27 +220,14 @@ namespace Telvilor.WebGenerator {
                 WriteAllResourceFiles(path, preview);
 
                 // copy images
-                string id;
-
                 // A null result from Load makes the next line throw, which ends up as the generic
                 // internal error.
                 DeviceXml mainControls = RCXmlConfiguration.Load(configuration.MasterSettings.ConfigurationFilePath);
-                List<RCControl> controls = mainControls.GetAllControls();
-                id = configuration.MasterSettings.ID;
-                if(id.Length == 1) {
-                    id = "0" + id;
-                }
-                CopyImages(controls, id);
+                CopyImages(mainControls.GetAllControls(), configuration.MasterSettings.ID);
                 foreach(SlaveSettings setting in _configuration.SlaveSettings) {
-                    id = setting.ID;
-                    if(id.Length == 1) {
-                        id = "0" + id;
-                    }
-
                     if(setting.ConfigurationFilePath != null && File.Exists(setting.ConfigurationFilePath)) {
                         DeviceXml devControls = RCXmlConfiguration.Load(setting.ConfigurationFilePath);
-                        controls = devControls.GetAllControls();
-                        CopyImages(controls, id);
+                        CopyImages(devControls.GetAllControls(), setting.ID);
                     }
                 }
                 // copy logo
