@@ -82,6 +82,7 @@ Public Class CommandBytesTextBox
             ' When MixList2Bytes returns Nothing the setter keeps the old bytes, and this call
             ' writes their text back over what was typed.
             RefreshCommandBytes()
+            e.Handled = True
         End If
     End Sub
 
