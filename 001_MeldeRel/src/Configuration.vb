@@ -170,7 +170,7 @@ Public Class Configuration
         End Try
         Return (True)
     End Function
-    Public Shared Function LoadDefault(config As Configuration) As Boolean
+    Public Shared Function LoadDefault(ByRef config As Configuration) As Boolean
 		If IO.File.Exists(frmMain.defaultConfigFileName) Then
 			Return (Load(config, frmMain.defaultConfigFileName))
 		ElseIf IO.File.Exists(frmMain.defaultConfigFileNameOld) Then 'Backward compatibilty
