@@ -215,7 +215,7 @@ RE:
                 buf2.Append(Globals.MacroSchedulerTxtFile)
                 portInfo(0) = "scheduler.ini"
                 System.IO.File.WriteAllText(frmMain.mainDirectory + "\GL\scheduler.ini", buf2.ToString)
-                If Not frmMain.SendingFileToDevice(portInfo, buf2, "Writing scheduler file ...") Then
+                If Not frmMain.IsScriptSavingFlag AndAlso Not frmMain.SendingFileToDevice(portInfo, buf2, "Writing scheduler file ...") Then
                     frmMain.ProgressBar1.Increment(15)
                     frmMain.WriteMacroScriptErrorMessage = "Connection error - 001 (Process : sending scheduler file )" & vbCr & "Device is not answering, please check your device connection."
                     frmMain.WriteMacroScriptValidationFlag = False
