@@ -16,6 +16,7 @@ Public Class AudioDetails 'audio levels data
         AudioLevels.LoudNess = LoudNess
         AudioLevels.Balance = Balance
         AudioLevels.Bass = Bass
+        AudioLevels.Mid = Mid
         AudioLevels.Treble = Treble
         AudioLevels.Mute = Mute
         Return AudioLevels
