@@ -38,7 +38,7 @@ Public Class PortMappingDlg
         'Scan through the ordered port names and check if the port type has changed,
         'if so - insert a separator row
         Dim portIndex As Integer
-        For portIndex = 1 To portNames.Length - 1
+        For portIndex = 0 To portNames.Length - 1
             'Skip the ports which are not valid for the device or cannot be mapped
             Do While portIndex <= portNames.Length - 1 AndAlso _
                 (Not Globals.IsDevicePortValid(frmMain.currentConfig.deviceProps, New Globals.PortMap(portNames(portIndex))) Or Not New Globals.PortMap(portNames(portIndex)).IsMappable())
@@ -51,7 +51,7 @@ Public Class PortMappingDlg
             Dim currentPortIndex As Integer = frmMain.currentConfig.GetPortMapIndex(portName)
             ' The row edits this PortMap, not the configuration entry; ApplyChanges writes its
             ' fields back by matching port name.
-            Dim portMap As Globals.PortMap = New Globals.PortMap(frmMain.currentConfig.portMappings(currentPortIndex))
+            Dim portMap As Globals.PortMap = If(currentPortIndex = -1, New Globals.PortMap(portName), New Globals.PortMap(frmMain.currentConfig.portMappings(currentPortIndex)))
 
             ' Names are grouped by all but their last two characters. For example, "RS232_1" and
             ' "RS232_2" both give "RS232", so no separator goes between them, while the first port
@@ -402,13 +402,15 @@ Public Class PortMappingDlg
         Next
 
         If Not bMaindDisplayFound Then
-            'Tag holds default serial main display port - RS232_1
+            'Default serial main display port - the first RS232 port (RS232_1)
             For row As Integer = 0 To Me.tblPorts.RowCount - 1
                 Dim portMap As Globals.PortMap = GetPortMap(row)
                 If Not portMap Is Nothing Then
                     If portMap.IsRS232Port Then
                         portMap.mainDisplayPort = True
-                        CType(Me.Tag, RadioButton).Checked = True
+                        Dim rdMainDisplay As RadioButton = TryCast(Me.tblPorts.GetControlFromPosition(3, row), RadioButton)
+                        If Not rdMainDisplay Is Nothing Then rdMainDisplay.Checked = True
+                        Exit For
                     End If
                 End If
             Next
