@@ -574,6 +574,12 @@ Public Class QueryDetails
             Return False
         End If
 
+        'Check that every filled expected result has a status selected
+        If currentQuery.QueryType = QueryType.POWER AndAlso ((txtResName1.Text <> "" AndAlso txtRes1.Text <> "" AndAlso cmbxStatus1.SelectedItem Is Nothing) OrElse (txtResName2.Text <> "" AndAlso txtRes2.Text <> "" AndAlso cmbxStatus2.SelectedItem Is Nothing) OrElse (txtResName3.Text <> "" AndAlso txtRes3.Text <> "" AndAlso cmbxStatus3.SelectedItem Is Nothing) OrElse (txtResName4.Text <> "" AndAlso txtRes4.Text <> "" AndAlso cmbxStatus4.SelectedItem Is Nothing) OrElse (txtResName5.Text <> "" AndAlso txtRes5.Text <> "" AndAlso cmbxStatus5.SelectedItem Is Nothing)) Then
+            MsgBox("Please select a status for every filled expected result.")
+            Return False
+        End If
+
         'Check the alerts 
         If chbxAlertsEnabled.Checked And currentQuery.QueryType = QueryType.LAMP_HOUR Then
             If txtWarningAlerts.Text = "" Then
@@ -893,8 +899,9 @@ Public Class QueryDetails
 
             ProcessCommandData(sender)
         Else
-            ' Outside char mode the stop value skips ProcessCommandData, so its colour is not
-            ' updated here.
+            ' Outside char mode the stop value skips ProcessCommandData, so its colour is reset to
+            ' the window colour here.
+            txtStopValue.BackColor = Color.FromName("Window")
             txtStopValue.MaxLength = 5
             Panel1.Visible = False
         End If
