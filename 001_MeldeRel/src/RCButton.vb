@@ -305,14 +305,14 @@ Public Class RCButton
 
     Private Sub ValidateCurrentMacroIndex()
 
-        ' The index is kept in -1..MacrosCount-1, e.g. 3 with MacrosCount 2 becomes 1. With
-        ' MacrosCount 0 it becomes -1.
+        ' The index is kept in 0..MacrosCount-1, e.g. 3 with MacrosCount 2 becomes 1. With
+        ' MacrosCount 0 it becomes 0.
         If _currentMacroIndex >= Me.MacrosCount Then
             _currentMacroIndex = Me.MacrosCount - 1
         End If
 
-        If _currentMacroIndex < -1 Then
-            _currentMacroIndex = -1
+        If _currentMacroIndex < 0 Then
+            _currentMacroIndex = 0
         End If
 
     End Sub
