@@ -272,6 +272,7 @@ Public Class RCMacro
         Me.Description = otherMacro.Description
         Me.DigitalEvent = otherMacro.DigitalEvent
         Me.DigitalHLLevel = otherMacro.DigitalHLLevel
+        Me.DigitalLHLevel = otherMacro.DigitalLHLevel
         Me.InactivityTimeout = otherMacro.InactivityTimeout
         Me.Name = otherMacro.Name
         Me.Type = otherMacro.Type
