@@ -72,9 +72,9 @@ Public Class Scheduling
         ' Rebuilds the list from the list view tags first, so rows removed by Delete are dropped
         ' before the new task is added.
         RefreshScheduleTaskList()
-        ' This is Nothing only until a day box has changed once. An empty list, with every box
-        ' cleared again, passes this check.
-        If DayOfTheWeekTemp Is Nothing Then
+        ' This is Nothing until a day box has changed once, and empty when every box is
+        ' cleared again; both are refused.
+        If DayOfTheWeekTemp Is Nothing OrElse DayOfTheWeekTemp.Count = 0 Then
             MsgBox("Please enter the day of the week for this task.")
             Exit Sub
         End If
@@ -200,6 +200,9 @@ Public Class Scheduling
         Dim sc As ScheduleTask
         Globals.MacroSchedulerTxtFile = ""
         Timer1.Stop()
+        If mode = ListViewMode.EDIT Then
+            ScheduleTaskList = tempList
+        End If
         'This section is for putting all the data inside the scheduler txt file
         For Each AM As RCMacro In cmbxActiveMacro.Items
             ActiveMacroScript = ""
@@ -234,7 +237,10 @@ Public Class Scheduling
                     li.BackColor = Color.Empty
                 Next
                 CurScheduleTask = lstviewST.SelectedItems(0).Tag
-                cmbxActiveMacro.FindStringExact(CurScheduleTask.ActiveMacro.Name)
+                Dim macroIndex As Integer = cmbxActiveMacro.FindStringExact(CurScheduleTask.ActiveMacro.Name)
+                If macroIndex >= 0 Then
+                    cmbxActiveMacro.SelectedIndex = macroIndex
+                End If
                 txtDesc.Text = CurScheduleTask.Description
                 ' Only hour and minute carry meaning; the date part keeps the picker's current
                 ' date and seconds are zeroed.
@@ -296,9 +302,10 @@ Public Class Scheduling
             End If
         Else
             mode = ListViewMode.READ
-            ' Cancel restores only the list view, from the copies made when Edit was pressed.
-            ' ScheduleTaskList is rebuilt from it on the next Add or Apply.
+            ' Cancel restores the list view and ScheduleTaskList from the copies made when Edit
+            ' was pressed.
             ListViewDataBind(tempList)
+            ScheduleTaskList = tempList
             btnEdit.Text = "Edit"
             lstviewST.FullRowSelect = False
             btnDelete.Enabled = False

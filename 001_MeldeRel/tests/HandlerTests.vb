@@ -23,6 +23,10 @@ Public Class HandlerTests
                             dlg.chbxMon.Checked = True
                             dlg.dpTime.Value = New Date(2024, 1, 1, 7, 30, 0)
                             dlg.btnAdd.PerformClick()
+                            ' An edit that is cancelled leaves the task as it was.
+                            dlg.btnEdit.PerformClick()
+                            dlg.txtDesc.Text = "Cancelled"
+                            dlg.btnEdit.PerformClick()
                             dlg.btnClose.PerformClick()
                         End Sub)
 
@@ -31,6 +35,7 @@ Public Class HandlerTests
 
         Dim task As Globals.ScheduleTask = RCDevice.GetInstance().ScheduleTaskList.Single()
         Assert.Equal(Globals.MacroTypes.CUSTOM1, task.ActiveMacro.Type)
+        Assert.Equal("", task.Description)
         Dim scheduler As String = File.ReadAllText(Path.Combine(wd, "GL", "scheduler.ini"))
         Assert.Contains("[CUSTOM1]" & vbCrLf & task.ScheduleScriptString(), scheduler)
     End Sub
