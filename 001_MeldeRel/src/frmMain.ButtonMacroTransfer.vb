@@ -144,8 +144,8 @@ Partial Public Class frmMain
 
         If (header IsNot Nothing) Then
             button.GetMacros()(0).SetCommands(commands)
-            ' The macro count comes from the unit's header, not from the local copy.
-            button.MacrosCount = header.MacrosCount
+            ' The macro count comes from the unit's header, limited to the local list size.
+            button.MacrosCount = Math.Min(header.MacrosCount, button.GetMacros().Count)
             SetButtonMode(buttonIndex, header.GetMode())
             SetButtonLabel(buttonIndex, header.GetLabel())
 
@@ -207,6 +207,7 @@ Partial Public Class frmMain
             End If
         Catch e As ApplicationException
             System.Console.WriteLine(e.Message)
+            Return False
         End Try
 
         Return True
@@ -437,14 +438,13 @@ Partial Public Class frmMain
                                 curName = ""
                                 Try
                                     ' The command bytes are joined with commas, so {1,2,3} gives
-                                    ' "1,2,3". With no bytes, Remove(-1) throws, and the empty
-                                    ' Catch drops this command's output.
+                                    ' "1,2,3". With no bytes, curCommand stays empty.
                                     For Each curByte As Integer In commands(j).Bytes
                                         curCommand = curCommand + curByte.ToString() + ","
                                         curName = curName + "%d"
                                     Next
                                     'remove last coma
-                                    curCommand = curCommand.Remove(curCommand.Length - 1)
+                                    If curCommand.Length > 0 Then curCommand = curCommand.Remove(curCommand.Length - 1)
 
                                     'preping Section for the API commands
 
@@ -530,12 +530,12 @@ Partial Public Class frmMain
                                 End Try
                             End If
                         Next
-                        ' This closes the IF opened for this macro.
-                        tabLevel -= 1
-                        StrBuild.Append(vbCrLf + TabConcat(tabLevel) + "EndIF")
-                        Index += 1
                     End If
                 End If
+                ' This closes the IF opened for this macro.
+                tabLevel -= 1
+                StrBuild.Append(vbCrLf + TabConcat(tabLevel) + "EndIF")
+                Index += 1
             Next
 
             ' MacroMutex is cleared before the block ends, so the next event for this key can run.
