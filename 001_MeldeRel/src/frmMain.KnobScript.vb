@@ -110,10 +110,9 @@ Partial Public Class frmMain
                                     bytesFormat = bytesFormat + "%d"
                                 Next
 
-                                ' An empty byte array makes this Remove throw, and the empty Catch
-                                ' then skips the whole command, its light lines included. For
-                                ' bytes {2,5} the text is "2,5".
-                                allCommands = allCommands.Remove(allCommands.Length - 1)
+                                ' An empty byte array leaves the text empty. For bytes {2,5} the
+                                ' text is "2,5".
+                                If allCommands.Length > 0 Then allCommands = allCommands.Remove(allCommands.Length - 1)
 
                                 Dim divice As String = commands.Item(j).Port.ToString & ","
 
