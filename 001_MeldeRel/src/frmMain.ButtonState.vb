@@ -65,14 +65,14 @@ Partial Public Class frmMain
                     Exit For
                 End If
                 byteValues = ""
-                ' Any exception here skips the rest of this command's lines, LEDs included. For
-                ' example, an empty byte list makes Remove(-1) throw. The delay check below is
-                ' outside the Try, so its EXECUTE_IN block still opens.
+                ' Any exception here skips the rest of this command's lines, LEDs included. The
+                ' delay check below is outside the Try, so its EXECUTE_IN block still opens.
                 Try
                     For Each value As Byte In cmds(i).Bytes
                         byteValues = byteValues & value.ToString() & ","
                     Next
-                    byteValues = byteValues.Remove(byteValues.Length - 1)
+                    ' An empty byte list leaves the text empty.
+                    If byteValues.Length > 0 Then byteValues = byteValues.Remove(byteValues.Length - 1)
                     portArg = cmds(i).Port.ToString() & ","
 
                     If Not cmds(i).Port.ToString().Equals("POWER_AMP") Then
