@@ -625,7 +625,7 @@ Partial Public Class frmMain
         End While
 
         If detail.model.Contains("SV") Or detail.model.Contains("SL") Then
-            While detail.ip = "0.0.0.0" Or detail.ip Is Nothing Or detail.ip = "ERR"
+            While detail Is Nothing OrElse (detail.ip = "0.0.0.0" Or detail.ip Is Nothing Or detail.ip = "ERR")
                 ' The empty Catch keeps polling when a read throws while the unit is still
                 ' restarting.
                 Try
@@ -637,7 +637,7 @@ Partial Public Class frmMain
                 End Try
             End While
         Else
-            While detail.name Is Nothing Or detail.name = "ERR"
+            While detail Is Nothing OrElse (detail.name Is Nothing Or detail.name = "ERR")
                 Try
                     Threading.Thread.Sleep(1500)
                     CommSocket.GetInstance.InitCOM(CommSocket.GetInstance().connection._ComPort)
