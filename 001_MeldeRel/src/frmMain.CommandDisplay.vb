@@ -595,7 +595,7 @@ Partial Public Class frmMain
             If commandPortMap IsNot Nothing Then
                 '****************************************************************************************
                 ' DESCRIBE COMMAND
-                If String.IsNullOrEmpty(CommandName) AndAlso (commandPortMap.portDefaultDriver.GetRevision() IsNot Nothing) Then
+                If String.IsNullOrEmpty(CommandName) AndAlso commandPortMap.portDefaultDriver IsNot Nothing AndAlso (commandPortMap.portDefaultDriver.GetRevision() IsNot Nothing) Then
                     Dim cmd As Command = commandPortMap.portDefaultDriver.GetRevision().GetCommandByBytes(lCommand.Bytes)
                     If (cmd IsNot Nothing) Then
                         CommandName = cmd.GetName()
