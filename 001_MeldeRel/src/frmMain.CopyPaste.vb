@@ -29,6 +29,10 @@ Partial Public Class frmMain
             config.buttons(i).commands = New List(Of Command)
         Next
 
+        If config.deviceProps Is Nothing Then
+            config.deviceProps = New DeviceProperties
+        End If
+
         ' One mapping is made per Ports enum name, in the enum's declaration order.
         Dim portNames As String() = [Enum].GetNames(GetType(Ports))
 
@@ -102,10 +106,6 @@ Partial Public Class frmMain
             End If
         Next
 
-        If config.deviceProps Is Nothing Then
-            config.deviceProps = New DeviceProperties
-        End If
-
         ' currentConfig is replaced only once the configuration is fully built.
         currentConfig = config
     End Sub
@@ -130,8 +130,8 @@ Partial Public Class frmMain
         End If
 
 
-        ' The loop stops at Length - 2, so the last entry of buttons is not reset here.
-        For i = 0 To (config.buttons.Length - 2)
+        ' The loop runs to Length - 1, so every entry of buttons is reset here.
+        For i = 0 To (config.buttons.Length - 1)
 
             config.buttons(i).mode = ButtonModes.MACRO_ON_RELEASE
             config.buttons(i).name = ""
