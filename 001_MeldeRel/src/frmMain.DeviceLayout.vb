@@ -122,7 +122,7 @@ Partial Public Class frmMain
 
         For i As Integer = 0 To deviceLabels.Count - 1
             btn = RCDevice.GetInstance.GetButton(CByte(i))
-            btnNo = btn.LogicalIndex + 1
+            If Not btn Is Nothing Then btnNo = btn.LogicalIndex + 1
             If Not btn Is Nothing Then str = btn.GetLabel()
         Next
     End Sub
