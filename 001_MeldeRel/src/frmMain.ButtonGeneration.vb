@@ -103,11 +103,14 @@ Partial Public Class frmMain
         ' show button lighting option enable or disable(only for RC-74,RC-42,RC-2)
         If props.Name.Contains("SL") Or props.Name.Contains("SV") Then
             ShowButtonLightingToolStripMenuItem.Enabled = False
+        Else
+            ShowButtonLightingToolStripMenuItem.Enabled = True
         End If
 
         If props.Name.Contains("SL-14") Then
             VolumeControlPropertiesToolStripMenuItem.Enabled = False
-
+        ElseIf props.Name.Contains("SV-551") Then
+            VolumeControlPropertiesToolStripMenuItem.Enabled = True
         End If
 
         ' Mono's TabControl breaks when the selected page is removed, so a page that stays is
@@ -149,8 +152,14 @@ Partial Public Class frmMain
             If tabsDevice.TabPages.Count < 2 Then
                 tabsDevice.TabPages.Add(tabDeviceSpecialMacros)
                 tabsDevice.TabPages.Add(tabDeviceRC4_1)
+                If props.Name.Contains("SL-12") Then
+                    tabsDevice.TabPages.Add(tabDeviceRC4_2)
+                End If
             ElseIf tabsDevice.TabPages.Count < 3 Then
                 tabsDevice.TabPages.Add(tabDeviceRC4_1)
+                If props.Name.Contains("SL-12") Then
+                    tabsDevice.TabPages.Add(tabDeviceRC4_2)
+                End If
             ElseIf tabsDevice.TabPages.Count < 4 Then
                 'added RC-4(Input2)  for SL-12
                 If props.Name.Contains("SL-12") Then
@@ -339,10 +348,11 @@ Partial Public Class frmMain
 
         ' The brush spans the full client area while only the inset rectangle is filled, so the
         ' gradient is laid out over the whole button.
-        Dim aGBrush As New Drawing2D.LinearGradientBrush(CType(sender, Button).ClientRectangle, upperColor, lowerColor, 30.0F)
+        Using aGBrush As New Drawing2D.LinearGradientBrush(CType(sender, Button).ClientRectangle, upperColor, lowerColor, 30.0F)
 
 
-        e.Graphics.FillRectangle(aGBrush, rc)
+            e.Graphics.FillRectangle(aGBrush, rc)
+        End Using
 
 
     End Sub
