@@ -45,6 +45,7 @@ Partial Public Class frmMain
                     Dim fileReader As StreamReader = New StreamReader(m_workingDir & "\GL\webPagesList.txt", True)
                     If Not fileReader Is Nothing Then
                         Dim textFile As String = fileReader.ReadToEnd()
+                        fileReader.Close()
 
 
                         ' Line breaks are removed so the ";"-separated list may be spread over
@@ -458,7 +459,7 @@ Partial Public Class frmMain
             If RCDevice.GetInstance().RC4In1Macros IsNot Nothing AndAlso RCDevice.GetInstance().RC4In1Macros.Count > 0 Then
                 driversStr.Append(WriteRC4MacroScript(1).ToString)
             End If
-            If RCDevice.GetInstance().RC4In1Macros IsNot Nothing Then
+            If RCDevice.GetInstance().RC4In2Macros IsNot Nothing Then
                 If RCDevice.GetInstance().RC4In2Macros.Count > 0 Then
                     driversStr.Append(WriteRC4MacroScript(2).ToString)
                 End If
@@ -609,11 +610,11 @@ Partial Public Class frmMain
                 ProgressBar1.Visible = False
             End If
 
-        Catch
+        Catch ex As Exception
             Me.Enabled = True
             btnWriteConfig.Enabled = True
             StatusLabel.Text = "Ready"
-            MsgBox("Write configuration process failed." + vbCr + vbCr + "Error details :" + vbCr + WriteMacroScriptErrorMessage)
+            MsgBox("Write configuration process failed." + vbCr + vbCr + "Error details :" + vbCr + "Exception message : " + vbCr + ex.Message)
         Finally
             StatusLabel.Text = "Ready"
             Me.Enabled = True
@@ -688,18 +689,15 @@ Partial Public Class frmMain
         Catch ex As Exception
             WriteMacroScriptValidationFlag = False
             WriteMacroScriptErrorMessage = "Critical error, please restart the device and try again." + vbCrLf + "Exception message : " + vbCr + ex.Message
-            ' Only a USB serial link is closed after an exception. Network and COM links stay as
+
+            Return False
+        Finally
+            ' Only a USB serial link is closed, on every way out. Network and COM links stay as
             ' they are.
             If CommSocket.GetInstance().connection._CommunicationMethod = Globals.CommunicationMethods.Serial_USB Then
                 CloseSerialPort()
             End If
-
-            Return False
         End Try
-
-        If CommSocket.GetInstance().connection._CommunicationMethod = Globals.CommunicationMethods.Serial_USB Then
-            CloseSerialPort()
-        End If
 
         If Not WriteMacroScriptValidationFlag Then
             MsgBox("Write configuration process failed." + vbCr + vbCr + "Error details :" + vbCr + WriteMacroScriptErrorMessage)
