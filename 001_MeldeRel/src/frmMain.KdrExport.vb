@@ -120,11 +120,13 @@ Partial Public Class frmMain
                                                 Dim btnName As String = commands(h).CommandAlias & "=" & commands(h).GetBytesDisplayAsDecimal()
                                                 CompiledCommands.Append(vbCrLf & btnName)
                                             Else
-                                                ' The converted array is written back into the
-                                                ' command, so the change outlasts this export.
+                                                ' The converted array is held in the command only
+                                                ' while its line is built, then the original is put back.
+                                                Dim originalBytes As Byte() = commands(h).Bytes
                                                 Call ChangeIRCommandFormat(commands(h).Bytes)
                                                 Dim btnName As String = commands(h).CommandAlias & "=" & commands(h).GetBytesDisplayAsDecimal()
                                                 CompiledCommands.Append(vbCrLf & btnName)
+                                                commands(h).Bytes = originalBytes
                                             End If
                                         End If
                                     Else
@@ -362,10 +364,8 @@ Partial Public Class frmMain
                             ' if first byte is 0, then command  is contain exact decimal numbers (Norstar decimal tepmlate)
                             If ((c.Bytes(0) <> 0) And (c.Bytes(0) <> 1)) Then
                             Else
-                                ' Default IR bytes are converted in place here, before the second
-                                ' loop. The second loop therefore tests Bytes(0) of the converted
-                                ' array, not the original.
-                                Call ChangeIRCommandFormat(c.Bytes)
+                                ' Default IR bytes are converted only in the second loop, and
+                                ' put back there, so each export converts the original once.
 
                             End If
                         End If
@@ -446,11 +446,13 @@ Partial Public Class frmMain
                                 Dim btnRevisionName As String = strCurrentCmdAlias & "=" & c.GetBytesDisplayAsDecimal()
                                 result.Append(vbCrLf & btnRevisionName)
                             Else
+                                Dim originalBytes As Byte() = c.Bytes
                                 Call ChangeIRCommandFormat(c.Bytes)
 
                                 strCurrentCmdAlias = currentPortName & "_Default_Cmd_" & intset.ToString
                                 Dim btnRevisionName As String = strCurrentCmdAlias & "=" & c.GetBytesDisplayAsDecimal()
                                 result.Append(vbCrLf & btnRevisionName)
+                                c.Bytes = originalBytes
                             End If
                         End If
                     Else

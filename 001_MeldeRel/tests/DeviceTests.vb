@@ -141,14 +141,20 @@ Public Class DeviceTests
         Dim folder As String = NewDir()
         Dim wd As String = NewDir()
         Dim device As StandInDevice = StartDevice(folder)
+        ' An IR command starting with 0 is converted for its driver file only.
+        Dim ir As New Command("Power", New Byte() {0, 1, 2, 3}, True)
+        ir.SetPort("IR_1")
         Try
             Dim f As frmMain = NewMain(wd)
             WithWorkingDirectory(wd, Sub()
                                          Connect(f, device)
                                          ConfigureButton(f)
+                                         RCDevice.GetInstance().GetButton(0).GetMacros()(0).AddCommand(ir)
                                          WriteConfiguration(f, wd)
                                      End Sub)
 
+            Assert.Equal(New Byte() {0, 1, 2, 3}, ir.Bytes)
+            Assert.Contains("IR_1_BTN_CMD_1=4,8", File.ReadAllText(Path.Combine(folder, "IR_1.kdr")))
             Assert.Contains("Buttons(RC_Keypad,1", File.ReadAllText(Path.Combine(folder, "Script.ini")))
             Dim conf As String = File.ReadAllText(Path.Combine(folder, "TelvilorConf.ini"))
             Assert.Contains("Model Name=SV-551", conf)
