@@ -65,10 +65,10 @@ Partial Public Class frmMain
                 ._location = Location
                 ._size = Size
             End With
-
-            ' Save the Udp port number
-            If CommSocket.GetInstance.UdpLocalEndPoint IsNot Nothing Then Settings.GetInstance.LastUdpLocalPort = CommSocket.GetInstance.UdpLocalEndPoint.Port
         End If
+
+        ' Save the Udp port number
+        If CommSocket.GetInstance.UdpLocalEndPoint IsNot Nothing Then Settings.GetInstance.LastUdpLocalPort = CommSocket.GetInstance.UdpLocalEndPoint.Port
 
         ' The project file goes into My.Settings, which is separate from the Settings instance
         ' saved at the end.
