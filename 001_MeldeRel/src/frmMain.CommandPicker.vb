@@ -290,7 +290,9 @@ Partial Public Class frmMain
                             pm.portDescription = "IR Out 4"
                         End If
                     End If
-                    myPM.portDescription = pm.portDescription
+                    If Not (pm.portName = "RS485" And showInner) And Not (pm.portName = "INNER_1" And currentConfig.deviceProps.Type = Globals.DeviceTypes.RC84) Then
+                        myPM.portDescription = pm.portDescription
+                    End If
                     cmbxPorts.Items.Add(myPM)
                 End If
             End If
@@ -449,8 +451,6 @@ Partial Public Class frmMain
                     End If
                     cmbxDirection.Visible = False
                     lblDirection.Visible = False
-                    cmbxChannelList.Visible = False
-                    lblChannelList.Visible = False
                 Case VolumeChgCmb
                     cmbxChannelList.Visible = True
                     cmbxChannelList.Location = cmbxDevices.Location
