@@ -126,11 +126,11 @@ Partial Public Class frmMain
 
                             Next
 
-                            ' This drops the trailing comma. If Bytes is empty, Remove(-1) throws.
-                            ' If Bytes is Nothing, the For Each throws. Either way the Catch skips
+                            ' This drops the trailing comma; an empty Bytes leaves DataString
+                            ' empty. If Bytes is Nothing, the For Each throws, and the Catch skips
                             ' the rest of this command's lines, LED lines included, but its delay
                             ' below is still applied.
-                            DataString = DataString.Remove(DataString.Length - 1)
+                            If DataString.Length > 0 Then DataString = DataString.Remove(DataString.Length - 1)
 
                             If Not CommandsConfiguration(indx).Port.ToString().Equals("POWER_AMP") Then
 
@@ -514,7 +514,7 @@ Partial Public Class frmMain
 
                             Next
 
-                            DataString = DataString.Remove(DataString.Length - 1)
+                            If DataString.Length > 0 Then DataString = DataString.Remove(DataString.Length - 1)
                         End If
 
                         If Not CommandsConfiguration(indx).Port.ToString().Equals("POWER_AMP") Then
