@@ -153,11 +153,6 @@ Public Class PortMappingDlg
                     AddHandler rdMainDisptlay.Click, AddressOf HandleMainDisplayClick
 
                     rdMainDisptlay.Checked = portMap.mainDisplayPort
-                    If portMap.portName.Contains("RS232_1") Then
-                        ' The form's Tag keeps the RS232_1 button so SelectDefaultMainDisplayPort
-                        ' can check it when no port is flagged as the main display.
-                        Tag = rdMainDisptlay
-                    End If
                 End If
                 If portMap.IsRS232Port() Or portMap.IsRS485Port() Then
                     Dim lblSerialPortSettingsLabel As New Label()
