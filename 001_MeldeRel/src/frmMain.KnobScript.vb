@@ -114,7 +114,7 @@ Partial Public Class frmMain
                                 ' text is "2,5".
                                 If allCommands.Length > 0 Then allCommands = allCommands.Remove(allCommands.Length - 1)
 
-                                Dim divice As String = commands.Item(j).Port.ToString & ","
+                                Dim portArg As String = commands.Item(j).Port.ToString & ","
 
                                 If Not commands.Item(j).Port.ToString.Equals("POWER_AMP") Then 'Power amp command does not work like other commands. Give it a special case.
 
@@ -125,27 +125,27 @@ Partial Public Class frmMain
                                         ' Any port whose name contains IR or RS is sent by alias
                                         ' here, before the other port checks are tried.
                                         If commands.Item(j).Port.ToString.Contains("IR") Or commands.Item(j).Port.ToString.Contains("RS") Then
-                                            sb.Append(vbCrLf + TabConcat(counter) + Send_Command + divice + """" + commands.Item(j).CommandAlias + """)")
+                                            sb.Append(vbCrLf + TabConcat(counter) + Send_Command + portArg + """" + commands.Item(j).CommandAlias + """)")
                                         ElseIf commands.Item(j).Port.ToString.Contains("RELAY") Then
 
                                             ' Relay calls take the port alone, so the trailing
                                             ' comma is dropped.
-                                            divice = divice.Remove(divice.Length - 1)
+                                            portArg = portArg.Remove(portArg.Length - 1)
                                             ' Only a byte value of exactly 1 opens the relay. Any
                                             ' other value, or several bytes, closes it.
                                             If allCommands = "1" Then 'Relay Open
-                                                sb.Append(vbCrLf + TabConcat(counter) + "Relay_Open" + "(" + divice + ")")
+                                                sb.Append(vbCrLf + TabConcat(counter) + "Relay_Open" + "(" + portArg + ")")
                                             Else 'Relay Closed
-                                                sb.Append(vbCrLf + TabConcat(counter) + "Relay_Close" + "(" + divice + ")")
+                                                sb.Append(vbCrLf + TabConcat(counter) + "Relay_Close" + "(" + portArg + ")")
                                             End If
 
                                         ElseIf commands.Item(j).Port.ToString.Contains("SWITCHER") Then
 
-                                            sb.Append(vbCrLf + TabConcat(counter) + "Change_Channel" + "(" + divice + allCommands + ")")
+                                            sb.Append(vbCrLf + TabConcat(counter) + "Change_Channel" + "(" + portArg + allCommands + ")")
 
                                         ElseIf commands.Item(j).Port.ToString.Contains("KEYPAD_LCD") Then
 
-                                            sb.Append(vbCrLf + TabConcat(counter) + Send_Command + divice + """" + commands.Item(j).DriverCommand + """)")
+                                            sb.Append(vbCrLf + TabConcat(counter) + Send_Command + portArg + """" + commands.Item(j).DriverCommand + """)")
 
                                         ElseIf commands.Item(j).Port.ToString.Contains("IGNORE_BUTTON") Then
 
@@ -198,9 +198,9 @@ Partial Public Class frmMain
 
                                 Else
 
-                                    divice = (commands.Item(j).Port.ToString + ",")
+                                    portArg = (commands.Item(j).Port.ToString + ",")
 
-                                    sb.Append(vbCrLf + TabConcat(counter) + Send_Command + divice + """Volume " +
+                                    sb.Append(vbCrLf + TabConcat(counter) + Send_Command + portArg + """Volume " +
                                               commands.Item(j).PowerAmpCmd.GetValue(2) + """)")
 
                                 End If
