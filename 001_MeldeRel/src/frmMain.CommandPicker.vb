@@ -236,8 +236,8 @@ Partial Public Class frmMain
                 End If
 
                 ' Only ports valid for this device are listed. The model names below are written
-                ' to pm, the mapping held in currentConfig, and then copied to the listed entry,
-                ' so they stay on the configuration.
+                ' to pm, the mapping held in currentConfig, so they stay on the configuration, and
+                ' copied to the listed entry unless it shows an internal device.
                 If Globals.IsDevicePortValid(currentConfig.deviceProps, pm) Then
                     If pm.portName = "RS232_1" Then
                         ' Contains is case-sensitive and matches anywhere in the name, so "SV"
