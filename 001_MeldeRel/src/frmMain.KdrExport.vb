@@ -120,13 +120,12 @@ Partial Public Class frmMain
                                                 Dim btnName As String = commands(h).CommandAlias & "=" & commands(h).GetBytesDisplayAsDecimal()
                                                 CompiledCommands.Append(vbCrLf & btnName)
                                             Else
-                                                ' The converted array is held in the command only
-                                                ' while its line is built, then the original is put back.
-                                                Dim originalBytes As Byte() = commands(h).Bytes
-                                                Call ChangeIRCommandFormat(commands(h).Bytes)
-                                                Dim btnName As String = commands(h).CommandAlias & "=" & commands(h).GetBytesDisplayAsDecimal()
+                                                ' A converted copy is written; the command keeps
+                                                ' its own bytes.
+                                                Dim irBytes As Byte() = commands(h).Bytes
+                                                Call ChangeIRCommandFormat(irBytes)
+                                                Dim btnName As String = commands(h).CommandAlias & "=" & BytesVectorToDecimal(irBytes)
                                                 CompiledCommands.Append(vbCrLf & btnName)
-                                                commands(h).Bytes = originalBytes
                                             End If
                                         End If
                                     Else
@@ -357,23 +356,6 @@ Partial Public Class frmMain
         For Each c In currentRevisionCommands
             intset = intset + 1
 
-            If Not (c.Bytes Is Nothing) Then
-                If c.Bytes.Length > 0 Then
-                    If currentPortName.Contains("IR") = True Then
-                        If (c.GetBytesDisplayAsDecimal).Length < 2000 Then
-                            ' if first byte is 0, then command  is contain exact decimal numbers (Norstar decimal tepmlate)
-                            If ((c.Bytes(0) <> 0) And (c.Bytes(0) <> 1)) Then
-                            Else
-                                ' Default IR bytes are converted only in the second loop, and
-                                ' put back there, so each export converts the original once.
-
-                            End If
-                        End If
-                    Else
-                    End If
-                End If
-            End If
-
             ' Aliases are set here so that the power-on and power-off lines below can read
             ' CommandAlias. Every command gets a number, even one with no bytes, so these aliases
             ' match the ones the second loop writes: it restarts at 1 over the same list in the
@@ -446,13 +428,13 @@ Partial Public Class frmMain
                                 Dim btnRevisionName As String = strCurrentCmdAlias & "=" & c.GetBytesDisplayAsDecimal()
                                 result.Append(vbCrLf & btnRevisionName)
                             Else
-                                Dim originalBytes As Byte() = c.Bytes
-                                Call ChangeIRCommandFormat(c.Bytes)
+                                ' As for button commands, the driver's command keeps its bytes.
+                                Dim irBytes As Byte() = c.Bytes
+                                Call ChangeIRCommandFormat(irBytes)
 
                                 strCurrentCmdAlias = currentPortName & "_Default_Cmd_" & intset.ToString
-                                Dim btnRevisionName As String = strCurrentCmdAlias & "=" & c.GetBytesDisplayAsDecimal()
+                                Dim btnRevisionName As String = strCurrentCmdAlias & "=" & BytesVectorToDecimal(irBytes)
                                 result.Append(vbCrLf & btnRevisionName)
-                                c.Bytes = originalBytes
                             End If
                         End If
                     Else
