@@ -222,22 +222,9 @@ Partial Public Class frmMain
                 ' The listed entry is a copy, and the driver set below goes on the copy only.
                 Dim myPM As Globals.PortMap = New Globals.PortMap(pm)
 
-                If pm.portName = "RS485" And showInner Then
-                    myPM.portDescription = "VP-23RC (internal)"
-                    Dim dtn As New Globals.DriverTreeNode
-                    dtn.strVendor = "Telvilor"
-                    dtn.strDevice = "VP-23RC"
-                    dtn.strRevision = "A"
-                    myPM.portDefaultDriver = dtn
-                ElseIf pm.portName = "INNER_1" And currentConfig.deviceProps.Type = Globals.DeviceTypes.RC84 Then
-                    myPM.portDescription = "RC-84 (internal)"
-                Else
-                    myPM.portDescription = pm.portDescription
-                End If
-
                 ' Only ports valid for this device are listed. The model names below are written
                 ' to pm, the mapping held in currentConfig, so they stay on the configuration, and
-                ' copied to the listed entry unless it shows an internal device.
+                ' then go to the listed entry unless it shows an internal device.
                 If Globals.IsDevicePortValid(currentConfig.deviceProps, pm) Then
                     If pm.portName = "RS232_1" Then
                         ' Contains is case-sensitive and matches anywhere in the name, so "SV"
@@ -290,7 +277,16 @@ Partial Public Class frmMain
                             pm.portDescription = "IR Out 4"
                         End If
                     End If
-                    If Not (pm.portName = "RS485" And showInner) And Not (pm.portName = "INNER_1" And currentConfig.deviceProps.Type = Globals.DeviceTypes.RC84) Then
+                    If pm.portName = "RS485" And showInner Then
+                        myPM.portDescription = "VP-23RC (internal)"
+                        Dim dtn As New Globals.DriverTreeNode
+                        dtn.strVendor = "Telvilor"
+                        dtn.strDevice = "VP-23RC"
+                        dtn.strRevision = "A"
+                        myPM.portDefaultDriver = dtn
+                    ElseIf pm.portName = "INNER_1" And currentConfig.deviceProps.Type = Globals.DeviceTypes.RC84 Then
+                        myPM.portDescription = "RC-84 (internal)"
+                    Else
                         myPM.portDescription = pm.portDescription
                     End If
                     cmbxPorts.Items.Add(myPM)
