@@ -57,7 +57,9 @@ Partial Public Class frmMain
             currentProjectFile = filefromgui
             fileNameForSaveas = saveDialog.FileName.Substring(saveDialog.FileName.LastIndexOfAny(PathSeparators) + 1, saveDialog.FileName.LastIndexOf(".") - saveDialog.FileName.LastIndexOfAny(PathSeparators))
             ' The FileName property contains the selected file name
-            Dim filenameForZip2 As String = filefromgui.Substring(0, filefromgui.LastIndexOf("."))
+            ' The folder the archive is built from gets a name of its own, so a folder of the user's
+            ' that has the project's name is neither packed nor deleted.
+            Dim filenameForZip2 As String = filefromgui.Substring(0, filefromgui.LastIndexOf(".")) & "." & Guid.NewGuid().ToString("N")
             Dim filelocationForZip2 As String = filefromgui.Substring(0, filefromgui.LastIndexOf(".")) & ".kpr"
             Dim savedDirectoryPath As String = filenameForZip2
             System.IO.Directory.CreateDirectory(filenameForZip2)
@@ -339,10 +341,10 @@ Partial Public Class frmMain
             filefromgui = "projectFile.kpr"
         End Try
 
-        ' Same trick as on Save As: "projectFile.kpr" gives "projectFile.", folder "projectFile"
-        ' and config "projectFile.cfg".
+        ' Same trick as on Save As: "projectFile.kpr" gives "projectFile.", a folder of its own
+        ' named "projectFile.<id>" and config "projectFile.cfg".
         fileNameForSaveas = filefromgui.Substring(filefromgui.LastIndexOfAny(PathSeparators) + 1, filefromgui.LastIndexOf(".") - filefromgui.LastIndexOfAny(PathSeparators))
-        newProjFileName = filefromgui.Substring(0, filefromgui.LastIndexOf("."))
+        newProjFileName = filefromgui.Substring(0, filefromgui.LastIndexOf(".")) & "." & Guid.NewGuid().ToString("N")
         filelocationForZip2 = filefromgui.Substring(0, filefromgui.LastIndexOf(".")) & ".kpr"
         savedDirectoryPath = newProjFileName
         System.IO.Directory.CreateDirectory(newProjFileName)

@@ -71,11 +71,16 @@ Public Class HandlerTests
         RCDevice.GetInstance().GetButton(0).GetMacros()(0).SetCommands(New List(Of Command) From {cmd})
         ' Mono's file dialogs return "/" paths.
         Dim kpr As String = NewDir() & "/Room.kpr"
+        ' A folder of the user's beside the project, with the project's name.
+        Dim userFile As String = Path.Combine(Path.GetDirectoryName(kpr), "Room", "notes.txt")
+        Directory.CreateDirectory(Path.GetDirectoryName(userFile))
+        File.WriteAllText(userFile, "mine")
         Try
             Assert.Empty(AnswerModals(kpr, AddressOf f.SaveProjectFileToolStripMenuItem.PerformClick))
             Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(kpr)
                 Assert.Equal({"Room.cfg", "VendorP_TV_1.0.drv"}, zip.EntryFileNames.OrderBy(Function(n) n))
             End Using
+            Assert.Equal("mine", File.ReadAllText(userFile))
 
             RCDevice.GetInstance().GetButton(0).SetLabel("Changed")
             ' The driver is installed already: no question about its commands.
