@@ -151,9 +151,9 @@ Partial Public Class frmMain
         Else
             Res2 = 1
         End If
-        ' This returns True as soon as #STOP was answered, whatever #FORMAT returned. When
-        ' formatting is disabled, nothing is sent and the result is True.
-        If Res > 0 Or Res2 > 0 Then
+        ' This returns True only when #FORMAT was answered. When formatting is disabled, nothing is
+        ' sent and the result is True.
+        If Res2 > 0 Then
             Return True
         Else
             Return False
@@ -534,10 +534,15 @@ Partial Public Class frmMain
                         End If
 
                         ' File data goes out only after the unit answers READY to the #LOAD
-                        ' header. Any other reply aborts the batch.
+                        ' header. Any other reply aborts the batch, as does a data transfer that
+                        ' gets no answer or an ERR.
                         If System.Text.ASCIIEncoding.ASCII.GetString(commandResultBuffer).Contains("READY") Then
-                            CommSocket.GetInstance().CommunicateWithDeviceUDPForSendingFiles(currentConn.IP, currentConn.Port, ms, commandResultBuffer)
+                            result = CommSocket.GetInstance().CommunicateWithDeviceUDPForSendingFiles(currentConn.IP, currentConn.Port, ms, commandResultBuffer)
                             commandResult = System.Text.ASCIIEncoding.ASCII.GetString(commandResultBuffer)
+                            If result <= 0 Or commandResult.Contains("ERR") Then
+                                ms.Close()
+                                Return False
+                            End If
                         Else
                             ms.Close()
                             Return False
@@ -581,8 +586,9 @@ Partial Public Class frmMain
     ''' <summary>
     ''' The in-memory sibling of SendingFilesToDevice: the ASCII text of content is uploaded under
     ''' each of fileNames with "#LOAD name,length", over UDP or the serial port. A reply with
-    ''' "ERR 011" (no memory) or without READY stops with False; on serial a "004" reply logs in as
-    ''' admin and the command is sent once more.
+    ''' "ERR 011" (no memory) or without READY stops with False, as does a data transfer that gets
+    ''' no answer or an ERR; on serial a "004" reply logs in as admin and the command is sent once
+    ''' more.
     ''' </summary>
     Public Function SendingFileToDevice(ByVal fileNames() As String, ByVal content As StringBuilder, ByVal description As String) As Boolean
         For Each fileName As String In fileNames
@@ -616,7 +622,8 @@ Partial Public Class frmMain
             If Not replyText.Contains("READY") Then Return False
 
             If udp Then
-                CommSocket.GetInstance().CommunicateWithDeviceUDPForSendingFiles(currentConn.IP, currentConn.Port, ms, reply)
+                If CommSocket.GetInstance().CommunicateWithDeviceUDPForSendingFiles(currentConn.IP, currentConn.Port, ms, reply) <= 0 _
+                    OrElse System.Text.Encoding.ASCII.GetString(reply).Contains("ERR") Then Return False
             Else
                 Thread.Sleep(500)
                 If Not SendingFileThroughSerialPort(ms, StringResult, fileName) Then Return False

@@ -165,6 +165,11 @@ Public Class DeviceTests
                 zip.First(Function(e) e.FileName.EndsWith(".cfg")).Extract(cfg)
                 Assert.Contains("Projector", Encoding.UTF8.GetString(cfg.ToArray()))
             End Using
+
+            ' A device that cannot store the project answers its data with ERR, and the write fails.
+            File.Delete(Path.Combine(folder, "projectFile.kpr"))
+            Directory.CreateDirectory(Path.Combine(folder, "projectFile.kpr"))
+            WithWorkingDirectory(wd, Sub() Assert.False(CBool(Run(f, "GeneratingAndSendingWebFiles", wd))))
         Finally
             Finish(device)
         End Try
