@@ -236,8 +236,8 @@ Partial Public Class frmMain
                             ' Each delayed command opens an EXECUTE_IN block that is left open, so
                             ' every later command nests inside it and its delay adds to the
                             ' earlier ones. For example, delays 2 and 3 put the next command 5
-                            ' after the start. The block is closed only after the loop over all
-                            ' commands, and it is counted in openDelayBlocks.
+                            ' after the start. The block is counted in openDelayBlocks and closed
+                            ' at the end of its macro.
                             tempDelay = CommandsConfiguration(indx).Delay
                             DelayString = "EXECUTE_IN(" + tempDelay.ToString() + ")"
                             MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + DelayString)
@@ -246,6 +246,13 @@ Partial Public Class frmMain
                         End If
 
                     Next
+                    ' The macro's EXECUTE_IN blocks are closed inside its if block, so the blocks
+                    ' nest and the MacroMutex reset after the last macro is always reached.
+                    While openDelayBlocks > 0
+                        openDelayBlocks = openDelayBlocks - 1
+                        indent_counter = indent_counter - 1
+                        MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + ENDEXECUTE)
+                    End While
                     indent_counter = indent_counter - 1
                     MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + "EndIF")
                 End If
@@ -258,19 +265,16 @@ Partial Public Class frmMain
             hasDelays = False
         End If
 
-        ' Any EXECUTE_IN opened by a delayed step keeps MacroMutex at 1 until the last delayed
-        ' step has run, because the reset is then written inside the innermost EXECUTE_IN (see
-        ' below). Without delays the reset is written straight into the IF block, and the indent
-        ' drops from 2 to 1 for its EndIF.
+        ' Each macro closes its own EXECUTE_IN blocks, so none is open here and the reset is
+        ' written straight into the IF block, where every trigger reaches it, matched or not; the
+        ' indent drops from 2 to 1 for its EndIF. Delayed steps run after the reset.
         If Not hasDelays Then
             MacrosScript.Append(vbCrLf + TabConcat(indent_counter) + MacroMutexStr0)
             indent_counter = indent_counter - 1
         End If
 
-        ' This closes the openDelayBlocks open EXECUTE_IN blocks from the innermost outward.
-        ' MacroMutex=0 is written once, at the deepest level, before the first ENDEXECUTE. With
-        ' two delays the indent after the loop is 4: the reset goes at 4, ENDEXECUTE at 3 and 2,
-        ' EndIF at 1, and the outer ENDEXECUTE at 0.
+        ' This would close EXECUTE_IN blocks still open from the innermost outward, with
+        ' MacroMutex=0 at the deepest level. The macros have closed theirs, so it adds nothing.
         KeyMacrosTotal = openDelayBlocks
         While openDelayBlocks > 0
 

@@ -41,6 +41,33 @@ Public Class HandlerTests
     End Sub
 
     <Fact>
+    Public Sub RC4KeyMacrosGiveNestedBlocksAndAMutexResetThatEveryCodeReaches()
+        Dim f As frmMain = NewMain(NewDir())
+        Dim onKey As New RCMacro(Globals.MacroTypes.BUTTON) With {.Name = "lblRC4On_Key_0x01_Macro"}
+        Dim offKey As New RCMacro(Globals.MacroTypes.BUTTON) With {.Name = "lblRC4Off_Key_0x02_Macro"}
+        Dim relay As New List(Of Command)
+        For i As Integer = 0 To 2
+            relay.Add(PortCommand(f))
+            relay(i).SetPort("RELAY_1")
+        Next
+        ' The on key's first step waits 2 s before its second.
+        relay(0).SetDelay(2)
+        onKey.SetCommands(relay.GetRange(0, 2))
+        offKey.SetCommands(relay.GetRange(2, 1))
+        Dim keypadMacros As List(Of RCMacro) = RCDevice.GetInstance().RC4In1Macros
+        RCDevice.GetInstance().RC4In1Macros = New List(Of RCMacro) From {onKey, offKey}
+        Try
+            Dim script As String = f.WriteRC4MacroScript(1).ToString()
+
+            Assert.Contains(StrDup(3, vbTab) & "EXECUTE_IN(2)" & vbCrLf & StrDup(4, vbTab) & "Relay_Open(RELAY_1)" & vbCrLf &
+                            StrDup(3, vbTab) & "ENDEXECUTE" & vbCrLf & vbTab & vbTab & "EndIF", script)
+            Assert.EndsWith(vbTab & vbTab & "EndIF" & vbCrLf & vbTab & vbTab & "MacroMutex=0" & vbCrLf & vbTab & "EndIF" & vbCrLf & "ENDEXECUTE", script.TrimEnd())
+        Finally
+            RCDevice.GetInstance().RC4In1Macros = keypadMacros
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SaveScriptFilesWritesTheScriptIntoTheWorkingFolder()
         Dim wd As String = NewDir()
         Dim f As frmMain = NewMain(wd)
