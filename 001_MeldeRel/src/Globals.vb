@@ -4397,8 +4397,6 @@ Public Module Globals
 
             If number > props.PortsCountEthernet Then
                 Return (False)
-            Else
-                Return (False)
             End If
         End If
 

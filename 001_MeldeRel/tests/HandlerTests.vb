@@ -68,6 +68,18 @@ Public Class HandlerTests
     End Sub
 
     <Fact>
+    Public Sub CommandPortsOfAModelWithOneEthernetPortOfferIt()
+        Dim setup As Globals.ConfigurationSetupStructure = MasterSlave()
+        setup._masteDevice = "SL-1"
+        Dim f As frmMain = NewMain(NewDir(), setup)
+
+        Dim ports As List(Of String) = f.cmbxPorts.Items.Cast(Of Globals.PortMap)().Select(Function(p) p.portName).ToList()
+        Assert.Equal(1, f.currentConfig.deviceProps.PortsCountEthernet)
+        Assert.Contains("ETH_1", ports)
+        Assert.DoesNotContain("ETH_2", ports)
+    End Sub
+
+    <Fact>
     Public Sub SaveScriptFilesWritesTheScriptIntoTheWorkingFolder()
         Dim wd As String = NewDir()
         Dim f As frmMain = NewMain(wd)
