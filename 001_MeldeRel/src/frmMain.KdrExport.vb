@@ -157,6 +157,7 @@ Partial Public Class frmMain
             End If
 
         Next
+        aliasCount = aliasCount + sCounter
 
         ' Idle Macro
         sCounter = 0
@@ -170,6 +171,7 @@ Partial Public Class frmMain
             End If
 
         Next
+        aliasCount = aliasCount + sCounter
 
         Dim m As Integer
         For m = 2 To SpecialMacros.Count - 1
@@ -253,9 +255,8 @@ Partial Public Class frmMain
             Next
         End If
 
-        ' Setup and idle commands never add to aliasCount, so a port with only those commands also
-        ' lands here. By this point sCounter holds only the count of the last macro scanned, and
-        ' that count is already included in aliasCount.
+        ' By this point sCounter holds only the count of the last macro scanned, and that count is
+        ' already included in aliasCount, as the setup and idle counts are.
         If aliasCount = 0 And sCounter = 0 Then
             Dim tmpDefaultDriver As DriverTreeNode = currentPortMap.portDefaultDriver
             If tmpDefaultDriver Is Nothing Then

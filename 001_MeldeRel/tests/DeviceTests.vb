@@ -150,11 +150,16 @@ Public Class DeviceTests
                                          Connect(f, device)
                                          ConfigureButton(f)
                                          RCDevice.GetInstance().GetButton(0).GetMacros()(0).AddCommand(ir)
+                                         ' A port whose only command is in the startup macro.
+                                         Dim startup As New Command("Warm up", New Byte() {5, 6})
+                                         startup.SetPort("IR_2")
+                                         RCDevice.GetInstance().SpecialMacros(0).AddCommand(startup)
                                          WriteConfiguration(f, wd)
                                      End Sub)
 
             Assert.Equal(New Byte() {0, 1, 2, 3}, ir.Bytes)
             Assert.Contains("IR_1_BTN_CMD_1=4,8", File.ReadAllText(Path.Combine(folder, "IR_1.kdr")))
+            Assert.Contains("[IR Commands]" & vbCrLf & "IR_2_SU_CMD_1=5,6", File.ReadAllText(Path.Combine(folder, "IR_2.kdr")))
             Assert.Contains("Buttons(RC_Keypad,1", File.ReadAllText(Path.Combine(folder, "Script.ini")))
             Dim conf As String = File.ReadAllText(Path.Combine(folder, "TelvilorConf.ini"))
             Assert.Contains("Model Name=SV-551", conf)
@@ -171,6 +176,7 @@ Public Class DeviceTests
             Directory.CreateDirectory(Path.Combine(folder, "projectFile.kpr"))
             WithWorkingDirectory(wd, Sub() Assert.False(CBool(Run(f, "GeneratingAndSendingWebFiles", wd))))
         Finally
+            RCDevice.GetInstance().SpecialMacros(0).SetCommands(New List(Of Command))
             Finish(device)
         End Try
     End Sub
