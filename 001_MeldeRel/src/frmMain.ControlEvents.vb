@@ -763,13 +763,13 @@ Partial Public Class frmMain
          pnlInactivityTimeout.Visible = True
 
          ' InactivityTimeout is split as total minutes into hours and minutes. For example, 135
-         ' shows as 2 h 15 min. Hours are capped at 23, and a remainder of 0 is shown as 1.
+         ' shows as 2 h 15 min. Hours are capped at 23, and a total of 0 is shown as 1 minute.
          ' Setting these values raises nudInactivityTimeout_ValueChanged, which writes the shown
-         ' time back to the macro, so 120 is stored as 121 after selection.
+         ' time back to the macro, so 120 stays 120 and 0 becomes 1.
          Dim totalMinutes As Integer = macro.InactivityTimeout
          nudInactivityTimeoutHours.Value = Math.Min(23, Math.Floor(totalMinutes / 60))
          nudInactivityTimeoutMinutes.Value = Math.Floor(totalMinutes Mod 60)
-         If nudInactivityTimeoutMinutes.Value = 0 Then
+         If totalMinutes = 0 Then
             nudInactivityTimeoutMinutes.Value = 1
          End If
       ElseIf macro.type = MacroTypes.DIGITAL_IN Then

@@ -175,6 +175,21 @@ Public Class FrmMainTests
     End Sub
 
     <Fact>
+    Public Sub SelectingTheInactivityMacroShowsItsTimeoutAndKeepsIt()
+        WithStartedMain(True, Sub(f, wd)
+                                  f.tabsDevice.SelectedTab = f.tabDeviceSpecialMacros
+                                  Dim node As TreeNode = f.treeSpecialMacros.Nodes.Cast(Of TreeNode)().First(Function(n) CType(n.Tag, RCMacro).Type = Globals.MacroTypes.INACTIVITY)
+                                  Dim macro As RCMacro = CType(node.Tag, RCMacro)
+                                  macro.InactivityTimeout = 120
+
+                                  f.treeSpecialMacros.SelectedNode = node
+
+                                  Assert.Equal({2D, 0D}, {f.nudInactivityTimeoutHours.Value, f.nudInactivityTimeoutMinutes.Value})
+                                  Assert.Equal(120, macro.InactivityTimeout)
+                              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HoldTimingsGoToTheButtonAndComeBackWithTheConfiguration()
         WithStartedMain(True, Sub(f, wd)
                                   HoldAt7And3(f, 0)
