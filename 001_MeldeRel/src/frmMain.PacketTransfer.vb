@@ -377,20 +377,20 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Limits are 500 characters per line for "Script" and "PortDef" and 2000 for "Kdr"; any other
-    ''' type string is not checked and passes. Returns False at the first line over its limit; an
-    ''' empty array passes.
+    ''' Limits are 500 characters per line for the main script and the port definitions and 2000
+    ''' for driver files; any other file type is not checked and passes. Returns False at the first
+    ''' line over its limit; an empty array passes.
     ''' </summary>
-    Private Function IsMaxLineLength(ByVal lines As String(), ByVal type As String) As Boolean
+    Private Function IsMaxLineLength(ByVal lines As String(), ByVal type As FileTypes) As Boolean
 
         Dim maxScriptLineLength As Object = 500
         Dim maxKdrdeviceLineLength As Object = 2000
 
         For index As Integer = 0 To lines.Length - 1
 
-            If (type = "Script" Or type = "PortDef") And lines(index).Length > maxScriptLineLength Then
+            If (type = FileTypes.MAIN_SCRIPT Or type = FileTypes.PORT_DEF) And lines(index).Length > maxScriptLineLength Then
                 Return (False)
-            ElseIf type = "Kdr" And lines(index).Length > maxKdrdeviceLineLength Then
+            ElseIf type = FileTypes.KDR And lines(index).Length > maxKdrdeviceLineLength Then
                 Return (False)
             End If
         Next

@@ -171,6 +171,11 @@ Public Class DeviceTests
                 Assert.Contains("Projector", Encoding.UTF8.GetString(cfg.ToArray()))
             End Using
 
+            ' A script line over the device's 500 characters is refused before anything is sent.
+            Dim longLine As New StringBuilder("Send_Command(RS232_1,""" & New String("x"c, 500) & """)")
+            Assert.Equal({"Commands are too long,please try to decrease the commands length."},
+                         AnswerModals("", Sub() Assert.False(f.SendConfigFile(longLine, Globals.FileTypes.MAIN_SCRIPT, "Script.ini"))))
+
             ' A device that cannot store the project answers its data with ERR, and the write fails.
             File.Delete(Path.Combine(folder, "projectFile.kpr"))
             Directory.CreateDirectory(Path.Combine(folder, "projectFile.kpr"))
