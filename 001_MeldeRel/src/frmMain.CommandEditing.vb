@@ -433,7 +433,7 @@ Partial Public Class frmMain
         End If
         Dim delay As Double
         If Me.txtDelay.Text <> "" Then
-            delay = CType(Me.txtDelay.Text, Double)
+            delay = Val(Me.txtDelay.Text)
         End If
         ' Empty or unparsable text stores a delay of 0.
         If Double.TryParse(Me.txtDelay.Text, delay) = False Then
@@ -527,7 +527,7 @@ Partial Public Class frmMain
 
         Dim delay As Double
         If Me.txtDelay.Text <> "" Then
-            delay = CType(Me.txtDelay.Text, Double)
+            delay = Val(Me.txtDelay.Text)
         End If
         If Double.TryParse(Me.txtDelay.Text, delay) = False Then
             delay = 0

@@ -171,6 +171,12 @@ Public Class FrmMainTests
                                   f.btnDuplicate.PerformClick()
 
                                   Assert.Equal(0.5, CType(f.lstCommands.SelectedItem, Command).GetDelay())
+
+                                  ' Text that is no number gives no delay, whichever field changes next.
+                                  f.txtDelay.Text = "abc"
+                                  f.chkWaitForResponse.Checked = Not f.chkWaitForResponse.Checked
+                                  f.btnDuplicate.PerformClick()
+                                  Assert.Equal(0.0, CType(f.lstCommands.SelectedItem, Command).GetDelay())
                               End Sub)
     End Sub
 
