@@ -4540,10 +4540,10 @@ Public Module Globals
     End Function
 
     ''' <summary>
-    ''' {1,171} gives 1,171.
+    ''' {1,171} gives 1,171. Empty input gives an empty string.
     ''' </summary>
     Public Function BytesVectorToDecimal(ByVal bytesVector() As Byte) As String
-        Dim result As String = Nothing
+        Dim result As String = ""
         Dim strByte As String
 
         If bytesVector Is Nothing Then

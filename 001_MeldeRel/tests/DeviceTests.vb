@@ -154,6 +154,9 @@ Public Class DeviceTests
                                          Dim startup As New Command("Warm up", New Byte() {5, 6})
                                          startup.SetPort("IR_2")
                                          RCDevice.GetInstance().SpecialMacros(0).AddCommand(startup)
+                                         Dim noBytes As New Command("Wait", New Byte() {})
+                                         noBytes.SetPort("IR_2")
+                                         RCDevice.GetInstance().SpecialMacros(0).AddCommand(noBytes)
                                          WriteConfiguration(f, wd)
                                      End Sub)
 
