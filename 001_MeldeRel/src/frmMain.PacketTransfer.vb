@@ -666,7 +666,7 @@ Partial Public Class frmMain
         If CommSocket._serialPort.BytesToRead() > 0 Then
 
             ReDim Preserve receivedData(CommSocket._serialPort.BytesToRead() - 1)
-            bytesCounter = CommSocket._serialPort.Read(receivedData, 0, CommSocket._serialPort.BytesToRead)
+            bytesCounter = CommSocket._serialPort.Read(receivedData, 0, receivedData.Length)
             StringResult = System.Text.Encoding.ASCII.GetString(receivedData)
             RichTextBox3.Text &= System.Text.Encoding.ASCII.GetString(receivedData) & vbCr
             ' Each received chunk pushes the deadline 10 seconds ahead; the USB packet loop relies
