@@ -590,9 +590,9 @@ Public Class Command
 
         End If
 
-        ' Each mask is stored in a single byte here, so only values 0-255, which is LEDs 0-7, fit.
-        commArr(370) = LedsEnableFlag
-        commArr(371) = LedsStatusFlag
+        ' Each mask is stored in a single byte here, so only its low byte, LEDs 0-7, is sent.
+        commArr(370) = LedsEnableFlag And &HFF&
+        commArr(371) = LedsStatusFlag And &HFF&
         commArr(372) = resLen
         commArr(373) = ResponseDelay
         commArr(374) = BranchCase
