@@ -1055,12 +1055,13 @@ Public Module Globals
         End Function
 
         ''' <summary>
-        ''' Sorts the public list in place. Returns Nothing when there are no revisions.
+        ''' Sorts the public list in place, newest first, and returns the first. Returns Nothing when
+        ''' there are no revisions.
         ''' </summary>
         Public Function GetLatestRevision() As Revision
             Revisions.Sort()
             If Revisions.Count > 0 Then
-                Return (Revisions(Revisions.Count - 1))
+                Return (Revisions(0))
             End If
             Return Nothing
         End Function
