@@ -77,6 +77,9 @@ Partial Public Class frmMain
             Directory.Delete(filenameForZip2, True)
 
         Else
+            ' A Save As cancelled from the menu leaves the project and its configuration as they
+            ' are; the steps below set up the new project of New Project and of an upload.
+            If sender IsNot Nothing Then Exit Sub
             ' After a cancel, FileName still holds the name preset above, so this path is that
             ' name inside the current directory.
             currentProjectFile = saveDialog.InitialDirectory & "\" & saveDialog.FileName

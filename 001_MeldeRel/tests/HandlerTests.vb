@@ -106,8 +106,13 @@ Public Class HandlerTests
         Drivers.GetInstance().GetVendors().Add(vendor)
         Dim cmd As Command = PortCommand(f)
         cmd.SetVendor("VendorP") : cmd.SetDevice("TV") : cmd.SetRevision("1.0")
+        RCDevice.GetInstance().GetButton(0).SetLabel("At exit")
+        Run(f, "SaveConfiguration", f.defaultConfigFileName, False)
         RCDevice.GetInstance().GetButton(0).SetLabel("Projector")
         RCDevice.GetInstance().GetButton(0).GetMacros()(0).SetCommands(New List(Of Command) From {cmd})
+        ' A Save As that is cancelled keeps the configuration as it is.
+        Assert.Empty(AnswerModals(Nothing, AddressOf f.SaveProjectFileToolStripMenuItem.PerformClick))
+        Assert.Equal("Projector", RCDevice.GetInstance().GetButton(0).GetLabel())
         ' Mono's file dialogs return "/" paths.
         Dim kpr As String = NewDir() & "/Room.kpr"
         ' A folder of the user's beside the project, with the project's name.

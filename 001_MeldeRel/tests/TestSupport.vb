@@ -85,7 +85,8 @@ Friend Module TestSupport
 
     ''' <summary>
     ''' Runs job and answers the modal windows it opens, which Mono draws as forms: a file dialog gets
-    ''' fileName typed in and its Open/Save button, any other window is answered Yes (or OK). Returns
+    ''' fileName typed in and its Open/Save button (Cancel when fileName is Nothing), any other window
+    ''' is answered Yes (or OK). Returns
     ''' the texts of the answered ones (a message box's message, else the form's name).
     ''' </summary>
     Function AnswerModals(ByVal fileName As String, ByVal job As Action) As List(Of String)
@@ -95,7 +96,9 @@ Friend Module TestSupport
                                          For Each open As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Modal AndAlso w.Visible).ToList()
                                              Dim owner As FieldInfo = open.GetType().GetField("owner", flags)
                                              Dim dlg As FileDialog = If(owner Is Nothing, Nothing, TryCast(owner.GetValue(open), FileDialog))
-                                             If dlg IsNot Nothing Then
+                                             If dlg IsNot Nothing AndAlso fileName Is Nothing Then
+                                                 open.DialogResult = DialogResult.Cancel
+                                             ElseIf dlg IsNot Nothing Then
                                                  CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dlg), ComboBox).Text = fileName
                                                  CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dlg), Button).PerformClick()
                                              Else
