@@ -86,8 +86,8 @@ Friend Module TestSupport
     ''' <summary>
     ''' Runs job and answers the modal windows it opens, which Mono draws as forms: a file dialog gets
     ''' fileName typed in and its Open/Save button (Cancel when fileName is Nothing), any other window
-    ''' is answered Yes (or OK). Returns
-    ''' the texts of the answered ones (a message box's message, else the form's name).
+    ''' is answered Yes (or OK). Returns the texts of the answered ones (a message box's message, else
+    ''' the form's name).
     ''' </summary>
     Function AnswerModals(ByVal fileName As String, ByVal job As Action) As List(Of String)
         Dim closed As New List(Of String)
